@@ -225,7 +225,7 @@ Partial Public Class frmCarril
         Dim _cuerpoEmer As String
         Dim _cuerpoOriginal = _sesion.Cuerpo
         Try
-            If Not _sesion.OperacionID = Operacion.Ingresar Then
+            If Not _sesion.OperacionID = eTipoOperacion.Ingresar Then
                 _cuerpoEmer = _sesion.CuerpoEmergente
                 Return _cuerpoEmer
             End If

@@ -223,7 +223,7 @@ Partial Public Class frmCarril
                     _clasivehicular.TramoOrigen = _detectadosEAP.TramoID
                     ' PreId stays 0 unless PRE mode found a pending DetectadosTemporal row.
                     GuardarDatosAforoTemporal_DE(PreId, _tipoailers, _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP, 0, _clasivehicular)
-                    GenerarTitulacion(3, "POS: " & _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP)
+                    GenerarTitulacion(3, "POS: " & _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP, 0)
 
                 Else 'Actualizar POS
                     Dim _exception As Exception = Nothing
@@ -259,7 +259,7 @@ Partial Public Class frmCarril
 
 
                     _conexionDatos.GuardarDetectadosTemporal(1, Now, "DE")
-                    GenerarTitulacion(3, "POS: " & _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP)
+                    GenerarTitulacion(3, "POS: " & _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP, 0)
                     EstatusSemaforo("", "Alto")
 
                     ' True when Operacion is MODAL, MULTIMODAL, EXCLUSIVO or EMERGENTE, in any

@@ -5,8 +5,6 @@ Imports Negocio.Entidades
 Partial Public Class frmCarril
     Inherits System.Windows.Forms.Form
 
-    Private Property _displaySerial As IO.Ports.SerialPort
-    Private Property _puertoConsola As IO.Ports.SerialPort
 
     Private Sub AperturaDisplaySerial()
         Try

@@ -58,14 +58,6 @@ Partial Public Class frmCarril
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Doubles single quotes so the value stays inside its SQL literal, e.g. it's becomes it''s.
-    ''' Strings.Replace returns Nothing for Nothing or "", and &amp; treats Nothing as "", so a
-    ''' missing value is stored as ''.
-    ''' </summary>
-    Private Function EscaparTexto(valor As String) As String
-        Return Replace(valor, "'", "''")
-    End Function
 #End Region
 
 #Region "Fastpass"

@@ -179,7 +179,7 @@ Partial Public Class frmCarril
         ' Stopping first prevents a new tick from starting while GenerarTitulacion runs. Clearing
         ' the flag afterwards makes each request run once.
         tmrTitula.Stop()
-        If Hilos.TitulaYa() Then
+        If Hilos.TitulaYa Then
             GenerarTitulacion(1, "", 3)
             Hilos.TitulaYa = False
         End If

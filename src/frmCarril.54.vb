@@ -177,7 +177,7 @@ Partial Public Class frmCarril
 
     Private Sub RespuestaRemota(msj As Object)
 
-        UDPs.UDP_Send("192.168.100.244", 20145, msj)
+        UDPs.UDP_Send(My.Settings.IPRespuestaRemota, 20145, msj)
 
     End Sub
 

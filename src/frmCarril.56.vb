@@ -626,10 +626,6 @@ Partial Public Class frmCarril
 
     End Sub
 
-    Private Sub BtnReversible_Click(sender As Object, e As EventArgs) Handles BtnReversible.Click
-        UDPs.UDP_Send(_sesion.IPReversible, 20145, "CambiaARever")
-    End Sub
-
     Private Sub PictureBajaBarreraPos_Click(sender As Object, e As EventArgs) Handles PictureBajaBarreraPos.Click
 
         BajarBarreraPosPorEmergencia("cmd2")

@@ -114,7 +114,7 @@ Partial Public Class frmCarril
     'variables para cerrar formularios
 
     '----Entidades----
-    Private _sesion As Sesion
+    Private _sesion As New Sesion
     Private _cajero As Cajero
     Private _folio As Entidades.Folio
     Private _ticktes As Entidades.Tickets

@@ -465,7 +465,7 @@ Partial Public Class frmCarril
             ' One Tarifa object is reused for every row. Each field is reassigned on each pass, so
             ' a field added later must also be set in the loop or it will carry the previous row's
             ' value.
-            Dim itItem As New Negocio.Entidades.Tarifa
+            Dim itItem As New Negocio.Tarifa
 
             For Each DatosDataRowView In vistaDatos
                 itItem.CasetaID = CInt(DatosDataRowView.Item("CasetaID").ToString)

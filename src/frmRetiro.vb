@@ -192,7 +192,7 @@ Public Class frmRetiro
 
         ' HoraInicio is read as six characters HHmmss: hours from the first two, minutes from the
         ' middle two, seconds from the last two. For example, "073000" becomes 07:30:00.
-        Dim pHoraInicio As Date = CDate(Left(_sesion.HoraInicio, 2) & ":" & _sesion.HoraInicio.Substring(2, 2) & ":" & Right(_sesion.HoraInicio, 2))
+        Dim pHoraInicio As Date = CDate(Strings.Left(_sesion.HoraInicio, 2) & ":" & _sesion.HoraInicio.Substring(2, 2) & ":" & Strings.Right(_sesion.HoraInicio, 2))
         Dim cHI As New TimeSpan(pHoraInicio.Hour.ToString.PadLeft(2, "0"), pHoraInicio.Minute.ToString.PadLeft(2, "0"), pHoraInicio.Second.ToString.PadLeft(2, "0"))
 
         ' Looks for this shift's opening float (TipoOperacion FONDO) on the same date and start
