@@ -7,5 +7,5 @@ dotnet build src/Peaje.vbproj
 cd src/bin/Debug
 # Run folder: the code asks for its data files by fixed Windows paths; under Mono each such path
 # is one file name, with its backslashes, in the working folder (see README).
-place() { cp -f "$1" "$2"; }
+../../Datos/preparar.sh .
 if [ -n "${DISPLAY:-}" ]; then mono Peaje.exe; else xvfb-run -a mono Peaje.exe; fi

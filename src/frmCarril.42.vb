@@ -154,7 +154,7 @@ Partial Public Class frmCarril
                             Case "TEDISA"
                                 R("Desencriptado") = R("n_tarjeta")
                             Case "VIAPASS"
-                                ValidaTarjPINFRA(R)
+                                ValidaTarjTORLEVAN(R)
                             Case "GENERICO"
                                 If R("Desencriptado") = "" Then
                                     Dim prueba As String = Strings.Right(R("n_tarjeta"), 2)

@@ -789,7 +789,7 @@ Partial Public Class frmCarril
             _tpvConectado = "NOTOK"
             ' Exit Sub still runs the Finally block, so a manual TPV lane is always shown red and
             ' reported as NOTOK.
-            If _sesion.ManualTPV = 1 Then
+            If _sesion.ManualTPV Then
                 Exit Sub
             End If
 

@@ -116,10 +116,10 @@ Partial Public Class frmCarril
     '----Entidades----
     Private _sesion As New Sesion
     Private _cajero As Cajero
-    Private _folio As Entidades.Folio
-    Private _ticktes As Entidades.Tickets
-    Private _eap As EAP
-    Private _clase As ClaseVehicular
+    Private _folio As New Entidades.Folio
+    Private _ticktes As New Entidades.Tickets
+    Private _eap As New EAP
+    Private _clase As New ClaseVehicular
     Private _corte As Entidades.Corte
     Private _tarjeta As Tarjeta
     Private _pagoNCF As PagoNFC
@@ -135,7 +135,7 @@ Partial Public Class frmCarril
     Private _solicitud As Solicitud
     Private _displayPos As Display
     Private _placas As Negocio.Entidades.Placas
-    Private _consola As Consola
+    Private _consola As New Consola
 
 #End Region
 
@@ -203,6 +203,7 @@ Partial Public Class frmCarril
     Private _frmPagoAbierto As Boolean
     Private _frmPrueba As frmPruebas
     Private _fechaInicioReimpresion As Date
+    Private _tiempoReimprimirSplash As Long = 10
     Private UltMsgError As Date
     Private _contadorRemoto As Byte
 
