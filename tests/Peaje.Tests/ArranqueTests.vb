@@ -17,8 +17,7 @@ Public Class ArranqueTests
 
     <Fact>
     Public Sub SinLicenciaPideActivacionYRechazaLaClave()
-        Using forma As New frmCarril()
-            Dim carril As New Carril(forma)
+        Using carril As New Carril(New frmCarril())
             carril.AlAbrir("frmVigencia", Sub(f)
                                               Dim vigencia = DirectCast(f, frmVigencia)
                                               vigencia.txtObservaciones.Text = "ABC123"
