@@ -156,7 +156,8 @@ INSERT INTO EstadoDispositivos (ID, Dispositivo, Estatus, AlarmaID, Fecha) VALUE
   (7, 'ALARMA 8', 'OK', 47, NOW()), (8, 'ALARMA 9', 'OK', 49, NOW()), (9, 'TARJETA DE RELEVADORES', 'OK', 50, NOW()),
   (10, 'BARRERA', 'OK', 52, NOW()), (11, 'RELES', 'OK', 54, NOW()), (12, 'IMPRESORA', 'OK', 59, NOW()),
   (13, 'CAMARA DE AUDITORIA', 'OK', 59, NOW()), (14, 'CAMARA DE PLACAS', 'OK', 59, NOW()), (15, 'SERVIDOR', 'OK', 59, NOW()),
-  (16, 'DISPLAY', 'OK', 59, NOW()), (17, 'ANTENA', 'OK', 61, NOW()), (18, 'LOOP DE PRESENCIA', 'OK', 37, NOW());
+  (16, 'REPLICADOR', 'OK', 59, NOW()), (17, 'ANTENA', 'OK', 61, NOW()), (18, 'LOOP DE PRESENCIA', 'OK', 37, NOW()),
+  (19, 'DISPLAY', 'OK', 59, NOW()), (20, 'TPV', 'OK', 59, NOW());
 
 -- Alarm and incident catalogue. TipoID says what an incident does on the lane (1 caption,
 -- 14 open barrier, 57/58 plaza taken/released); 0 is a plain record.

@@ -1,7 +1,8 @@
 ' Part of the SQL Server stand-in (see SqlServerFactory.vb): the rewrite of a T-SQL command text
 ' into MariaDB's dialect, rules R1-R12 of the project's DB notes (R3, [brackets], is left to the
 ' session's sql_mode MSSQL). The text is cut into pieces first, so string literals are never
-' touched; a rule only renames, blanks or adds text around pieces.
+' touched, but for R13 (a whole literal that SQL Server reads as a date); a rule only renames,
+' blanks or adds text around pieces.
 Namespace SqlServer
 
     Friend Module ReglasTSql
@@ -57,6 +58,7 @@ Namespace SqlServer
             CastVarchar(Significativas(piezas))
             LenACharLength(Significativas(piezas))
             TopALimit(Significativas(piezas))
+            FechasMesDiaAnio(Significativas(piezas))
             Dim texto As New Text.StringBuilder(sql.Length + 16)
             For Each p In piezas
                 texto.Append(p.Antes).Append(p.Texto).Append(p.Despues)
@@ -341,6 +343,17 @@ Namespace SqlServer
             End While
             Return False
         End Function
+
+        ' R13: '12/15/2026 14:01:36' (a Date the program writes into its SQL as text, which SQL Server
+        ' reads as month/day/year)  ->  '2026-12-15 14:01:36', the form MariaDB reads.
+        Private ReadOnly FechaMesDiaAnio As New Text.RegularExpressions.Regex("^'(\d{1,2})/(\d{1,2})/(\d{4})( \d{1,2}:\d{2}:\d{2})?'$")
+
+        Private Sub FechasMesDiaAnio(s As List(Of Pieza))
+            For Each p In s.Where(Function(x) x.Clase = Clase.Cadena)
+                Dim fecha = FechaMesDiaAnio.Match(p.Texto)
+                If fecha.Success Then p.Texto = "'" & fecha.Groups(3).Value & "-" & fecha.Groups(1).Value.PadLeft(2, "0"c) & "-" & fecha.Groups(2).Value.PadLeft(2, "0"c) & fecha.Groups(4).Value & "'"
+            Next
+        End Sub
 
         ' R2: ISNULL(a,b)  ->  COALESCE(a,b)
         Private Sub IsNullACoalesce(s As List(Of Pieza))

@@ -61,9 +61,11 @@ Friend NotInheritable Class Carril
     ''' </summary>
     Public Sub New(Optional conTurno As Boolean = True)
         Ejecutar("Update DetalleTurno Set Cerrado=1")
+        TurnosLejosDelCierre()
         If conTurno Then AlAbrir("frmCorte", AddressOf AbrirTurno)
         _reloj.Start()
         Forma = New frmCarril()
+        HacerPrincipal(Forma)
         GetType(Form).GetEvent("Load").RemoveEventHandler(Forma, [Delegate].CreateDelegate(GetType(EventHandler), Forma, "frmCarril_Load"))
         Forma.Show()
         Llamar("CargarConfiguracion")
@@ -78,6 +80,34 @@ Friend NotInheritable Class Carril
     ''' <summary>While a dialog of the given form type is open, the test's handler answers it.</summary>
     Public Sub AlAbrir(nombreForma As String, respuesta As Action(Of Form))
         _respuestas(nombreForma) = respuesta
+    End Sub
+
+    ''' <summary>
+    ''' The lane opens no shift in its last minutes (Tolerancia): while a test runs, the three shifts
+    ''' are moved so that now is two hours into the first one; Dispose puts the seed's back.
+    ''' </summary>
+    Private Shared Sub TurnosLejosDelCierre()
+        Dim inicio = (Now.Hour + 22) Mod 24
+        For turno = 0 To 2
+            Dim desde = (inicio + 8 * turno) Mod 24
+            Ejecutar("Update Turno Set HoraInicio='" & desde.ToString("00") & "0000', HoraFinal='" & ((desde + 7) Mod 24).ToString("00") & "5959' Where TurnoID=" & turno + 1)
+        Next
+    End Sub
+
+    Private Shared Sub TurnosDeLaSemilla()
+        Ejecutar("Update Turno Set HoraInicio='060000', HoraFinal='135959' Where TurnoID=1")
+        Ejecutar("Update Turno Set HoraInicio='140000', HoraFinal='215959' Where TurnoID=2")
+        Ejecutar("Update Turno Set HoraInicio='220000', HoraFinal='055959' Where TurnoID=3")
+    End Sub
+
+    ''' <summary>
+    ''' Makes the lane the program's default frmCarril, as OnCreateMainForm does when the program
+    ''' starts it, so that the forms which call frmCarril.X reach it.
+    ''' </summary>
+    Private Shared Sub HacerPrincipal(forma As frmCarril)
+        Dim proyecto = GetType(frmCarril).Assembly.GetType("Peaje.My.MyProject")
+        Dim formas = proyecto.GetProperty("Forms", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing)
+        formas.GetType().GetField("m_frmCarril", Miembros).SetValue(formas, forma)
     End Sub
 
     Public Function Llamar(nombre As String, ParamArray argumentos() As Object) As Object
@@ -156,5 +186,7 @@ Friend NotInheritable Class Carril
         _reloj.Stop()
         Forma.Hide()
         Forma.Dispose()
+        HacerPrincipal(Nothing)
+        TurnosDeLaSemilla()
     End Sub
 End Class
