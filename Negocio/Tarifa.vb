@@ -2,9 +2,10 @@
 ''' A fare. As a calculator, CalcularTarifa finds the fare of a vehicle class and payment type in the
 ''' lane's fare table (the rows CargarTarifas reads from Tarifa) and works out the extra-axle charge.
 ''' As a row, the fare editor and the fare synchronisation fill the Tarifa columns and hand the
-''' object to ConexionDatos.GuardarDatosTarifa.
+''' object to ConexionDatos.GuardarDatosTarifa. A value type: the fare screens declare their row
+''' without New and fill it in place.
 ''' </summary>
-Public Class Tarifa
+Public Structure Tarifa
 
 #Region " Row of the Tarifa table "
 
@@ -60,11 +61,11 @@ Public Class Tarifa
     ''' <summary>
     ''' "L" light or "P" heavy axles.
     ''' </summary>
-    Public Property TipoEjeEE As String = String.Empty
+    Public Property TipoEjeEE As String
     ''' <summary>
     ''' "OK" when the fare was found; otherwise why not.
     ''' </summary>
-    Public Property Msj As String = String.Empty
+    Public Property Msj As String
 
 #End Region
 
@@ -138,4 +139,4 @@ Public Class Tarifa
         Return If(IsDBNull(valor), 0D, Convert.ToDecimal(valor))
     End Function
 
-End Class
+End Structure

@@ -3,7 +3,7 @@ Imports MySqlConnector
 ''' <summary>
 ''' Connection to the plaza's remote MySQL server: users, fares, alarms, remote requests and the
 ''' residents' padrón. A call opens its own connection and closes it when done. Failures come back
-''' as values (an empty DataSet, an Exception); only ObtenerClase throws, as its callers expect.
+''' as values (Nothing for a query, an Exception, "").
 ''' </summary>
 Public Class Transacciones
 
@@ -45,21 +45,22 @@ Public Class Transacciones
     End Function
 
     ''' <summary>
-    ''' Runs a query; its results, or an empty DataSet when it fails.
+    ''' Runs a query; its results, or Nothing when it fails (the remote query screens tell the two
+    ''' apart: "Filas no encontradas").
     ''' </summary>
     Public Function ObtenerFuenteDeDatos(consulta As String) As DataSet
         Return Llenar(New DataSet, consulta)
     End Function
 
     ''' <summary>
-    ''' Runs a query in MySQL's own dialect; its results, or an empty DataSet when it fails.
+    ''' Runs a query in MySQL's own dialect; its results, or Nothing when it fails.
     ''' </summary>
     Public Function ObtenerFuenteDeDatosMYSQL(consulta As String) As DataSet
         Return Llenar(New DataSet, consulta)
     End Function
 
     ''' <summary>
-    ''' Runs a fare query and adds its rows to DataSetTarifas, which it returns.
+    ''' Runs a fare query and adds its rows to DataSetTarifas, which it returns (Nothing when it fails).
     ''' </summary>
     Public Function ObtenerFuenteDeDatosTarifaMYSQL(consulta As String) As DataSet
         Return Llenar(DataSetTarifas, consulta)
@@ -103,14 +104,19 @@ Public Class Transacciones
     End Function
 
     ''' <summary>
-    ''' The federal (SCT) class of a vehicle class of the plaza's catalogue, "" when it has none.
+    ''' The federal (SCT) class of a vehicle class of the plaza's catalogue, "" when it has none or
+    ''' the server can't be reached (the lane charges without its server).
     ''' </summary>
     Public Function ObtenerClase(vehiculoID As String) As String
-        Using conexion As MySqlConnection = Conectar(), comando As New MySqlCommand("SELECT Clase FROM vehiculo WHERE VehiculoID=@VehiculoID", conexion)
-            comando.Parameters.AddWithValue("@VehiculoID", vehiculoID)
-            Dim resultado As Object = comando.ExecuteScalar()
-            Return If(resultado Is Nothing OrElse IsDBNull(resultado), "", resultado.ToString())
-        End Using
+        Try
+            Using conexion As MySqlConnection = Conectar(), comando As New MySqlCommand("SELECT Clase FROM vehiculo WHERE VehiculoID=@VehiculoID", conexion)
+                comando.Parameters.AddWithValue("@VehiculoID", vehiculoID)
+                Dim resultado As Object = comando.ExecuteScalar()
+                Return If(resultado Is Nothing OrElse IsDBNull(resultado), "", resultado.ToString())
+            End Using
+        Catch
+            Return ""
+        End Try
     End Function
 
     Private Function Conectar() As MySqlConnection
@@ -131,7 +137,7 @@ Public Class Transacciones
                 adaptador.Fill(destino)
             End Using
         Catch
-            ' The failure shows as an empty result.
+            Return Nothing
         End Try
         Return destino
     End Function

@@ -121,6 +121,7 @@ Public Class frmActualizacionRemoto
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
+        btnExportarLocal.Visible = True
     End Sub
 
     ''' <summary>

@@ -151,6 +151,8 @@ Friend NotInheritable Class Carril
     End Sub
 
     Private Sub _reloj_Tick(sender As Object, e As EventArgs) Handles _reloj.Tick
+        ' A dialog object shown again later (a default instance) is answered again.
+        _atendidos.RemoveWhere(Function(f) Not f.Visible)
         For Each abierta As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If abierta Is Forma OrElse Not abierta.Visible OrElse Not abierta.Modal OrElse _atendidos.Contains(abierta) Then Continue For
             _atendidos.Add(abierta)
@@ -164,14 +166,19 @@ Friend NotInheritable Class Carril
                                                            respuesta(abierta)
                                                        Catch ex As Exception
                                                            Avisos.Add("Error: " & ex.ToString())
+                                                           Cerrar(abierta)
                                                        End Try
                                                    End Sub))
             Else
-                ' A dialog that refuses to close (frmVigencia) ends its modal loop when hidden.
-                abierta.Close()
-                If abierta.Visible Then abierta.Hide()
+                Cerrar(abierta)
             End If
         Next
+    End Sub
+
+    Private Shared Sub Cerrar(dialogo As Form)
+        ' A dialog that refuses to close (frmVigencia) ends its modal loop when hidden.
+        dialogo.Close()
+        If dialogo.Visible Then dialogo.Hide()
     End Sub
 
     Private Shared Function TextoDe(forma As Form) As String
