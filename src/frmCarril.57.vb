@@ -115,6 +115,8 @@ Partial Public Class frmCarril
     Private Sub tmrEscuchaTarjeta_Tick(sender As Object, e As EventArgs) Handles tmrEscuchaTarjeta.Tick
 
         Try
+            ' Text from a board linked by TCP (_socketTarjeta) is sorted as the serial port's is.
+            If _textoTarjeta.Length > 0 Then DepurarEntradaTarjeta(TextoTarjeta)
             If _tablaRecibidosTarjeta.Rows.Count > 0 Then
             Else
                 Exit Sub

@@ -69,6 +69,8 @@ Friend NotInheritable Class Carril
         GetType(Form).GetEvent("Load").RemoveEventHandler(Forma, [Delegate].CreateDelegate(GetType(EventHandler), Forma, "frmCarril_Load"))
         Forma.Show()
         Llamar("CargarConfiguracion")
+        ' Load starts the relay board's listener before the licence check.
+        Forma.tmrEscuchaTarjeta.Start()
         Fijar("_conexionDatos", New Negocio.ConexionDatos(True, 0))
         Fijar("_conexionTLP", New Negocio.ConexionDatos(True, 1))
         Fijar("_conexionResidente", New Negocio.ConexionDatos(True, 2))
