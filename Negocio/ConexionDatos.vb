@@ -153,10 +153,15 @@ Partial Public Class ConexionDatos
     End Function
 
     ''' <summary>
-    ''' The rows of a tag from the toll list procedure.
+    ''' The rows of a tag from the toll list procedure, in a table of no DataSet (the caller adds
+    ''' it to its own).
     ''' </summary>
     Public Function FiltrarTag(procedimiento As String, tagID As String) As DataTable
-        Return ObtenerFuenteDeDatosStoreDT(procedimiento, tagID)
+        Dim resultado As DataSet = ObtenerFuenteDeDatosStore(procedimiento, tagID)
+        If resultado.Tables.Count = 0 Then Return New DataTable
+        Dim tabla As DataTable = resultado.Tables(0)
+        resultado.Tables.Remove(tabla)
+        Return tabla
     End Function
 
     ''' <summary>

@@ -156,7 +156,8 @@ Public Class OperacionCarril
 
     ''' <summary>
     ''' The crossings (Aforo) and cash operations (Operacion) of the session's lane, cashier and
-    ''' shift.
+    ''' shift; the cash operations only of this opening of the shift (its HoraInicio), as the cash
+    ''' of an earlier opening was counted at its own cut.
     ''' </summary>
     Private Sub LeerTurno(ByRef cruces As List(Of DataRow), ByRef operaciones As List(Of DataRow))
         Dim conexion As ConexionDatos = Conectar()
@@ -164,7 +165,7 @@ Public Class OperacionCarril
                                " and CarrilID=" & _sesion.CarrilID
         cruces = Filas(conexion, "Select FechaOperacion, HoraEvento, CarrilID, Cuerpo, TurnoID, UsuarioID, Folio, Secuencial, PagoID, " &
                                  "VehiculoID_CR, TipoVehiculo_CR, Importe_CR, ImporteEE_CR, Cancelado From Aforo" & filtro)
-        operaciones = Filas(conexion, "Select Cuerpo, UsuarioID, TipoOperacion, Importe From Operacion" & filtro)
+        operaciones = Filas(conexion, "Select Cuerpo, UsuarioID, TipoOperacion, Importe From Operacion" & filtro & " and HoraInicio='" & HoraSQL(_sesion.HoraInicio) & "'")
     End Sub
 
     Private Function Filas(conexion As ConexionDatos, consulta As String) As List(Of DataRow)

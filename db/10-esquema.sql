@@ -288,7 +288,7 @@ CREATE TABLE ComisionBancaria (
   ComisionBancariaID INT NOT NULL AUTO_INCREMENT,
   AutopistaID INT,
   Tarjeta VARCHAR(30),
-  Comision DECIMAL(8,4),
+  Comision DECIMAL(8,2),
   Activo BOOLEAN NOT NULL DEFAULT 0,
   PRIMARY KEY (ComisionBancariaID)
 );
@@ -1097,6 +1097,9 @@ CREATE TABLE solicitud (
   CarrilID INT,
   Cuerpo VARCHAR(5),
   TipoAccionID INT,
+  JefeTurnoID INT,
+  UsuarioID INT,
+  Importe DECIMAL(12,2),
   Atendido BOOLEAN DEFAULT 0,
   Fecha DATETIME,
   PRIMARY KEY (SolicitudID)

@@ -155,6 +155,7 @@ Partial Public Class frmCarril
                         _placaManual = ""
                         _tipoExcento = ""
                     End If
+                    RealizarOtrosPagos()
                 Case "CRE" ' Categoria A
                     _tarjetaResidente = ""
                     _tipoTag = ""

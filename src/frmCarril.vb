@@ -104,7 +104,7 @@ Partial Public Class frmCarril
     Private _operacionCarril As OperacionCarril
     Private _transaciones As Transacciones
     Private _camaraPlacas As LecturaCamaraOCR
-    Private _detectadosTelepeaje As DetectadosTelepeaje
+    Private _detectadosTelepeaje As New DetectadosTelepeaje
     Private _marcacioManual As DetectadoPREManual
     Private _dispositivo As Dispositivo
     Private _dllAIX As DllAxis.DllTitulacionAIX

@@ -5,9 +5,11 @@ Namespace Entidades
     ''' <summary>
     ''' The vehicle being charged: its class as given by the detector before the booth (ECT), by
     ''' the toll collector (CR) and by the detector after the booth (EAP), each with its toll, axle
-    ''' type and extra-axle charge, plus the payment, card, tag and plate data of the passage.
+    ''' type and extra-axle charge, plus the payment, card, tag and plate data of the passage. A
+    ''' value: the lane's charge copies it into its own record field by field, clearing that record
+    ''' first, also when handed that same record.
     ''' </summary>
-    Public Class ClaseVehicular
+    Public Structure ClaseVehicular
         Public Property VehiculoID_ECT As String
         Public Property TipoVehiculo_ECT As String
         Public Property Importe_ECT As Decimal
@@ -75,7 +77,15 @@ Namespace Entidades
         ''' <summary>
         ''' Name of the passage picture saved with the traffic record; no picture gives "".
         ''' </summary>
-        Public Property NuevaImagen As String = String.Empty
-    End Class
+        Public Property NuevaImagen As String
+            Get
+                Return If(_nuevaImagen, String.Empty)
+            End Get
+            Set(value As String)
+                _nuevaImagen = value
+            End Set
+        End Property
+        Private _nuevaImagen As String
+    End Structure
 
 End Namespace

@@ -6,8 +6,12 @@ Namespace Entidades
     Public Class DetectadosTelepeaje
         Public Property DetectadosPPREID As Integer
         Public Property TagID As String
-        Public Property TipoTag As Integer
-        Public Property ClaseID As Integer
+        ''' <summary>
+        ''' Type and class of the tag in the toll list, as its reading row holds them (DBNull when the
+        ''' tag was not looked up, as for a tag already assigned to another crossing).
+        ''' </summary>
+        Public Property TipoTag As Object
+        Public Property ClaseID As Object
         ''' <summary>
         ''' Status of the tag (values of Enumerados.EstatusDeTag).
         ''' </summary>

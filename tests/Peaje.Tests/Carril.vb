@@ -31,6 +31,11 @@ Friend NotInheritable Class Carril
             p.WaitForExit()
         End Using
         Environment.CurrentDirectory = carpeta
+        ' The culture the program sets at its start (My Project/ApplicationEvents.vb).
+        Dim cultura = CType(Globalization.CultureInfo.CurrentCulture.Clone(), Globalization.CultureInfo)
+        cultura.NumberFormat.CurrencySymbol = "$"
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = cultura
+        Threading.Thread.CurrentThread.CurrentCulture = cultura
     End Sub
 
     ''' <summary>A lane screen that is not started: only its dialogs are answered.</summary>

@@ -676,6 +676,8 @@ Public Class ConfiguracionTests
 
     <Fact>
     Public Sub FolioSeInicializaParaElModoElegido()
+        Dim otros = Function() Carril.Ejecutar("Select OperacionID, Folio, Secuencial, Sentido From Folio Where OperacionID<>3 Order By OperacionID").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToList()
+        Dim antes = otros()
         Using carril As New Carril()
             Dim estatus As New List(Of String)
             Responder(carril, "frmFolio", Sub(f)
@@ -697,8 +699,9 @@ Public Class ConfiguracionTests
                 AbrirMenu(carril, Sub(menu) menu.btnFolios.PerformClick())
                 Assert.Equal({"ANTICIPADO,EMERGENTE", "Alta con Éxito."}, estatus)
                 Avisado(carril, "MessageBoxForm: Campo Folio está vacío.")
-                Dim folios = Carril.Ejecutar("Select OperacionID, Folio, Secuencial, Sentido From Folio Order By OperacionID")
-                Assert.Equal({"1 0 0 A", "2 0 0 A", "3 5000 120 A", "4 0 0 A"}, folios.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+                Dim folio = Carril.Ejecutar("Select Folio, Secuencial, Sentido From Folio Where OperacionID=3").Rows(0)
+                Assert.Equal("5000 120 A", String.Join(" ", folio.ItemArray))
+                Assert.Equal(antes, otros())
             Finally
                 Carril.Ejecutar("Update Folio Set Folio=0, Secuencial=0 Where OperacionID=3")
             End Try
