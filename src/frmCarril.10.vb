@@ -370,7 +370,10 @@ Partial Public Class frmCarril
                     Dim frmCorte As New frmCorte(_sesion)
 
                     frmCorte.ShowDialog()
-                    If frmCorte._corte.Cancelado Then Exit Sub
+                    If frmCorte._corte.Cancelado Then
+                        frmCorte.Close()
+                        Exit Sub
+                    End If
 
                     Me._sesion.UsuarioID = frmCorte._sesion.UsuarioID.Trim.TrimEnd.TrimStart
                     Me._sesion.UsuarioNombre = frmCorte._sesion.UsuarioNombre.Trim.TrimEnd.TrimStart

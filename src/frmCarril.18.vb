@@ -70,6 +70,7 @@ Partial Public Class frmCarril
                     ' makes its conversion throw. The Catch then logs an alarm and ends the
                     ' program.
                     _sesion.MaximoDE = CInt(IIf(IsDBNull(row("MaximoDE")), 0, row("MaximoDE")))
+                    _maximoDE = _sesion.MaximoDE
 
                     _sesion.OpcionesCorte = CBool(row("OpcionesCorte"))
                     _sesion.ValidaLogin = CBool(row("ValidaLogin"))

@@ -365,8 +365,9 @@ Partial Public Class frmCarril
         ' Widths and styles are applied only once the grid has rows, so the column indexes exist.
         If dgvTag.Rows.Count > 0 Then
 
-            ' Column 0 is TagID, given width 0 so it is not shown but stays in the row data.
-            dgvTag.Columns(0).Width = 0
+            ' Column 0 is TagID, given its least width so it is not shown but stays in the row
+            ' data (a width below MinimumWidth throws under Mono).
+            dgvTag.Columns(0).Width = dgvTag.Columns(0).MinimumWidth
             dgvTag.Columns(1).Width = 100
             dgvTag.Columns(2).Width = 70
             dgvTag.Columns(3).Width = 200

@@ -412,6 +412,7 @@ Public Class frmCorte
                     txtID.Text = Solicitud.Tables(0).Rows(0).Item("UsuarioID")
                     txtPws.Text = txtID.Text
                     txtImporte.Text = Solicitud.Tables(0).Rows(0).Item("Importe")
+                    _sesion.solicitud.TipoAccionID = Solicitud.Tables(0).Rows(0).Item("TipoAccionID")
 
                     _esCorteRemoto = True
 

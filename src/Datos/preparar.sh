@@ -19,6 +19,8 @@ place "$datos/PagoNFC.xml" "$carpeta/PagoNFC.xml"
 for f in 1.GIF sincroniza.gif stopGif.gif nfcI.png nfcA.png; do
   place "$recursos/$f" "$junto$f"
 done
+# The lane's USB unit (Carril.UnidadUSB, "USB" in the seed): shift record files and TXT reports.
+mkdir -p "$carpeta/USB"
 mkdir -p "$carpeta/../../Resources"
 if [ "$(cd "$carpeta/../../Resources" && pwd)" != "$recursos" ]; then
   cp -f "$recursos"/* "$carpeta/../../Resources/"

@@ -456,7 +456,7 @@ Public Class TelepeajeTests
 #Region "J25 residentes del padrón"
 
     <Fact>
-    Public Sub TagResidenteQRPasaLasReglasDelPadronHastaLaTablaDeTags()
+    Public Sub TagResidenteQRCobraYDescuentaDelPadron()
         Using New Escenario(pre:=True, ajustesCarril:="TipoTXT='PSM'")
             Carril.Ejecutar("Update Dispositivo Set Marca='DATALOGIC' Where Dispositivo='LECTORQR'")
             ConPagoCRE()
@@ -466,17 +466,11 @@ Public Class TelepeajeTests
                 Piso(carril, "T01")
                 carril.Llamar("ProcesarCodigoBarras", Residente & vbCr)
 
-                ' Every check of the padrón passed and the tag went to the lane's tag table. Showing
-                ' that table (LlenarTablaTags) sets a column's Width to 0, which .NET raises to the
-                ' column's MinimumWidth and Mono refuses with an exception, so on Mono the read ends
-                ' there, before the CRE charge and the padrón update (RealizarOtrosPagos).
-                Dim tags = DirectCast(carril.Campo("_tablaTags"), DataTable)
-                Assert.True(tags.Rows.Count > 0, Diagnostico(carril))
-                Assert.Equal(Residente, tags.Rows(0)("TagID"))
-                Assert.Equal("RESIDENTE", tags.Rows(0)("TipoTag"))
-                Assert.Equal("ROSAUNOVECINA", tags.Rows(0)("Nombre"))
-                Assert.Equal(Residente, carril.Campo("_tarjetaResidente"))
-                Assert.Equal(10, CInt(carril.Campo("_restante")))
+                Dim cruce = Cruces(Residente)
+                Assert.True(cruce.Rows.Count = 1, Diagnostico(carril))
+                Assert.Equal("CRE", cruce.Rows(0)("PagoID"))
+                Dim padron = Carril.Ejecutar("Select Utilizados, Restante From peaje_remoto.asiganacionpadron Where TagID='" & Residente & "'").Rows(0)
+                Assert.Equal({1, 9}, {CInt(padron("Utilizados")), CInt(padron("Restante"))})
             End Using
         End Using
     End Sub
