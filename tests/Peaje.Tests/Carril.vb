@@ -53,6 +53,15 @@ Friend NotInheritable Class Carril
         dialogo.txtJefePWS.Text = "4321"
         dialogo.btnCorte.PerformClick()
     End Sub
+
+    ''' <summary>Answers the supervisor's authorisation (frmLogin) with the seed's supervisor 2001/4321.</summary>
+    Public Shared Sub AutorizarJefe(login As Form)
+        Dim dialogo = DirectCast(login, frmLogin)
+        dialogo.txtUsuario.Text = "2001"
+        dialogo.txtPassword.Text = "4321"
+        dialogo.btnAceptar.PerformClick()
+    End Sub
+
     ''' <summary>Runs SQL straight on the lane's database (setting up or reading back a case).</summary>
     Public Shared Function Ejecutar(sql As String) As DataTable
         Dim conexion As New Negocio.ConexionDatos(True, 0)
@@ -70,12 +79,25 @@ Friend NotInheritable Class Carril
         If conTurno Then AlAbrir("frmCorte", AddressOf AbrirTurno)
         _reloj.Start()
         Forma = New frmCarril()
+        Mostrar()
+        ' Load starts the relay board's listener before the licence check.
+        Forma.tmrEscuchaTarjeta.Start()
+        Iniciar()
+    End Sub
+
+    ''' <summary>
+    ''' What Load runs before the licence check: the lane becomes the program's default frmCarril, is
+    ''' shown without its Load handler and loads its configuration.
+    ''' </summary>
+    Public Sub Mostrar()
         HacerPrincipal(Forma)
         GetType(Form).GetEvent("Load").RemoveEventHandler(Forma, [Delegate].CreateDelegate(GetType(EventHandler), Forma, "frmCarril_Load"))
         Forma.Show()
         Llamar("CargarConfiguracion")
-        ' Load starts the relay board's listener before the licence check.
-        Forma.tmrEscuchaTarjeta.Start()
+    End Sub
+
+    ''' <summary>What Load runs after the licence check: the lane's databases, its start and its payment buttons.</summary>
+    Public Sub Iniciar()
         Fijar("_conexionDatos", New Negocio.ConexionDatos(True, 0))
         Fijar("_conexionTLP", New Negocio.ConexionDatos(True, 1))
         Fijar("_conexionResidente", New Negocio.ConexionDatos(True, 2))

@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports System.Text
-Imports System.Threading
 Imports System.Windows.Forms
 Imports Peaje
 
@@ -15,120 +10,20 @@ Public Class CobroTests
 
 #Region "Ayudas"
 
-    ''' <summary>Clicks a control the way a user does: its Click handlers run.</summary>
-    Private Shared Sub Clic(control As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>Clicks a control of a dialog by its name (for the designer's private ones).</summary>
-    Private Shared Sub Pulsar(forma As Form, nombre As String)
-        Clic(forma.Controls.Find(nombre, True).First())
-    End Sub
-
-    Private Shared Function Valor(sql As String) As Object
-        Return Carril.Ejecutar(sql).Rows(0)(0)
-    End Function
-
-    ''' <summary>Highest Consecutivo of a crossing table, to find the rows a test adds.</summary>
-    Private Shared Function Ultimo(tabla As String) As Integer
-        Return CInt(Valor("Select IsNull(Max(Consecutivo),0) From " & tabla))
-    End Function
-
     Private Shared Function CrucesDesde(tabla As String, consecutivo As Integer) As List(Of DataRow)
         Return Carril.Ejecutar("Select * From " & tabla & " Where Consecutivo>" & consecutivo & " Order By Consecutivo").Rows.Cast(Of DataRow)().ToList()
     End Function
 
     ''' <summary>
-    ''' A lane device at the far end of its TCP link on 127.0.0.1 (the printer, the relay board):
-    ''' keeps every byte the lane sends. Activar is the Dispositivo row that points the lane at it.
-    ''' </summary>
-    Private NotInheritable Class Equipo
-        Implements IDisposable
-
-        Private ReadOnly _escucha As New TcpListener(IPAddress.Loopback, 0)
-        Private ReadOnly _recibido As New StringBuilder
-        Private _cliente As TcpClient
-        Public ReadOnly Activar As String
-        Public ReadOnly Desactivar As String
-
-        Public Sub New(dispositivo As String, marca As String, Optional ajustes As String = "")
-            _escucha.Start()
-            Activar = "Update Dispositivo Set Activo=1, IP=1, Marca='" & marca & "', IPInterna='127.0.0.1', TCP='" & CType(_escucha.LocalEndpoint, IPEndPoint).Port & "'" & ajustes & " Where Dispositivo='" & dispositivo & "'"
-            Desactivar = CStr(Valor("Select Concat('Update Dispositivo Set Activo=0, IP=0, Marca=''', Marca, ''', TCP=''', TCP, '''') From Dispositivo Where Dispositivo='" & dispositivo & "'")) & " Where Dispositivo='" & dispositivo & "'"
-            Dim hilo As New Thread(AddressOf Atender) With {.IsBackground = True}
-            hilo.Start()
-        End Sub
-
-        ''' <summary>The relay board: relays 1-9, prefix R, open 1, close 0 (barrier up is R11, green light R51).</summary>
-        Public Shared Function Tarjeta() As Equipo
-            Return New Equipo("TARJETA", "NANO1", ", ComandoPrefijo='R', ComandoAbre='1', ComandoCierre='0', BarreraPosAbre='1', BarreraPre='2', " &
-                    "BarreraPosCierra='3', SemaforoAlto='4', SemaforoSigue='5', MarquesinaCR='6', MarquesinaIAV='7', " &
-                    "MarquesinaOperacion='8', SonidoAlarma='9', Retardo=0")
-        End Function
-
-        ''' <summary>The printer's cut command (ESC i), which ends every ticket the lane prints.</summary>
-        Public Const Corte As String = ChrW(27) & "i"
-
-        Public Shared Function Impresora() As Equipo
-            Return New Equipo("IMPRESORA", "EPSON")
-        End Function
-
-        Private Sub Atender()
-            Try
-                _cliente = _escucha.AcceptTcpClient()
-                Dim bufer(1023) As Byte
-                Dim flujo = _cliente.GetStream()
-                Do
-                    Dim leidos = flujo.Read(bufer, 0, bufer.Length)
-                    If leidos <= 0 Then Exit Do
-                    SyncLock _recibido
-                        _recibido.Append(Encoding.ASCII.GetString(bufer, 0, leidos))
-                    End SyncLock
-                Loop
-            Catch ex As Exception
-            End Try
-        End Sub
-
-        ''' <summary>Every byte received so far, in order.</summary>
-        Public ReadOnly Property Recibido As String
-            Get
-                SyncLock _recibido
-                    Return _recibido.ToString()
-                End SyncLock
-            End Get
-        End Property
-
-        ''' <summary>Waits, pumping the lane's messages (at most 5 s), until the bytes received hold the text.</summary>
-        Public Function Esperar(texto As String) As String
-            Dim fin = Now.AddSeconds(5)
-            While Not Recibido.Contains(texto) AndAlso Now < fin
-                Carril.Esperar(20)
-            End While
-            Return Recibido
-        End Function
-
-        Public Sub Limpiar()
-            SyncLock _recibido
-                _recibido.Clear()
-            End SyncLock
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _escucha.Stop()
-            If _cliente IsNot Nothing Then _cliente.Close()
-        End Sub
-    End Class
-
-    ''' <summary>
     ''' Runs a case on a lane set up by the given SQL, started with its shift opened by the seed's
-    ''' cashier (no shift-end tolerance, so it opens at any time of day), then puts the rows back
-    ''' and removes the crossings it recorded. The lane is linked to the given devices and drops its
-    ''' links before they go.
+    ''' cashier, then puts the rows back and removes the crossings it recorded. The lane is linked
+    ''' to the given devices and drops its links before they go.
     ''' </summary>
     Private Shared Sub EnCarril(preparar As String, restaurar As String, prueba As Action(Of Carril), ParamArray equipos() As Equipo)
-        Dim tolerancia = CInt(Valor("Select Tolerancia From Carril"))
         Dim aforo = Ultimo("Aforo"), aforoTemporal = Ultimo("AforoTemporal")
-        Carril.Ejecutar(String.Join("; ", {"Update Carril Set Tolerancia=0", preparar}.Concat(equipos.Select(Function(e) e.Activar)).Where(Function(q) q <> "")))
+        For Each consulta In {preparar}.Concat(equipos.Select(Function(e) e.Activar)).Where(Function(q) q <> "")
+            Carril.Ejecutar(consulta)
+        Next
         Try
             Using carril As New Carril()
                 Try
@@ -140,7 +35,9 @@ Public Class CobroTests
             End Using
         Finally
             Carril.Ejecutar("Delete From Aforo Where Consecutivo>" & aforo & "; Delete From AforoTemporal Where Consecutivo>" & aforoTemporal)
-            Carril.Ejecutar(String.Join("; ", {"Update Carril Set Tolerancia=" & tolerancia, restaurar}.Concat(equipos.Select(Function(e) e.Desactivar)).Where(Function(q) q <> "")))
+            For Each consulta In {restaurar}.Concat(equipos.Select(Function(e) e.Desactivar)).Where(Function(q) q <> "")
+                Carril.Ejecutar(consulta)
+            Next
             For Each equipo In equipos
                 equipo.Dispose()
             Next
@@ -512,10 +409,7 @@ Public Class CobroTests
     Public Sub TarjetaConPinpadRechazadaSoloRegistraElIntentoYAprobadaCobra()
         EnCarril(CarrilPinpad, QuitarPinpad,
                  Sub(carril)
-                     Dim fin = Now.AddSeconds(5)
-                     While CStr(carril.Campo("_tpvConectado")) <> "OK" AndAlso Now < fin
-                         Carril.Esperar(50)
-                     End While
+                     EsperarHasta(Function() CStr(carril.Campo("_tpvConectado")) = "OK")
                      Assert.Equal("OK", carril.Campo("_tpvConectado"))
                      Dim aforo = Ultimo("Aforo")
                      Dim tpv = CInt(Valor("Select IsNull(Max(DetalleTPVID),0) From DetalleTPV"))

@@ -4,10 +4,8 @@ Imports Negocio.Entidades
 ''' <summary>
 ''' The lane's data layer against the lane's databases (MariaDB started by db/server.sh, seeded
 ''' from db/), reached the way the program reaches them: through the config's entries and the SQL
-''' Server stand-in. Each test removes the rows it writes; tests of other classes that write to
-''' the lane's database can join the "BaseDeDatos" collection to run apart from these.
+''' Server stand-in. Each test removes the rows it writes.
 ''' </summary>
-<Collection("BaseDeDatos")>
 Public Class ConexionDatosTests
 
     Private ReadOnly _datos As New ConexionDatos(True, 0)

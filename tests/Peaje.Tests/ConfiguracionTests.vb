@@ -8,52 +8,9 @@ Imports Peaje
 ''' </summary>
 Public Class ConfiguracionTests
 
-    ''' <summary>Runs a form's event handler (private ones too) as its control's click would.</summary>
-    Private Shared Sub Manejar(forma As Form, manejador As String)
-        Dim metodo = forma.GetType().GetMethod(manejador, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        Try
-            metodo.Invoke(forma, New Object() {Nothing, EventArgs.Empty})
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Sub
-
-    ''' <summary>Clicks a grid cell: the cell becomes current and the form's handler of the grid runs.</summary>
-    Private Shared Sub PulsarCelda(forma As Form, grid As DataGridView, manejador As String, fila As Integer, columna As String)
-        grid.CurrentCell = grid.Rows(fila).Cells(columna)
-        Dim metodo = forma.GetType().GetMethod(manejador, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        Try
-            metodo.Invoke(forma, New Object() {grid, New DataGridViewCellEventArgs(grid.Columns(columna).Index, fila)})
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' Answers a dialog as Carril.AlAbrir does; a dialog whose answer fails or leaves it open is
-    ''' closed, so a failing step ends the test instead of holding it.
-    ''' </summary>
-    Private Shared Sub Responder(carril As Carril, nombreForma As String, pasos As Action(Of Form))
-        carril.AlAbrir(nombreForma, Sub(f)
-                                        Try
-                                            pasos(f)
-                                        Finally
-                                            If f.Visible Then f.Close()
-                                        End Try
-                                    End Sub)
-    End Sub
-
     ''' <summary>Asserts the lane showed a notice or message starting with the given text.</summary>
     Private Shared Sub Avisado(carril As Carril, inicio As String)
         Assert.True(carril.Avisos.Any(Function(a) a.StartsWith(inicio)), "Sin aviso """ & inicio & """ en:" & vbLf & String.Join(vbLf, carril.Avisos))
-    End Sub
-
-    ''' <summary>
-    ''' The menu's screens reach the lane through frmCarril's default instance, which in the program
-    ''' is the lane screen itself (the start form); the started lane is made that instance here.
-    ''' </summary>
-    Private Shared Sub HacerPredeterminada(forma As frmCarril)
-        Global.Peaje.My.MyProject.Forms.m_frmCarril = forma
     End Sub
 
     ''' <summary>
@@ -62,24 +19,14 @@ Public Class ConfiguracionTests
     ''' menu, which is then left through "Salir".
     ''' </summary>
     Private Shared Sub AbrirMenu(carril As Carril, pasos As Action(Of frmPrincipal))
-        HacerPredeterminada(carril.Forma)
-        Responder(carril, "frmLogin", Sub(f)
-                                          Dim login = DirectCast(f, frmLogin)
-                                          login.txtUsuario.Text = "2001"
-                                          login.txtPassword.Text = "4321"
-                                          login.btnAceptar.PerformClick()
-                                      End Sub)
-        Responder(carril, "frmOpciones", Sub(f) Manejar(f, "lblConfiguracion_Click"))
-        Responder(carril, "frmPrincipal", Sub(f)
-                                              Dim menu = DirectCast(f, frmPrincipal)
-                                              pasos(menu)
-                                              If menu.Visible Then menu.btnSalir.PerformClick()
-                                          End Sub)
-        Try
-            carril.Llamar("btnConfiguracion_Click", Nothing, EventArgs.Empty)
-        Finally
-            HacerPredeterminada(Nothing)
-        End Try
+        carril.AlAbrir("frmLogin", AddressOf Carril.AutorizarJefe)
+        carril.AlAbrir("frmOpciones", Sub(f) Manejar(f, "lblConfiguracion_Click"))
+        carril.AlAbrir("frmPrincipal", Sub(f)
+                                           Dim menu = DirectCast(f, frmPrincipal)
+                                           pasos(menu)
+                                           If menu.Visible Then menu.btnSalir.PerformClick()
+                                       End Sub)
+        carril.Llamar("btnConfiguracion_Click", Nothing, EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -112,11 +59,11 @@ Public Class ConfiguracionTests
 
     ''' <summary>Answers the date picker with the given date.</summary>
     Private Shared Sub ElegirFecha(carril As Carril, fecha As Date)
-        Responder(carril, "frmFecha", Sub(f)
-                                          Dim picker = DirectCast(f, frmFecha)
-                                          picker.dtpFecha.Value = fecha
-                                          picker.btnAceptar.PerformClick()
-                                      End Sub)
+        carril.AlAbrir("frmFecha", Sub(f)
+                                       Dim picker = DirectCast(f, frmFecha)
+                                       picker.dtpFecha.Value = fecha
+                                       picker.btnAceptar.PerformClick()
+                                   End Sub)
     End Sub
 
     <Fact>
@@ -125,17 +72,17 @@ Public Class ConfiguracionTests
             Dim inicio As String = ""
             Dim estatus As String = ""
             ElegirFecha(carril, Now.AddYears(1))
-            Responder(carril, "frmTarifa", Sub(f)
-                                               Dim tarifa = DirectCast(f, frmTarifa)
-                                               tarifa.btnNuevo.PerformClick()
-                                               tarifa.cboTipoPago.SelectedValue = "TDC"
-                                               CapturarImportes(tarifa, 77)
-                                               Manejar(tarifa, "PictureBox2_Click")
-                                               inicio = tarifa.lblFechaInicio.Text
-                                               tarifa.btnGuardar.PerformClick()
-                                               estatus = tarifa.lblEstatus.Text
-                                               tarifa.btnClose.PerformClick()
-                                           End Sub)
+            carril.AlAbrir("frmTarifa", Sub(f)
+                                            Dim tarifa = DirectCast(f, frmTarifa)
+                                            tarifa.btnNuevo.PerformClick()
+                                            tarifa.cboTipoPago.SelectedValue = "TDC"
+                                            CapturarImportes(tarifa, 77)
+                                            Manejar(tarifa, "PictureBox2_Click")
+                                            inicio = tarifa.lblFechaInicio.Text
+                                            tarifa.btnGuardar.PerformClick()
+                                            estatus = tarifa.lblEstatus.Text
+                                            tarifa.btnClose.PerformClick()
+                                        End Sub)
             Try
                 AbrirMenu(carril, Sub(menu) menu.btnTarifa.PerformClick())
                 Assert.Equal("Alta con éxito.", estatus)
@@ -160,14 +107,14 @@ Public Class ConfiguracionTests
         Dim original = CDec(Carril.Ejecutar("Select Importe From Tarifa Where TipoPagoID='RVS' And VehiculoID='T02C'").Rows(0)(0))
         Using carril As New Carril()
             Dim estatus As String = ""
-            Responder(carril, "frmTarifa", Sub(f)
-                                               Dim tarifa = DirectCast(f, frmTarifa)
-                                               tarifa.cboTipoPagoID.SelectedItem = "RVS-Activo"
-                                               tarifa.txtT02C.Text = "95.5"
-                                               tarifa.btnGuardar.PerformClick()
-                                               estatus = tarifa.lblEstatus.Text
-                                               tarifa.btnClose.PerformClick()
-                                           End Sub)
+            carril.AlAbrir("frmTarifa", Sub(f)
+                                            Dim tarifa = DirectCast(f, frmTarifa)
+                                            tarifa.cboTipoPagoID.SelectedItem = "RVS-Activo"
+                                            tarifa.txtT02C.Text = "95.5"
+                                            tarifa.btnGuardar.PerformClick()
+                                            estatus = tarifa.lblEstatus.Text
+                                            tarifa.btnClose.PerformClick()
+                                        End Sub)
             Try
                 AbrirMenu(carril, Sub(menu) menu.btnTarifa.PerformClick())
                 Assert.Equal("Edición con éxito.", estatus)
@@ -190,12 +137,12 @@ Public Class ConfiguracionTests
     Public Sub TarifaConEjesPersonalizadosGuardaElExcedenteDeCadaClase()
         Using carril As New Carril(New frmCarril())
             ElegirFecha(carril, Now.AddYears(1))
-            Responder(carril, "frmEdicionTarifa", Sub(f)
-                                                      Dim ejes = DirectCast(f, frmEdicionTarifa)
-                                                      ejes.txtTarifaA1.Text = "5"
-                                                      ejes.txtTarifaC9P.Text = "9"
-                                                      ejes.btnGuardar.PerformClick()
-                                                  End Sub)
+            carril.AlAbrir("frmEdicionTarifa", Sub(f)
+                                                   Dim ejes = DirectCast(f, frmEdicionTarifa)
+                                                   ejes.txtTarifaA1.Text = "5"
+                                                   ejes.txtTarifaC9P.Text = "9"
+                                                   ejes.btnGuardar.PerformClick()
+                                               End Sub)
             Dim inicio As String = ""
             Using tarifa As New frmTarifa(2001, 1)
                 tarifa.Show()
@@ -264,29 +211,29 @@ Public Class ConfiguracionTests
         Try
             Using carril As New Carril()
                 Dim mensajes As New List(Of String)
-                Responder(carril, "frmConsultaTarifas", Sub(f)
-                                                            Dim consulta = DirectCast(f, frmConsultaTarifas)
-                                                            ' Activating the new period while the current one is active is refused.
-                                                            ResponderEstatus(carril, "Activo")
-                                                            PulsarVigencia(consulta, "2030-01-01 00:00:00", "btnEditar")
-                                                            mensajes.Add(consulta.lblEstatus.Text)
-                                                            ResponderEstatus(carril, "Inactivo")
-                                                            PulsarVigencia(consulta, "2020-01-01 00:00:00", "btnEditar")
-                                                            mensajes.Add(consulta.lblEstatus.Text)
-                                                            ' With no period active the screen does not close.
-                                                            consulta.btnClose.PerformClick()
-                                                            mensajes.Add(consulta.lblEstatus.Text)
-                                                            ResponderEstatus(carril, "Activo")
-                                                            PulsarVigencia(consulta, "2030-01-01 00:00:00", "btnEditar")
-                                                            PulsarVigencia(consulta, "2030-01-01 00:00:00", "btnVer")
-                                                            mensajes.Add(consulta.dgvListaDetalle.Rows.Count.ToString())
-                                                            consulta.btnClose.PerformClick()
-                                                        End Sub)
-                Responder(carril, "frmTarifa", Sub(f)
-                                                   Dim tarifa = DirectCast(f, frmTarifa)
-                                                   tarifa.btnActivar.PerformClick()
-                                                   tarifa.btnClose.PerformClick()
-                                               End Sub)
+                carril.AlAbrir("frmConsultaTarifas", Sub(f)
+                                                         Dim consulta = DirectCast(f, frmConsultaTarifas)
+                                                         ' Activating the new period while the current one is active is refused.
+                                                         ResponderEstatus(carril, "Activo")
+                                                         PulsarVigencia(consulta, "2030-01-01 00:00:00", "btnEditar")
+                                                         mensajes.Add(consulta.lblEstatus.Text)
+                                                         ResponderEstatus(carril, "Inactivo")
+                                                         PulsarVigencia(consulta, "2020-01-01 00:00:00", "btnEditar")
+                                                         mensajes.Add(consulta.lblEstatus.Text)
+                                                         ' With no period active the screen does not close.
+                                                         consulta.btnClose.PerformClick()
+                                                         mensajes.Add(consulta.lblEstatus.Text)
+                                                         ResponderEstatus(carril, "Activo")
+                                                         PulsarVigencia(consulta, "2030-01-01 00:00:00", "btnEditar")
+                                                         PulsarVigencia(consulta, "2030-01-01 00:00:00", "btnVer")
+                                                         mensajes.Add(consulta.dgvListaDetalle.Rows.Count.ToString())
+                                                         consulta.btnClose.PerformClick()
+                                                     End Sub)
+                carril.AlAbrir("frmTarifa", Sub(f)
+                                                Dim tarifa = DirectCast(f, frmTarifa)
+                                                tarifa.btnActivar.PerformClick()
+                                                tarifa.btnClose.PerformClick()
+                                            End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnTarifa.PerformClick())
                 Assert.Equal({"Ya existe una fecha de inicio activo. Favor de darlo de baja antes de continuar.",
                               "Favor de activar la nueva fecha de inicio.",
@@ -302,11 +249,11 @@ Public Class ConfiguracionTests
     End Sub
 
     Private Shared Sub ResponderEstatus(carril As Carril, estatus As String)
-        Responder(carril, "frmEstatus", Sub(f)
-                                            Dim dialogo = DirectCast(f, frmEstatus)
-                                            dialogo.cboActivo.SelectedItem = estatus
-                                            dialogo.btnGuardar.PerformClick()
-                                        End Sub)
+        carril.AlAbrir("frmEstatus", Sub(f)
+                                         Dim dialogo = DirectCast(f, frmEstatus)
+                                         dialogo.cboActivo.SelectedItem = estatus
+                                         dialogo.btnGuardar.PerformClick()
+                                     End Sub)
     End Sub
 
     ''' <summary>Clicks a button cell of the fare periods grid on the row of the given start.</summary>
@@ -332,24 +279,16 @@ Public Class ConfiguracionTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' The plaza's MySQL server linked to the lane, on peaje_remoto of the test's own server: on a
-    ''' lane its address is in encrypted device fields, which are never decoded here.
-    ''' </summary>
-    Private Shared Sub EnlazarServidorPlaza(carril As Carril)
-        Dim cadena As New MySqlConnector.MySqlConnectionStringBuilder(Configuration.ConfigurationManager.ConnectionStrings("PeajeLocal").ConnectionString)
-        cadena.Database = "peaje_remoto"
-        carril.Fijar("_transaciones", New Negocio.Transacciones(Nothing, cadena.ConnectionString, False))
-    End Sub
-
     ''' <summary>Answers the program's open-file dialog (Mono's file dialog) with the given file.</summary>
     Private Shared Sub ElegirArchivo(carril As Carril, ruta As String)
-        Responder(carril, "DialogForm", Sub(f)
-                                            Dim dialogo = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
-                                            Dim campo = Function(nombre As String) GetType(FileDialog).GetField(nombre, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialogo)
-                                            DirectCast(campo("fileNameComboBox"), ComboBox).Text = ruta
-                                            DirectCast(campo("openSaveButton"), Button).PerformClick()
-                                        End Sub)
+        carril.AlAbrir("DialogForm", Sub(f)
+                                         Dim dialogo = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                                         Dim campo = Function(nombre As String) GetType(FileDialog).GetField(nombre, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialogo)
+                                         DirectCast(campo("fileNameComboBox"), ComboBox).Text = ruta
+                                         DirectCast(campo("openSaveButton"), Button).PerformClick()
+                                         ' The dialog's form is still shown when its button returns.
+                                         If f.Visible Then f.Close()
+                                     End Sub)
     End Sub
 
     ''' <summary>
@@ -391,15 +330,15 @@ Public Class ConfiguracionTests
 
     ''' <summary>The fare screen's remote update dialog, opened from the menu as the supervisor does.</summary>
     Private Shared Sub AbrirActualizacionRemota(carril As Carril, pasos As Action(Of frmActualizacionRemoto))
-        Responder(carril, "frmActualizacionRemoto", Sub(f)
-                                                        pasos(DirectCast(f, frmActualizacionRemoto))
-                                                        f.Close()
-                                                    End Sub)
-        Responder(carril, "frmTarifa", Sub(f)
-                                           Dim tarifa = DirectCast(f, frmTarifa)
-                                           tarifa.btnActualizacionRemoto.PerformClick()
-                                           tarifa.btnClose.PerformClick()
-                                       End Sub)
+        carril.AlAbrir("frmActualizacionRemoto", Sub(f)
+                                                     pasos(DirectCast(f, frmActualizacionRemoto))
+                                                     f.Close()
+                                                 End Sub)
+        carril.AlAbrir("frmTarifa", Sub(f)
+                                        Dim tarifa = DirectCast(f, frmTarifa)
+                                        tarifa.btnActualizacionRemoto.PerformClick()
+                                        tarifa.btnClose.PerformClick()
+                                    End Sub)
         AbrirMenu(carril, Sub(menu) menu.btnTarifa.PerformClick())
     End Sub
 
@@ -497,14 +436,14 @@ Public Class ConfiguracionTests
                     Using carril As New Carril()
                         Dim texto As String = ""
                         ElegirArchivo(carril, script)
-                        Responder(carril, "frmBitacoraEventos", Sub(f)
-                                                                    Dim bitacora = DirectCast(f, frmBitacoraEventos)
-                                                                    bitacora.TabControl1.SelectedTab = bitacora.TabImportarTarifas
-                                                                    bitacora.btnBuscarTarifa.PerformClick()
-                                                                    texto = bitacora.RichTextTarifa.Text
-                                                                    bitacora.btnImportarTarifa.PerformClick()
-                                                                    f.Close()
-                                                                End Sub)
+                        carril.AlAbrir("frmBitacoraEventos", Sub(f)
+                                                                 Dim bitacora = DirectCast(f, frmBitacoraEventos)
+                                                                 bitacora.TabControl1.SelectedTab = bitacora.TabImportarTarifas
+                                                                 bitacora.btnBuscarTarifa.PerformClick()
+                                                                 texto = bitacora.RichTextTarifa.Text
+                                                                 bitacora.btnImportarTarifa.PerformClick()
+                                                                 f.Close()
+                                                             End Sub)
                         AbrirMenu(carril, Sub(menu) menu.btnBitacora.PerformClick())
                         Assert.Equal(IO.File.ReadAllText(script), texto)
                         Avisado(carril, "MessageBoxForm: Tarifas Actualizados con éxito.")
@@ -526,27 +465,27 @@ Public Class ConfiguracionTests
         Using carril As New Carril()
             Dim bitacora = CInt(Carril.Ejecutar("Select IsNull(Max(BitacoraID),0) From Bitacora").Rows(0)(0))
             Dim estatus As New List(Of String)
-            Responder(carril, "frmUsuario", Sub(f)
-                                                Dim usuario = DirectCast(f, frmUsuario)
-                                                usuario.btnNuevo.PerformClick()
-                                                usuario.txtUsuarioID.Text = "3001"
-                                                usuario.txtNombre.Text = "MARIA"
-                                                usuario.txtPaterno.Text = "CAJERA"
-                                                usuario.txtMaterno.Text = "DOS"
-                                                usuario.txtPassword.Text = "5555"
-                                                usuario.cboTipoUsuario.SelectedValue = 5
-                                                usuario.btnGuardar.PerformClick()
-                                                estatus.Add(usuario.txtEstatus.Text)
-                                                ' Picking the new user from the list edits it; its ID stays locked.
-                                                Dim fila = usuario.dgvLista.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("UsuarioID").Value) = 3001)
-                                                PulsarCelda(usuario, usuario.dgvLista, "dgvLista_CellClick", fila.Index, "Nombre")
-                                                estatus.Add(usuario.txtUsuarioID.Enabled & " " & usuario.txtPassword.Text)
-                                                usuario.txtNombre.Text = "MARIANA"
-                                                usuario.cboActivo.Text = "Baja"
-                                                usuario.btnGuardar.PerformClick()
-                                                estatus.Add(usuario.txtEstatus.Text)
-                                                usuario.btnClose.PerformClick()
-                                            End Sub)
+            carril.AlAbrir("frmUsuario", Sub(f)
+                                             Dim usuario = DirectCast(f, frmUsuario)
+                                             usuario.btnNuevo.PerformClick()
+                                             usuario.txtUsuarioID.Text = "3001"
+                                             usuario.txtNombre.Text = "MARIA"
+                                             usuario.txtPaterno.Text = "CAJERA"
+                                             usuario.txtMaterno.Text = "DOS"
+                                             usuario.txtPassword.Text = "5555"
+                                             usuario.cboTipoUsuario.SelectedValue = 5
+                                             usuario.btnGuardar.PerformClick()
+                                             estatus.Add(usuario.txtEstatus.Text)
+                                             ' Picking the new user from the list edits it; its ID stays locked.
+                                             Dim fila = usuario.dgvLista.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("UsuarioID").Value) = 3001)
+                                             PulsarCelda(usuario, usuario.dgvLista, "dgvLista_CellClick", fila.Index, "Nombre")
+                                             estatus.Add(usuario.txtUsuarioID.Enabled & " " & usuario.txtPassword.Text)
+                                             usuario.txtNombre.Text = "MARIANA"
+                                             usuario.cboActivo.Text = "Baja"
+                                             usuario.btnGuardar.PerformClick()
+                                             estatus.Add(usuario.txtEstatus.Text)
+                                             usuario.btnClose.PerformClick()
+                                         End Sub)
             Try
                 AbrirMenu(carril, Sub(menu) menu.btnUsuario.PerformClick())
                 Assert.Equal({"Proceso con éxito.", "False 5555", "Proceso con éxito."}, estatus)
@@ -564,17 +503,17 @@ Public Class ConfiguracionTests
     Public Sub UsuarioConCamposVaciosNoSeGuarda()
         Using carril As New Carril()
             Dim estatus As String = ""
-            Responder(carril, "frmUsuario", Sub(f)
-                                                Dim usuario = DirectCast(f, frmUsuario)
-                                                usuario.btnNuevo.PerformClick()
-                                                usuario.txtUsuarioID.Text = "3002"
-                                                usuario.txtNombre.Text = "PEDRO"
-                                                usuario.txtPaterno.Text = "SIN"
-                                                usuario.txtMaterno.Text = "CLAVE"
-                                                usuario.btnGuardar.PerformClick()
-                                                estatus = usuario.txtEstatus.Text
-                                                usuario.btnClose.PerformClick()
-                                            End Sub)
+            carril.AlAbrir("frmUsuario", Sub(f)
+                                             Dim usuario = DirectCast(f, frmUsuario)
+                                             usuario.btnNuevo.PerformClick()
+                                             usuario.txtUsuarioID.Text = "3002"
+                                             usuario.txtNombre.Text = "PEDRO"
+                                             usuario.txtPaterno.Text = "SIN"
+                                             usuario.txtMaterno.Text = "CLAVE"
+                                             usuario.btnGuardar.PerformClick()
+                                             estatus = usuario.txtEstatus.Text
+                                             usuario.btnClose.PerformClick()
+                                         End Sub)
             AbrirMenu(carril, Sub(menu) menu.btnUsuario.PerformClick())
             Assert.Equal("Campos vaciós.", estatus)
             Assert.Equal(0, Carril.Ejecutar("Select * From Usuario Where UsuarioID=3002").Rows.Count)
@@ -591,18 +530,18 @@ Public Class ConfiguracionTests
             Using carril As New Carril()
                 Dim estatus As String = ""
                 ElegirArchivo(carril, libro)
-                Responder(carril, "frmActualizacionRemotoUsuarios", Sub(f)
-                                                                        Dim importacion = DirectCast(f, frmActualizacionRemotoUsuarios)
-                                                                        importacion.btnArchivo.PerformClick()
-                                                                        importacion.btnExportarLocal.PerformClick()
-                                                                        estatus = importacion.txtEstatus.Text
-                                                                        f.Close()
-                                                                    End Sub)
-                Responder(carril, "frmUsuario", Sub(f)
-                                                    Dim usuario = DirectCast(f, frmUsuario)
-                                                    usuario.btnImportar.PerformClick()
-                                                    usuario.btnClose.PerformClick()
-                                                End Sub)
+                carril.AlAbrir("frmActualizacionRemotoUsuarios", Sub(f)
+                                                                     Dim importacion = DirectCast(f, frmActualizacionRemotoUsuarios)
+                                                                     importacion.btnArchivo.PerformClick()
+                                                                     importacion.btnExportarLocal.PerformClick()
+                                                                     estatus = importacion.txtEstatus.Text
+                                                                     f.Close()
+                                                                 End Sub)
+                carril.AlAbrir("frmUsuario", Sub(f)
+                                                 Dim usuario = DirectCast(f, frmUsuario)
+                                                 usuario.btnImportar.PerformClick()
+                                                 usuario.btnClose.PerformClick()
+                                             End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnUsuario.PerformClick())
                 Assert.Equal("Se realizaron los cambios satisfactoriamente", estatus)
                 Dim nuevo = Carril.Ejecutar("Select Nombre, Password, UsuarioTipoID, Activo, Fecha From Usuario Where UsuarioID=3003").Rows.Cast(Of DataRow).Single()
@@ -625,17 +564,17 @@ Public Class ConfiguracionTests
     Public Sub DatosCarrilSeGuardanYElCarrilRecargaElCobroTLP()
         Using carril As New Carril()
             Dim estatus As String = ""
-            Responder(carril, "frmDatosCarril", Sub(f)
-                                                    Dim datos = DirectCast(f, frmDatosCarril)
-                                                    datos.dgvLista.CurrentCell = datos.dgvLista.Rows(0).Cells("CarrilID")
-                                                    Manejar(datos, "dgvLista_Click")
-                                                    datos.txtPlaza.Text = "Plaza Norte"
-                                                    datos.txtTipoTXT.Text = "B"
-                                                    datos.cboOperacion.Text = "EMERGENTE"
-                                                    datos.cboTlpCobroAutomatico.SelectedIndex = 0
-                                                    datos.btnGuardar.PerformClick()
-                                                    estatus = datos.txtEstatus.Text
-                                                End Sub)
+            carril.AlAbrir("frmDatosCarril", Sub(f)
+                                                 Dim datos = DirectCast(f, frmDatosCarril)
+                                                 datos.dgvLista.CurrentCell = datos.dgvLista.Rows(0).Cells("CarrilID")
+                                                 Manejar(datos, "dgvLista_Click")
+                                                 datos.txtPlaza.Text = "Plaza Norte"
+                                                 datos.txtTipoTXT.Text = "B"
+                                                 datos.cboOperacion.Text = "EMERGENTE"
+                                                 datos.cboTlpCobroAutomatico.SelectedIndex = 0
+                                                 datos.btnGuardar.PerformClick()
+                                                 estatus = datos.txtEstatus.Text
+                                             End Sub)
             Try
                 AbrirMenu(carril, Sub(menu) menu.btnCarril.PerformClick())
                 Assert.Equal("Proceso con éxito.", estatus)
@@ -654,16 +593,16 @@ Public Class ConfiguracionTests
     Public Sub DatosCarrilSinTipoTXTNoSeGuardan()
         Using carril As New Carril()
             Dim estatus As String = ""
-            Responder(carril, "frmDatosCarril", Sub(f)
-                                                    Dim datos = DirectCast(f, frmDatosCarril)
-                                                    datos.dgvLista.CurrentCell = datos.dgvLista.Rows(0).Cells("CarrilID")
-                                                    Manejar(datos, "dgvLista_Click")
-                                                    datos.txtPlaza.Text = "Plaza Sur"
-                                                    datos.txtTipoTXT.Text = ""
-                                                    datos.btnGuardar.PerformClick()
-                                                    estatus = datos.txtEstatus.Text
-                                                    datos.btnClose.PerformClick()
-                                                End Sub)
+            carril.AlAbrir("frmDatosCarril", Sub(f)
+                                                 Dim datos = DirectCast(f, frmDatosCarril)
+                                                 datos.dgvLista.CurrentCell = datos.dgvLista.Rows(0).Cells("CarrilID")
+                                                 Manejar(datos, "dgvLista_Click")
+                                                 datos.txtPlaza.Text = "Plaza Sur"
+                                                 datos.txtTipoTXT.Text = ""
+                                                 datos.btnGuardar.PerformClick()
+                                                 estatus = datos.txtEstatus.Text
+                                                 datos.btnClose.PerformClick()
+                                             End Sub)
             AbrirMenu(carril, Sub(menu) menu.btnCarril.PerformClick())
             Assert.Equal("Campo tipo TipoTXT está vació.", estatus)
             Assert.Equal("Plaza Uno", Carril.Ejecutar("Select Plaza From Carril Where CarrilID=1").Rows(0)(0))
@@ -680,21 +619,21 @@ Public Class ConfiguracionTests
         Dim antes = otros()
         Using carril As New Carril()
             Dim estatus As New List(Of String)
-            Responder(carril, "frmFolio", Sub(f)
-                                              Dim folio = DirectCast(f, frmFolio)
-                                              estatus.Add(String.Join(",", folio.dgvLista.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Operacion").Value)))
-                                              Dim fila = folio.dgvLista.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Operacion").Value) = "EMERGENTE")
-                                              folio.dgvLista.CurrentCell = fila.Cells("Folio")
-                                              Manejar(folio, "dgvLista_Click")
-                                              folio.txtFolio.Text = "5000"
-                                              folio.txtSecuencial.Text = "120"
-                                              folio.btnGuardar.PerformClick()
-                                              estatus.Add(folio.txtEstatus.Text)
-                                              ' A folio with an empty field is refused.
-                                              folio.txtFolio.Text = ""
-                                              folio.btnGuardar.PerformClick()
-                                              folio.btnClose.PerformClick()
-                                          End Sub)
+            carril.AlAbrir("frmFolio", Sub(f)
+                                           Dim folio = DirectCast(f, frmFolio)
+                                           estatus.Add(String.Join(",", folio.dgvLista.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Operacion").Value)))
+                                           Dim fila = folio.dgvLista.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Operacion").Value) = "EMERGENTE")
+                                           folio.dgvLista.CurrentCell = fila.Cells("Folio")
+                                           Manejar(folio, "dgvLista_Click")
+                                           folio.txtFolio.Text = "5000"
+                                           folio.txtSecuencial.Text = "120"
+                                           folio.btnGuardar.PerformClick()
+                                           estatus.Add(folio.txtEstatus.Text)
+                                           ' A folio with an empty field is refused.
+                                           folio.txtFolio.Text = ""
+                                           folio.btnGuardar.PerformClick()
+                                           folio.btnClose.PerformClick()
+                                       End Sub)
             Try
                 AbrirMenu(carril, Sub(menu) menu.btnFolios.PerformClick())
                 Assert.Equal({"ANTICIPADO,EMERGENTE", "Alta con Éxito."}, estatus)
@@ -724,13 +663,13 @@ Public Class ConfiguracionTests
                 Carril.Ejecutar("Update DetalleTurno Set TurnoID=2, UsuarioID=1001, HoraInicio='140000', FechaFin=FechaOperacion, HoraFin='215959' Where DetalleTurnoID=" & turno)
                 Dim bitacora = CInt(Carril.Ejecutar("Select IsNull(Max(BitacoraID),0) From Bitacora").Rows(0)(0))
                 Dim filas As Integer
-                Responder(carril, "frmTira", Sub(f)
-                                                 Dim tira = DirectCast(f, frmTira)
-                                                 filas = tira.dgvLista.Rows.Count
-                                                 Dim fila = tira.dgvLista.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = turno)
-                                                 PulsarCelda(tira, tira.dgvLista, "dgvLista_CellClick", fila.Index, "btn")
-                                                 tira.btnClose.PerformClick()
-                                             End Sub)
+                carril.AlAbrir("frmTira", Sub(f)
+                                              Dim tira = DirectCast(f, frmTira)
+                                              filas = tira.dgvLista.Rows.Count
+                                              Dim fila = tira.dgvLista.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = turno)
+                                              PulsarCelda(tira, tira.dgvLista, "dgvLista_CellClick", fila.Index, "btn")
+                                              tira.btnClose.PerformClick()
+                                          End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnTiraCarril.PerformClick())
                 Assert.InRange(filas, 1, 7)
                 ' The printer port is not open on this machine: the tape stops at the printer.
@@ -765,24 +704,27 @@ Public Class ConfiguracionTests
             Using carril As New Carril()
                 Dim eventos As New List(Of String)
                 Dim reportes As New List(Of String)
-                Responder(carril, "Reporte", Sub(f) reportes.Add(DirectCast(f, Reporte).crviewer.Controls(0).Text))
-                Responder(carril, "frmBitacoraEventos", Sub(f)
-                                                            Dim bitacora = DirectCast(f, frmBitacoraEventos)
-                                                            Dim folios = Function() String.Join(",", bitacora.dvgAforo.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Folio").Value).Where(Function(v) CInt(v) > 987650))
-                                                            eventos.Add(folios())
-                                                            ' The search box finds a crossing by its sequence number.
-                                                            bitacora.txtBusquedaID.Text = "76542"
-                                                            eventos.Add(folios() & " " & bitacora.lblTotalFilasAforo.Text)
-                                                            bitacora.TabControl1.SelectedTab = bitacora.TabPage2
-                                                            Dim resumen = bitacora.dgvPago.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(5).Value) = "ZZZ")
-                                                            eventos.Add(resumen.Cells(6).Value & " " & resumen.Cells(9).Value)
-                                                            PulsarCelda(bitacora, bitacora.dgvPago, "dgvPago_CellMouseClick", resumen.Index, "Imprimir")
-                                                            ' The incidents report of the summary's period, in the viewer window again
-                                                            ' (a fresh one, so the test's dialog driver sees it).
-                                                            Global.Peaje.My.MyProject.Forms.Reporte = Nothing
-                                                            Manejar(bitacora, "PictureImprimir_Click")
-                                                            f.Close()
-                                                        End Sub)
+                carril.AlAbrir("Reporte", Sub(f)
+                                              reportes.Add(DirectCast(f, Reporte).crviewer.Controls(0).Text)
+                                              f.Close()
+                                          End Sub)
+                carril.AlAbrir("frmBitacoraEventos", Sub(f)
+                                                         Dim bitacora = DirectCast(f, frmBitacoraEventos)
+                                                         Dim folios = Function() String.Join(",", bitacora.dvgAforo.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Folio").Value).Where(Function(v) CInt(v) > 987650))
+                                                         eventos.Add(folios())
+                                                         ' The search box finds a crossing by its sequence number.
+                                                         bitacora.txtBusquedaID.Text = "76542"
+                                                         eventos.Add(folios() & " " & bitacora.lblTotalFilasAforo.Text)
+                                                         bitacora.TabControl1.SelectedTab = bitacora.TabPage2
+                                                         Dim resumen = bitacora.dgvPago.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(5).Value) = "ZZZ")
+                                                         eventos.Add(resumen.Cells(6).Value & " " & resumen.Cells(9).Value)
+                                                         PulsarCelda(bitacora, bitacora.dgvPago, "dgvPago_CellMouseClick", resumen.Index, "Imprimir")
+                                                         ' The incidents report of the summary's period, in the viewer window again
+                                                         ' (a fresh one: the same window shown again at once would not be answered again).
+                                                         Global.Peaje.My.MyProject.Forms.Reporte = Nothing
+                                                         Manejar(bitacora, "PictureImprimir_Click")
+                                                         f.Close()
+                                                     End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnBitacora.PerformClick())
                 Assert.Equal({"987651,987652", "987652 1", "2 300.00"}, eventos)
                 Assert.Equal(2, reportes.Count)
@@ -803,13 +745,13 @@ Public Class ConfiguracionTests
         IO.Directory.CreateDirectory(destino)
         Try
             Using carril As New Carril()
-                Responder(carril, "frmBitacoraEventos", Sub(f)
-                                                            Dim bitacora = DirectCast(f, frmBitacoraEventos)
-                                                            bitacora.txtBusquedaID.Text = "76543"
-                                                            bitacora.cboRuta.Text = destino
-                                                            bitacora.btnExportar.PerformClick()
-                                                            f.Close()
-                                                        End Sub)
+                carril.AlAbrir("frmBitacoraEventos", Sub(f)
+                                                         Dim bitacora = DirectCast(f, frmBitacoraEventos)
+                                                         bitacora.txtBusquedaID.Text = "76543"
+                                                         bitacora.cboRuta.Text = destino
+                                                         bitacora.btnExportar.PerformClick()
+                                                         f.Close()
+                                                     End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnBitacora.PerformClick())
                 Avisado(carril, "MessageBoxForm: Proceso con éxito")
                 Dim archivo = IO.Directory.GetFiles(destino, "DatosAforo*.txt").Single()
@@ -833,13 +775,13 @@ Public Class ConfiguracionTests
         Try
             Using carril As New Carril()
                 ElegirArchivo(carril, archivo)
-                Responder(carril, "frmBitacoraEventos", Sub(f)
-                                                            Dim bitacora = DirectCast(f, frmBitacoraEventos)
-                                                            bitacora.TabControl1.SelectedTab = bitacora.TabImportar
-                                                            bitacora.btnBuscar.PerformClick()
-                                                            bitacora.btnImportar.PerformClick()
-                                                            f.Close()
-                                                        End Sub)
+                carril.AlAbrir("frmBitacoraEventos", Sub(f)
+                                                         Dim bitacora = DirectCast(f, frmBitacoraEventos)
+                                                         bitacora.TabControl1.SelectedTab = bitacora.TabImportar
+                                                         bitacora.btnBuscar.PerformClick()
+                                                         bitacora.btnImportar.PerformClick()
+                                                         f.Close()
+                                                     End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnBitacora.PerformClick())
                 Avisado(carril, "MessageBoxForm: Filas recibidas:3" & vbCrLf & "Filas Procesadas:2" & vbCrLf & "Pendientes:1")
                 Dim tags = Carril.Ejecutar("Select TagID, TipoTag, Saldo, ClaseID From telepeaje.Toll Where TagID Like 'PRB%' Order By TagID")
@@ -861,34 +803,34 @@ Public Class ConfiguracionTests
         Try
             Using carril As New Carril()
                 Dim vistas As New List(Of String)
-                Responder(carril, "frmEstatusTransacciones", Sub(f)
-                                                                 Dim estatus = DirectCast(f, frmEstatusTransacciones)
-                                                                 ' Mono's DataGridView fails while it builds the columns of a grid that has
-                                                                 ' the add-row (AllowUserToAddRows) and AllCells sizing, after the table is bound.
-                                                                 For Each pestana In {1, 0}
-                                                                     Try
-                                                                         estatus.TabControl1.SelectedIndex = pestana
-                                                                     Catch ex As ArgumentOutOfRangeException
-                                                                     End Try
-                                                                 Next
-                                                                 Dim tabla = DirectCast(estatus.dgvTransacciones.DataSource, DataTable)
-                                                                 vistas.Add(tabla.Rows.Count & "/" & DirectCast(estatus.dgvTransaccionesLog.DataSource, DataTable).Rows.Count & " " & tabla.Columns(1).ColumnName)
-                                                                 estatus.btnCerrar.PerformClick()
-                                                             End Sub)
-                Responder(carril, "frmDetalleAlarmas", Sub(f)
-                                                           Dim alarmas = DirectCast(f, frmDetalleAlarmas)
-                                                           ' Choosing a date lists the alarms from that day on.
-                                                           alarmas.cboFecha.SelectedIndex = 0
-                                                           alarmas.cboFecha.SelectedIndex = alarmas.cboFecha.Items.Count - 1
-                                                           alarmas.cboFecha.SelectedIndex = 0
-                                                           vistas.Add(alarmas.dgvLista.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("Descripcion").Value) = "ALARMA DE PRUEBA") & " " & alarmas.cboHora.Enabled)
-                                                           alarmas.btnCerrar.PerformClick()
-                                                       End Sub)
-                Responder(carril, "frmAlarmaDispositivos", Sub(f)
-                                                               Dim dispositivos = DirectCast(f, frmAlarmaDispositivos)
-                                                               vistas.Add(dispositivos.lblFilasEncontradas.Text.Replace(vbNewLine, " ") & " " & dispositivos.dgvLista.Rows(0).Cells("Dispositivo").Value)
-                                                               dispositivos.btnCerrar.PerformClick()
-                                                           End Sub)
+                carril.AlAbrir("frmEstatusTransacciones", Sub(f)
+                                                              Dim estatus = DirectCast(f, frmEstatusTransacciones)
+                                                              ' Mono's DataGridView fails while it builds the columns of a grid that has
+                                                              ' the add-row (AllowUserToAddRows) and AllCells sizing, after the table is bound.
+                                                              For Each pestana In {1, 0}
+                                                                  Try
+                                                                      estatus.TabControl1.SelectedIndex = pestana
+                                                                  Catch ex As ArgumentOutOfRangeException
+                                                                  End Try
+                                                              Next
+                                                              Dim tabla = DirectCast(estatus.dgvTransacciones.DataSource, DataTable)
+                                                              vistas.Add(tabla.Rows.Count & "/" & DirectCast(estatus.dgvTransaccionesLog.DataSource, DataTable).Rows.Count & " " & tabla.Columns(1).ColumnName)
+                                                              estatus.btnCerrar.PerformClick()
+                                                          End Sub)
+                carril.AlAbrir("frmDetalleAlarmas", Sub(f)
+                                                        Dim alarmas = DirectCast(f, frmDetalleAlarmas)
+                                                        ' Choosing a date lists the alarms from that day on.
+                                                        alarmas.cboFecha.SelectedIndex = 0
+                                                        alarmas.cboFecha.SelectedIndex = alarmas.cboFecha.Items.Count - 1
+                                                        alarmas.cboFecha.SelectedIndex = 0
+                                                        vistas.Add(alarmas.dgvLista.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells("Descripcion").Value) = "ALARMA DE PRUEBA") & " " & alarmas.cboHora.Enabled)
+                                                        alarmas.btnCerrar.PerformClick()
+                                                    End Sub)
+                carril.AlAbrir("frmAlarmaDispositivos", Sub(f)
+                                                            Dim dispositivos = DirectCast(f, frmAlarmaDispositivos)
+                                                            vistas.Add(dispositivos.lblFilasEncontradas.Text.Replace(vbNewLine, " ") & " " & dispositivos.dgvLista.Rows(0).Cells("Dispositivo").Value)
+                                                            dispositivos.btnCerrar.PerformClick()
+                                                        End Sub)
                 AbrirMenu(carril, Sub(menu) menu.btnModoCaseta.PerformClick())
                 AbrirMenu(carril, Sub(menu) menu.btnAlarmas.PerformClick())
                 AbrirMenu(carril, Sub(menu) menu.btnEstadosDispositovos.PerformClick())
@@ -909,12 +851,12 @@ Public Class ConfiguracionTests
     ''' <summary>Runs a search of a server query screen with the row limit given.</summary>
     Private Shared Function Buscar(carril As Carril, pantalla As String, boton As Func(Of frmPrincipal, Button), tope As String) As String
         Dim resultado As String = ""
-        Responder(carril, pantalla, Sub(f)
-                                        f.Controls.Find("txtTope", True)(0).Text = tope
-                                        DirectCast(f.Controls.Find("btnBuscar", True)(0), Button).PerformClick()
-                                        resultado = f.Controls.Find("lblFilasEncontradas", True)(0).Text & " " & DirectCast(f.Controls.Find("dgvAforo", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
-                                        f.Close()
-                                    End Sub)
+        carril.AlAbrir(pantalla, Sub(f)
+                                     f.Controls.Find("txtTope", True)(0).Text = tope
+                                     DirectCast(f.Controls.Find("btnBuscar", True)(0), Button).PerformClick()
+                                     resultado = f.Controls.Find("lblFilasEncontradas", True)(0).Text & " " & DirectCast(f.Controls.Find("dgvAforo", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+                                     f.Close()
+                                 End Sub)
         AbrirMenu(carril, Sub(menu) boton(menu).PerformClick())
         Return resultado
     End Function

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports System.Text
 Imports System.Windows.Forms
 Imports Peaje
@@ -13,31 +12,11 @@ Imports Peaje
 ''' </summary>
 Public Class FondoTests
 
-    ''' <summary>Pumps the message loop until the condition holds or the time is up.</summary>
-    Private Shared Function EsperarHasta(condicion As Func(Of Boolean), Optional milisegundos As Integer = 5000) As Boolean
-        Dim fin = Now.AddMilliseconds(milisegundos)
-        While Now < fin
-            If condicion() Then Return True
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Return condicion()
-    End Function
-
     ''' <summary>Hands a command to the lane as UDPArrival does and waits until tmrUDP has run it.</summary>
     Private Shared Sub Ordenar(carril As Carril, orden As String)
         carril.Fijar("_strDataUDP", orden)
         Assert.True(EsperarHasta(Function() CStr(carril.Campo("_strDataUDP")) = ""))
     End Sub
-
-    Private Shared Sub Clic(control As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function UltimaAlarmaID() As Integer
-        Dim maximo = Carril.Ejecutar("Select Max(Consecutivo) From DetalleAlarma").Rows(0)(0)
-        Return If(IsDBNull(maximo), 0, CInt(maximo))
-    End Function
 
     ''' <summary>The alarms recorded after the given one, as "AlarmaID:Descripcion".</summary>
     Private Shared Function AlarmasDesde(consecutivo As Integer) As List(Of String)
@@ -58,26 +37,11 @@ Public Class FondoTests
         Directory.CreateDirectory(carpeta)
         Dim programa = Path.Combine(carpeta, nombre)
         File.Copy("/bin/sleep", programa, True)
-        Return Process.Start(New ProcessStartInfo(programa, "120") With {.UseShellExecute = False})
+        Dim proceso = Process.Start(New ProcessStartInfo(programa, "120") With {.UseShellExecute = False})
+        ' The new process carries its name only once it has replaced the forked copy of the host.
+        Assert.True(EsperarHasta(Function() Process.GetProcessesByName(nombre).Any()))
+        Return proceso
     End Function
-
-    ''' <summary>
-    ''' The lane opens no shift in its last minutes (Tolerancia): the three shifts are moved so that
-    ''' now is two hours into the first one.
-    ''' </summary>
-    Private Shared Sub TurnosLejosDelCierre()
-        Dim inicio = (Now.Hour + 22) Mod 24
-        For turno = 0 To 2
-            Dim desde = (inicio + 8 * turno) Mod 24
-            Carril.Ejecutar("Update Turno Set HoraInicio='" & desde.ToString("00") & "0000', HoraFinal='" & ((desde + 7) Mod 24).ToString("00") & "5959' Where TurnoID=" & turno + 1)
-        Next
-    End Sub
-
-    Private Shared Sub TurnosDeLaSemilla()
-        Carril.Ejecutar("Update Turno Set HoraInicio='060000', HoraFinal='135959' Where TurnoID=1")
-        Carril.Ejecutar("Update Turno Set HoraInicio='140000', HoraFinal='215959' Where TurnoID=2")
-        Carril.Ejecutar("Update Turno Set HoraInicio='220000', HoraFinal='055959' Where TurnoID=3")
-    End Sub
 
     Private Shared Sub Terminar(procesos As IEnumerable(Of Process))
         For Each proceso In procesos
@@ -104,7 +68,7 @@ Public Class FondoTests
     Public Sub OrdenRemotaPasaAMantenimientoYVuelveANormal()
         Using carril As New Carril()
             Try
-                Dim desde = UltimaAlarmaID()
+                Dim desde = Ultimo("DetalleAlarma")
                 Ordenar(carril, "14")
                 Assert.Equal("Modo Mantenimiento", carril.Forma.lblNuevoDisplay.Text)
                 Assert.True(carril.Forma.PictureMantenimiento.Visible)
@@ -112,7 +76,7 @@ Public Class FondoTests
                 Assert.Contains("28:Modo Mantenimiento", AlarmasDesde(desde))
                 Assert.Equal(28, CInt(Carril.Ejecutar("Select TipoAccionID From DetalleAccion Order By DetalleAccionID Desc Limit 1").Rows(0)(0)))
 
-                desde = UltimaAlarmaID()
+                desde = Ultimo("DetalleAlarma")
                 Ordenar(carril, "13")
                 Assert.Equal("Bienvenido", carril.Forma.lblNuevoDisplay.Text)
                 Assert.False(carril.Forma.PictureMantenimiento.Visible)
@@ -191,7 +155,7 @@ Public Class FondoTests
                 ini.EnviarAlarmaReplicador = 1
 
                 Carril.Ejecutar("Update EstatusTransacciones Set Enviado=1, Mensaje='Sincronizado 12:00'")
-                Dim desde = UltimaAlarmaID()
+                Dim desde = Ultimo("DetalleAlarma")
                 carril.Llamar("tmrTransacciones_Tick", Nothing, EventArgs.Empty)
                 Assert.True(Hilos.ReplicadorActivo)
                 Assert.Equal("Sincronizado 12:00", carril.Forma.txtEstatusTransacciones2.Text)
@@ -200,7 +164,7 @@ Public Class FondoTests
                 Assert.Contains("59:Replicación de datos a plaza sincronizado.", AlarmasDesde(desde))
 
                 Carril.Ejecutar("Update EstatusTransacciones Set Enviado=0, Mensaje='Sin enlace'")
-                desde = UltimaAlarmaID()
+                desde = Ultimo("DetalleAlarma")
                 carril.Llamar("tmrTransacciones_Tick", Nothing, EventArgs.Empty)
                 Assert.False(Hilos.ReplicadorActivo)
                 Assert.Equal("Sin enlace", carril.Forma.txtEstatusTransacciones2.Text)
@@ -240,7 +204,7 @@ Public Class FondoTests
             Try
                 carril.Campo("_iniLog").ProcesarAlarma = 1
                 carril.Fijar("_intervaloDesconexionDispositivos", 1)
-                Dim desde = UltimaAlarmaID()
+                Dim desde = Ultimo("DetalleAlarma")
                 carril.Llamar("tmrAlarmas_Tick", Nothing, EventArgs.Empty)
                 Assert.Equal("NOTOK", Estado(9)("Estatus"))
                 Assert.Equal(58, CInt(Estado(9)("AlarmaID")))
@@ -268,7 +232,7 @@ Public Class FondoTests
                 ini.EnviarAlarmaPlacas = 1
                 Carril.Ejecutar("Update EstadoDispositivos Set Estatus='NOTOK', AlarmaID=60 Where ID=14")
                 carril.Fijar("_intervaloAlarmaRED", 1)
-                Dim desde = UltimaAlarmaID()
+                Dim desde = Ultimo("DetalleAlarma")
                 carril.Llamar("tmrAlarmas_Tick", Nothing, EventArgs.Empty)
                 Assert.Equal("OK", Estado(14)("Estatus"))
                 Assert.Equal(59, CInt(Estado(14)("AlarmaID")))
@@ -304,7 +268,6 @@ Public Class FondoTests
     <Fact>
     Public Sub CobroYCambioAModoNormalSeTitulanEnElInsertadorVivotek()
         Carril.Ejecutar("Update Dispositivo Set Activo=1, Marca='VIVOTEK', TCP='20147', IP=1 Where Dispositivo='TITULACION'")
-        TurnosLejosDelCierre()
         Try
             Using insertador As New UdpClient(New IPEndPoint(IPAddress.Loopback, 20147))
                 Using carril As New Carril()
@@ -325,7 +288,6 @@ Public Class FondoTests
         Finally
             Carril.Ejecutar("Update Dispositivo Set Activo=0, Marca='ECLIPSE', TCP='9103', IP=0 Where Dispositivo='TITULACION'")
             Carril.Ejecutar("Update Accion Set TipoAccionID=27")
-            TurnosDeLaSemilla()
             Hilos.Insertador1Activo = False
         End Try
     End Sub
@@ -444,43 +406,23 @@ Public Class FondoTests
 
 #Region "J60 pruebas"
 
-    ''' <summary>
-    ''' Makes the lane the program's default frmCarril, as it is when the program starts it
-    ''' (OnCreateMainForm), so that forms which call frmCarril.X reach it.
-    ''' </summary>
-    Private Shared Sub HacerPrincipal(forma As frmCarril)
-        Dim proyecto = GetType(frmCarril).Assembly.GetType("Peaje.My.MyProject")
-        Dim formas = proyecto.GetProperty("Forms", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing)
-        formas.GetType().GetField("m_frmCarril", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(formas, forma)
-    End Sub
-
     <Fact>
     Public Sub SimuladorAbiertoDesdeElCarrilLeEnviaUnaClasificacionDePiso()
-        TurnosLejosDelCierre()
-        Try
-            Using carril As New Carril()
-                HacerPrincipal(carril.Forma)
-                Try
-                    carril.Llamar("PicturePruebas_Click", Nothing, EventArgs.Empty)
-                    Assert.Empty(Application.OpenForms.OfType(Of frmPruebas)())
+        Using carril As New Carril()
+            carril.Llamar("PicturePruebas_Click", Nothing, EventArgs.Empty)
+            Assert.Empty(Application.OpenForms.OfType(Of frmPruebas)())
 
-                    carril.Campo("_iniLog").MostrarPruebas = 1
-                    carril.Llamar("PicturePruebas_Click", Nothing, EventArgs.Empty)
-                    Dim pruebas = Application.OpenForms.OfType(Of frmPruebas)().Single()
-                    Try
-                        Clic(pruebas.btnT2)
-                        Assert.Contains("T200CN", carril.Forma.TextBox4.Text)
-                        Assert.True(EsperarHasta(Function() pruebas.TextBox4.Text.Contains("T200CN")))
-                    Finally
-                        pruebas.Close()
-                    End Try
-                Finally
-                    HacerPrincipal(Nothing)
-                End Try
-            End Using
-        Finally
-            TurnosDeLaSemilla()
-        End Try
+            carril.Campo("_iniLog").MostrarPruebas = 1
+            carril.Llamar("PicturePruebas_Click", Nothing, EventArgs.Empty)
+            Dim pruebas = Application.OpenForms.OfType(Of frmPruebas)().Single()
+            Try
+                Clic(pruebas.btnT2)
+                Assert.Contains("T200CN", carril.Forma.TextBox4.Text)
+                Assert.True(EsperarHasta(Function() pruebas.TextBox4.Text.Contains("T200CN")))
+            Finally
+                pruebas.Close()
+            End Try
+        End Using
     End Sub
 
 #End Region

@@ -149,10 +149,7 @@ Public Class FormatosTarjetaTests
     ''' <summary>A one-request HTTP camera on loopback; the task gives method, Authorization, content
     ''' type and body of the request.</summary>
     Private Shared Function ServirCamara(respuesta As String, ByRef url As String) As Task(Of String())
-        Dim libre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        libre.Start()
-        url = "http://127.0.0.1:" & CType(libre.LocalEndpoint, IPEndPoint).Port & "/titulacion/"
-        libre.Stop()
+        url = "http://127.0.0.1:" & PuertoLibre() & "/titulacion/"
         Dim oyente As New HttpListener
         oyente.Prefixes.Add(url)
         oyente.Start()

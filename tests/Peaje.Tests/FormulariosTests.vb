@@ -10,15 +10,6 @@ Imports Peaje
 ''' </summary>
 Public Class FormulariosTests
 
-    Private Shared Sub Esperar(milisegundos As Integer, Optional hasta As Func(Of Boolean) = Nothing)
-        Dim fin As Date = Now.AddMilliseconds(milisegundos)
-        While Now < fin
-            Application.DoEvents()
-            If hasta IsNot Nothing AndAlso hasta() Then Exit While
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     Private Shared Sub Ejecutar(sql As String)
         Dim falla As Exception = New ConexionDatos(True, 0).Actualizar(sql)
         If falla IsNot Nothing Then Throw falla
@@ -50,7 +41,7 @@ Public Class FormulariosTests
         datos.Espera = 0
         Using frm As New frmAviso
             frm.Show()
-            Esperar(1500)
+            Carril.Esperar(1500)
             Assert.True(frm.Visible)
             frm.btnAceptar.PerformClick()
             Assert.False(frm.Visible)

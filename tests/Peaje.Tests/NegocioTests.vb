@@ -57,24 +57,28 @@ Public Class NegocioTests
         Assert.Equal(0D, tarifa.ImporteEjesEE)
     End Sub
 
+    ''' <summary>The shift matrix (7 rows of 6) as frmCarril.CargaTurnos fills it, from the given rows.</summary>
+    Private Shared Function InfoDeTurnos(ParamArray filas As String()()) As InfoTurno
+        Dim turnos(6, 5) As String
+        For i As Integer = 0 To filas.Length - 1
+            For j As Integer = 0 To 4
+                turnos(i, j) = filas(i)(j)
+            Next
+        Next
+        Return New InfoTurno With {.Turnos = turnos}
+    End Function
+
     ''' <summary>
     ''' The matrix frmCarril.CargaTurnos builds from shifts 06:00-13:59:59, 14:00-21:59:59 and
     ''' 22:00-05:59:59.
     ''' </summary>
     <Fact>
     Public Sub TurnoQueCruzaMedianocheTerminaAlDiaSiguiente()
-        Dim turnos(6, 5) As String
-        Dim filas As String()() = {
+        Dim info = InfoDeTurnos(
             New String() {"1", "060000", "135959", "MismoDia", "1"},
             New String() {"2", "140000", "215959", "MismoDia", "1"},
             New String() {"3", "220000", "235959", "MismoDia", "1"},
-            New String() {"3", "000000", "055959", "UnDiaAntes", "2"}}
-        For i As Integer = 0 To filas.Length - 1
-            For j As Integer = 0 To 4
-                turnos(i, j) = filas(i)(j)
-            Next
-        Next
-        Dim info As New InfoTurno With {.Turnos = turnos}
+            New String() {"3", "000000", "055959", "UnDiaAntes", "2"})
         Assert.Equal(New Date(2024, 3, 6, 5, 59, 59), info.FecHoraFinal(New Date(2024, 3, 5), 3))
         Assert.Equal(New Date(2024, 3, 5, 13, 59, 59), info.FecHoraFinal(New Date(2024, 3, 5), 1))
     End Sub
@@ -84,17 +88,10 @@ Public Class NegocioTests
     ''' </summary>
     <Fact>
     Public Sub TurnoDelDiaSiguienteTerminaEnSuFecha()
-        Dim turnos(6, 5) As String
-        Dim filas As String()() = {
+        Dim info = InfoDeTurnos(
             New String() {"1", "220000", "235959", "UnDiaDespues", "1"},
             New String() {"1", "000000", "055959", "MismoDia", "2"},
-            New String() {"2", "060000", "215959", "MismoDia", "1"}}
-        For i As Integer = 0 To filas.Length - 1
-            For j As Integer = 0 To 4
-                turnos(i, j) = filas(i)(j)
-            Next
-        Next
-        Dim info As New InfoTurno With {.Turnos = turnos}
+            New String() {"2", "060000", "215959", "MismoDia", "1"})
         Assert.Equal(New Date(2024, 3, 5, 5, 59, 59), info.FecHoraFinal(New Date(2024, 3, 5), 1))
     End Sub
 
@@ -293,11 +290,7 @@ Public Class NegocioTests
 
     <Fact>
     Public Sub ClienteSinServidorQuedaFallido()
-        Dim libre As New TcpListener(IPAddress.Loopback, 0)
-        libre.Start()
-        Dim puerto As Integer = CType(libre.LocalEndpoint, IPEndPoint).Port
-        libre.Stop()
-        Dim cliente As New Cliente With {.IPDelHost = "127.0.0.1", .PuertoDelHost = CStr(puerto)}
+        Dim cliente As New Cliente With {.IPDelHost = "127.0.0.1", .PuertoDelHost = CStr(PuertoLibre())}
         cliente.Conectar("PRUEBA")
         Assert.True(cliente._estatusID <= 0)
         Assert.NotEqual("", cliente.ExcepcionConexion)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Peaje
 
@@ -9,10 +8,9 @@ Imports Peaje
 Public Class OperacionesTests
 
     ''' <summary>
-    ''' The lane opens no shift and makes no cut in its last minutes (Tolerancia): while a test runs
-    ''' the three shifts are moved so that now is two hours into the first one. A float left in the
-    ''' drawer refuses the next shift change (frmCorte), so the test's floats count as withdrawn
-    ''' afterwards. Operaciones gives the cash operations stored since the case began.
+    ''' A float left in the drawer refuses the next shift change (frmCorte), so the test's floats
+    ''' count as withdrawn afterwards. Operaciones gives the cash operations stored since the case
+    ''' began.
     ''' </summary>
     Private NotInheritable Class Caso
         Implements IDisposable
@@ -26,11 +24,6 @@ Public Class OperacionesTests
             FondosRetirados()
             Dim ultimo = Carril.Ejecutar("Select Max(RetiroID) From Operacion").Rows(0)(0)
             _desde = If(IsDBNull(ultimo), 0, CInt(ultimo))
-            Dim inicio = Now.Date.AddHours(Now.Hour - 2)
-            For t = 0 To 2
-                Dim desde = inicio.AddHours(8 * t)
-                Carril.Ejecutar("Update Turno Set HoraInicio='" & desde.ToString("HHmmss") & "', HoraFinal='" & desde.AddHours(8).AddSeconds(-1).ToString("HHmmss") & "' Where TurnoID=" & (t + 1))
-            Next
         End Sub
 
         Public Function Operaciones(tipo As String) As DataTable
@@ -43,30 +36,17 @@ Public Class OperacionesTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             FondosRetirados()
-            Carril.Ejecutar("Update Turno Set HoraInicio='060000', HoraFinal='135959' Where TurnoID=1")
-            Carril.Ejecutar("Update Turno Set HoraInicio='140000', HoraFinal='215959' Where TurnoID=2")
-            Carril.Ejecutar("Update Turno Set HoraInicio='220000', HoraFinal='055959' Where TurnoID=3")
         End Sub
     End Class
 
-    ''' <summary>Clicks a control the way the operator does (labels have no PerformClick).</summary>
-    Private Shared Sub Pulsar(control As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>The seed's supervisor authorises the operation (Carril.SolicitarAutorizacion).</summary>
     Private Shared Sub Autorizar(carril As Carril)
-        carril.AlAbrir("frmLogin", Sub(f)
-                                       Dim login = DirectCast(f, frmLogin)
-                                       login.txtUsuario.Text = "2001"
-                                       login.txtPassword.Text = "4321"
-                                       login.btnAceptar.PerformClick()
-                                   End Sub)
+        carril.AlAbrir("frmLogin", AddressOf Carril.AutorizarJefe)
     End Sub
 
     ''' <summary>Picks an option of frmOpciones.</summary>
     Private Shared Sub Opcion(carril As Carril, etiqueta As String)
-        carril.AlAbrir("frmOpciones", Sub(f) Pulsar(f.Controls.Find(etiqueta, True)(0)))
+        carril.AlAbrir("frmOpciones", Sub(f) Pulsar(f, etiqueta))
     End Sub
 
     ''' <summary>
@@ -79,7 +59,7 @@ Public Class OperacionesTests
                                         If retiro.txtImporte.Enabled Then retiro.txtImporte.Text = importe
                                         retiro.txtID.Text = usuario
                                         retiro.txtPws.Text = password
-                                        If retiro.lblAceptar.Enabled Then Pulsar(retiro.lblAceptar)
+                                        If retiro.lblAceptar.Enabled Then Clic(retiro.lblAceptar)
                                         If estatus IsNot Nothing Then estatus.Add(retiro.lblautorizacion.Text & "|" & retiro.txtEstatus.Text)
                                         If retiro.Visible Then DirectCast(retiro.Controls.Find("btnCerrar", True)(0), Button).PerformClick()
                                     End Sub)
@@ -112,7 +92,7 @@ Public Class OperacionesTests
             Assert.True(carril.Control("btnConfiguracion").Enabled)
             ' The reprint panel prints one copy and hides.
             Assert.True(carril.Forma.PanelReImprimir.Visible)
-            Pulsar(carril.Forma.PicturePrinter)
+            Clic(carril.Forma.PicturePrinter)
             Assert.False(carril.Forma.PanelReImprimir.Visible)
             Assert.Equal("", CStr(carril.Campo("_cadenaBoleto")))
         End Using
@@ -187,22 +167,19 @@ Public Class OperacionesTests
             Realizar(carril, "lblFondo", "400")
             Dim mensaje As String = Nothing, habilitadas As String = Nothing, cancelable As Boolean = True
             carril.AlAbrir("frmLogin", Sub(f)
-                                           Dim login = DirectCast(f, frmLogin)
-                                           mensaje = login.lblMensaje.Text
-                                           login.txtUsuario.Text = "2001"
-                                           login.txtPassword.Text = "4321"
-                                           login.btnAceptar.PerformClick()
+                                           mensaje = DirectCast(f, frmLogin).lblMensaje.Text
+                                           Carril.AutorizarJefe(f)
                                        End Sub)
             carril.AlAbrir("frmOpciones", Sub(f)
                                               habilitadas = String.Join(",", {"lblRetiro", "lblFondo", "lblArqueo", "lblConfiguracion", "lblCerrar"}.Where(Function(n) f.Controls.Find(n, True)(0).Enabled))
-                                              Pulsar(f.Controls.Find("lblRetiro", True)(0))
+                                              Pulsar(f, "lblRetiro")
                                           End Sub)
             carril.AlAbrir("frmRetiro", Sub(f)
                                             Dim retiro = DirectCast(f, frmRetiro)
                                             cancelable = retiro.Controls.Find("btnCerrar", True)(0).Enabled
                                             retiro.txtID.Text = "1001"
                                             retiro.txtPws.Text = "1234"
-                                            Pulsar(retiro.lblAceptar)
+                                            Clic(retiro.lblAceptar)
                                         End Sub)
             ' As the shift-end timer asks for it when the float is still in the drawer (J6).
             Dim sesion = DirectCast(carril.Campo("_sesion"), Negocio.Entidades.Sesion)
@@ -234,9 +211,7 @@ Public Class OperacionesTests
                                                       Dim reimpresion = DirectCast(f, frmReImpresionFondo)
                                                       Dim grid = reimpresion.dgvLista
                                                       importes.AddRange(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CDec(r.Cells("Importe").Value)))
-                                                      grid.CurrentCell = grid.Rows(0).Cells("btn")
-                                                      GetType(frmReImpresionFondo).GetMethod("dgvLista_CellClick", BindingFlags.Instance Or BindingFlags.NonPublic).
-                                                          Invoke(reimpresion, {grid, New DataGridViewCellEventArgs(grid.Columns("btn").Index, 0)})
+                                                      PulsarCelda(reimpresion, grid, "dgvLista_CellClick", 0, "btn")
                                                       reimpresion.Close()
                                                   End Sub)
             Operar(carril)
@@ -279,36 +254,25 @@ Public Class OperacionesTests
 
 #Region "J43 incidencias, J44 terminal bancaria"
 
-    ''' <summary>Registers an incident as the operator does: Incidencias, then its button.</summary>
-    Private Shared Sub Incidencia(carril As Carril, alarmaID As Integer)
-        carril.AlAbrir("frmIncidencias", Sub(f) DirectCast(DirectCast(f, frmIncidencias).PanelIncidencias.Controls(alarmaID.ToString()), Button).PerformClick())
-        DirectCast(carril.Control("btnIncidencias"), Button).PerformClick()
-    End Sub
-
-    Private Shared Function UltimaAlarma() As Integer
-        Dim maximo = Carril.Ejecutar("Select Max(Consecutivo) From DetalleAlarma").Rows(0)(0)
-        Return If(IsDBNull(maximo), 0, CInt(maximo))
-    End Function
-
     Private Shared Function AlarmasDesde(consecutivo As Integer, alarmaID As Integer) As List(Of DataRow)
         Return Carril.Ejecutar("Select * From DetalleAlarma Where Consecutivo>" & consecutivo & " And AlarmaID=" & alarmaID & " Order By Consecutivo").Rows.Cast(Of DataRow)().ToList()
     End Function
 
     <Fact>
     Public Sub IncidenciaSeGuardaConElUltimoCruceYElNombreDeLaFoto()
-        Dim cruce = CInt(Carril.Ejecutar("Select IsNull(Max(Consecutivo),0) From AforoTemporal").Rows(0)(0))
+        Dim cruce = Ultimo("AforoTemporal")
         Using caso As New Caso(), carril As New Carril()
             Try
-                Dim alarmas = UltimaAlarma()
+                Dim alarmas = Ultimo("DetalleAlarma")
                 ' Leaving the picker records nothing.
                 carril.AlAbrir("frmIncidencias", Sub(f) DirectCast(f, frmIncidencias).btnCancelar.PerformClick())
                 DirectCast(carril.Control("btnIncidencias"), Button).PerformClick()
-                Assert.Equal(alarmas, UltimaAlarma())
+                Assert.Equal(alarmas, Ultimo("DetalleAlarma"))
 
                 Carril.Ejecutar("Insert Into AforoTemporal (CasetaID, FechaOperacion, TurnoID, HoraEvento, CarrilID, Cuerpo, Secuencial, Folio, VehiculoID_CR, " &
                                 "TipoVehiculo_CR, Importe_CR, ImporteEE_CR, PagoID, UsuarioID, Fecha) Values (1, '2026-01-02', 1, '10:00:00', 1, 'A', 77, 77, " &
                                 "'T01', 'A', 50, 0, 'NOR', 1001, '2026-01-02 10:00:00')")
-                Incidencia(carril, 20)
+                RegistrarIncidencia(carril, 20)
                 Dim fila = AlarmasDesde(alarmas, 20).Single()
                 Assert.StartsWith("INCIDENCIA EN CARRIL-Evento:77; Clase:T01A NOR-", CStr(fila("Descripcion")))
                 Assert.Contains("Carril: 1A-Turno: ", CStr(fila("Descripcion")))
@@ -318,7 +282,7 @@ Public Class OperacionesTests
 
                 ' A plain record (TipoID 0) keeps its text and no photo; 22 and 23 ask for a report.
                 Carril.Ejecutar("Insert Into Alarma (AlarmaID, TipoID, Descripcion) Values (22, 0, 'FALLA DE CARRIL')")
-                Incidencia(carril, 22)
+                RegistrarIncidencia(carril, 22)
                 fila = AlarmasDesde(alarmas, 22).Single()
                 Assert.StartsWith("FALLA DE CARRIL-", CStr(fila("Descripcion")))
                 Assert.Equal("NA", CStr(fila("Folio")))
@@ -335,8 +299,8 @@ Public Class OperacionesTests
         Carril.Ejecutar("Insert Into Alarma (AlarmaID, TipoID, Descripcion) Values (90, 4, 'BOLETO DE PRUEBA')")
         Try
             Using caso As New Caso(), carril As New Carril()
-                Dim alarmas = UltimaAlarma()
-                Incidencia(carril, 90)
+                Dim alarmas = Ultimo("DetalleAlarma")
+                RegistrarIncidencia(carril, 90)
                 Assert.StartsWith("BOLETO PRUEBA" & vbNewLine & "Pza: 1 Plaza Uno", carril.Forma.txtResultado.Text)
                 Assert.Matches("CR:1001 ANA +CAJERA", carril.Forma.txtResultado.Text)
                 Dim fila = AlarmasDesde(alarmas, 90).Single()
@@ -359,10 +323,7 @@ Public Class OperacionesTests
         Try
             Using caso As New Caso(), carril As New Carril()
                 ' The start-up login thread: the configuration names no terminal user.
-                Dim fin = Now.AddSeconds(5)
-                While EstadoTPV() = "/0" AndAlso Now < fin
-                    Carril.Esperar(50)
-                End While
+                EsperarHasta(Function() EstadoTPV() <> "/0")
                 Assert.Equal("NOTOK/60", EstadoTPV())
                 Assert.Equal(Drawing.Color.Red, carril.Forma.lblTPV.BackColor)
 
@@ -370,8 +331,8 @@ Public Class OperacionesTests
                 Dim ini = DirectCast(carril.Campo("_iniLog"), Negocio.Entidades.Ini)
                 ini.UsuarioTPV = "carril1"
                 ini.PasswordTPV = "clave1"
-                Dim alarmas = UltimaAlarma()
-                Incidencia(carril, 66)
+                Dim alarmas = Ultimo("DetalleAlarma")
+                RegistrarIncidencia(carril, 66)
                 Assert.Equal("OK/59", EstadoTPV())
                 Assert.Equal(Drawing.Color.Green, carril.Forma.lblTPV.BackColor)
                 Assert.Equal("Reeconexion TPV.", CStr(AlarmasDesde(alarmas, 66).Single()("Descripcion")))
@@ -388,15 +349,15 @@ Public Class OperacionesTests
             Program.User = "carril1"
             Program.Pass = "clave1"
             carril.Fijar("_numeroAutorizacion", "654321")
-            Dim alarmas = UltimaAlarma()
+            Dim alarmas = Ultimo("DetalleAlarma")
 
             ' The bank declines: nothing is printed or recorded.
-            Incidencia(carril, 65)
+            RegistrarIncidencia(carril, 65)
             Assert.Contains(carril.Avisos, Function(a) a.Contains("Credenciales TPV incorrectas."))
             Assert.Empty(AlarmasDesde(alarmas, 65))
 
             Program.cpIntegraEMV.AprobarSiguienteOperacion("654321")
-            Incidencia(carril, 65)
+            RegistrarIncidencia(carril, 65)
             Assert.Contains("AUTORIZACION 654321", Program.cpIntegraEMV.VoucherImpreso)
             Assert.Equal("Reeimpresión voucher.", CStr(AlarmasDesde(alarmas, 65).Single()("Descripcion")))
             Assert.Equal("", CStr(carril.Campo("_numeroAutorizacion")))
@@ -405,13 +366,13 @@ Public Class OperacionesTests
 
     <Fact>
     Public Sub ConsultaDeTransaccionMuestraLaRespuestaDelBanco()
-        Dim alarmas = UltimaAlarma()
+        Dim alarmas = Ultimo("DetalleAlarma")
         Try
             Using caso As New Caso(), carril As New Carril()
                 ' As a card payment leaves the lane: its reference and payment date.
                 carril.Fijar("_referencia", "REF123")
                 carril.Fijar("_fechaPago", "2026-01-02 10:00:00")
-                Incidencia(carril, 69)
+                RegistrarIncidencia(carril, 69)
                 Assert.Contains(carril.Avisos, Function(a) a.Contains("Sin operaciones con referencia REF123 el 02/01/2026"))
                 Assert.Equal("", CStr(carril.Campo("_referencia")))
                 Assert.Single(AlarmasDesde(alarmas, 69))

@@ -1,6 +1,4 @@
-Imports System.Reflection
 Imports System.Windows.Forms
-Imports MySqlConnector
 Imports Peaje
 
 ''' <summary>
@@ -119,35 +117,12 @@ Public Class TelepeajeTests
         carril.Llamar("tmrLecturasTag_Tick", Nothing, EventArgs.Empty)
     End Sub
 
-    Private Shared Sub Clic(control As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>Answers a dialog; it is closed afterwards even when the answer fails, so the test goes on.</summary>
-    Private Shared Sub Contestar(dialogo As Form, respuesta As Action)
-        Try
-            respuesta()
-        Finally
-            If dialogo.Visible Then dialogo.Close()
-        End Try
-    End Sub
-
     Private Shared Function Diagnostico(carril As Carril) As String
         Return String.Join(vbLf, carril.Avisos) & vbLf & carril.Forma.txtTexto.Text & vbLf & carril.Forma.txtEstatusNFC.Text & vbLf & carril.Forma.lblmsjTelepeaje.Text & vbLf & carril.Forma.lblEstatus.Text
     End Function
 
     Private Shared Sub Tick(carril As Carril, temporizador As String)
         carril.Llamar(temporizador & "_Tick", Nothing, EventArgs.Empty)
-    End Sub
-
-    ''' <summary>
-    ''' The plaza's MySQL server linked to the lane, on peaje_remoto of the test's own server: on a
-    ''' lane its address is in encrypted device fields, which are never decoded here.
-    ''' </summary>
-    Private Shared Sub EnlazarServidorPlaza(carril As Carril)
-        Dim cadena As New MySqlConnectionStringBuilder(Configuration.ConfigurationManager.ConnectionStrings("PeajeLocal").ConnectionString)
-        cadena.Database = "peaje_remoto"
-        carril.Fijar("_transaciones", New Negocio.Transacciones(Nothing, cadena.ConnectionString, False))
     End Sub
 
     ''' <summary>The resident payment type CRE (crossings of the padrón), as the plaza configures it.</summary>
@@ -374,28 +349,28 @@ Public Class TelepeajeTests
             EnLista(Tag, 500)
             EnLista(OtroTag, 500)
             Using carril As New Carril()
-                    carril.AlAbrir("frmPago", Sub(f) Contestar(f, Sub() DirectCast(f, frmPago).txtTagID.Text = Lectura))
-                    Clic(carril.Forma.lblAuto)
-                    Carril.Esperar(300)
-                    Assert.True(Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & Tag & "'").Rows.Count > 0, String.Join(vbLf, carril.Avisos))
-                    Dim fila = Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & Tag & "'").Rows(0)
-                    Assert.Equal("IAV", fila("PagoID"))
-                    Assert.Equal("T01", fila("VehiculoID_CR"))
+                carril.AlAbrir("frmPago", Sub(f) DirectCast(f, frmPago).txtTagID.Text = Lectura)
+                Clic(carril.Forma.lblAuto)
+                Carril.Esperar(300)
+                Assert.True(Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & Tag & "'").Rows.Count > 0, String.Join(vbLf, carril.Avisos))
+                Dim fila = Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & Tag & "'").Rows(0)
+                Assert.Equal("IAV", fila("PagoID"))
+                Assert.Equal("T01", fila("VehiculoID_CR"))
 
-                    AbrirAntena(carril)
-                    LeerAntena(carril, "CPFI876543210000")
-                    Tick(carril, "tmrLectura")
-                    Assert.True(OtroTag = carril.Forma.lblTagValido0.Text, Diagnostico(carril))
-                    carril.AlAbrir("frmPago", Sub(f) Contestar(f, Sub()
-                                                                    Dim pago = DirectCast(f, frmPago)
-                                                                    pago.txtTagID1.Text = carril.Forma.lblTagValido0.Text
-                                                                    Clic(pago.lblIAV)
-                                                                End Sub))
-                    Clic(carril.Forma.lblAuto)
-                    Carril.Esperar(300)
-                    Assert.True(Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & OtroTag & "'").Rows.Count > 0, Diagnostico(carril))
-                    fila = Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & OtroTag & "'").Rows(0)
-                    Assert.Equal("IAV", fila("PagoID"))
+                AbrirAntena(carril)
+                LeerAntena(carril, "CPFI876543210000")
+                Tick(carril, "tmrLectura")
+                Assert.True(OtroTag = carril.Forma.lblTagValido0.Text, Diagnostico(carril))
+                carril.AlAbrir("frmPago", Sub(f)
+                                              Dim pago = DirectCast(f, frmPago)
+                                              pago.txtTagID1.Text = carril.Forma.lblTagValido0.Text
+                                              Clic(pago.lblIAV)
+                                          End Sub)
+                Clic(carril.Forma.lblAuto)
+                Carril.Esperar(300)
+                Assert.True(Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & OtroTag & "'").Rows.Count > 0, Diagnostico(carril))
+                fila = Carril.Ejecutar("Select * From AforoTemporal Where NumeroTarjeta='" & OtroTag & "'").Rows(0)
+                Assert.Equal("IAV", fila("PagoID"))
             End Using
         End Using
     End Sub
@@ -531,10 +506,11 @@ Public Class TelepeajeTests
                 ' answering, nothing is charged and polling goes on.
                 DirectCast(carril.Campo("_pagoNCF"), Negocio.Entidades.PagoNFC).SuperiorActivo = True
                 Dim estatusTag As String = Nothing
-                carril.AlAbrir("frmPago", Sub(f) Contestar(f, Sub()
-                                                                    Tick(carril, "TmrNFC")
-                                                                    estatusTag = DirectCast(f, frmPago).lblEstatusTag.Text
-                                                                End Sub))
+                carril.AlAbrir("frmPago", Sub(f)
+                                              Tick(carril, "TmrNFC")
+                                              estatusTag = DirectCast(f, frmPago).lblEstatusTag.Text
+                                              f.Close()
+                                          End Sub)
                 Clic(carril.Forma.lblAuto)
                 Carril.Esperar(300)
                 Assert.NotNull(estatusTag)
@@ -563,12 +539,14 @@ Public Class TelepeajeTests
             Using carril As New Carril()
                 EnlazarServidorPlaza(carril)
                 Piso(carril, "T01")
-                carril.AlAbrir("frmIncidencias", Sub(f) Contestar(f, Sub() DirectCast(DirectCast(f, frmIncidencias).PanelIncidencias.Controls("90"), Button).PerformClick()))
-                carril.Llamar("btnIncidencias_Click", Nothing, EventArgs.Empty)
+                RegistrarIncidencia(carril, 90)
                 Assert.Equal("Coloca el Tag en el Lector", carril.Forma.txtEstatusNFC.Text)
 
                 Dim consulta As DataTable = Nothing
-                carril.AlAbrir("frmConsultaTag", Sub(f) Contestar(f, Sub() consulta = DirectCast(DirectCast(f, frmConsultaTag).dgvTag.DataSource, DataTable)))
+                carril.AlAbrir("frmConsultaTag", Sub(f)
+                                                     consulta = DirectCast(DirectCast(f, frmConsultaTag).dgvTag.DataSource, DataTable)
+                                                     f.Close()
+                                                 End Sub)
                 carril.Llamar("ProcesarCodigoBarras", Residente & vbCr)
                 Carril.Esperar(300)
                 Assert.NotNull(consulta)
@@ -595,8 +573,7 @@ Public Class TelepeajeTests
             Using carril As New Carril()
                 AbrirAntena(carril)
                 Piso(carril, "T01")
-                carril.AlAbrir("frmIncidencias", Sub(f) Contestar(f, Sub() DirectCast(DirectCast(f, frmIncidencias).PanelIncidencias.Controls("91"), Button).PerformClick()))
-                carril.Llamar("btnIncidencias_Click", Nothing, EventArgs.Empty)
+                RegistrarIncidencia(carril, 91)
                 Assert.True(carril.Forma.txtTagIDManual.Visible)
 
                 ' The on-screen keyboard writes into the manual tag box.
@@ -643,11 +620,12 @@ Public Class TelepeajeTests
                 Assert.Equal(OtroTag, carril.Forma.lblTagValido0.Text)
 
                 ' The payment dialog's refresh icon does the same while a second tag is listed.
-                carril.AlAbrir("frmPago", Sub(f) Contestar(f, Sub()
-                                                                Dim pago = DirectCast(f, frmPago)
-                                                                pago.txtTagID2.Text = carril.Forma.lblTagValido1.Text
-                                                                Clic(pago.PictureRefreshTLP)
-                                                            End Sub))
+                carril.AlAbrir("frmPago", Sub(f)
+                                              Dim pago = DirectCast(f, frmPago)
+                                              pago.txtTagID2.Text = carril.Forma.lblTagValido1.Text
+                                              Clic(pago.PictureRefreshTLP)
+                                              pago.Close()
+                                          End Sub)
                 Clic(carril.Forma.lblAuto)
                 Carril.Esperar(300)
                 Tick(carril, "tmrLectura")

@@ -14,13 +14,9 @@ Public Class TurnoTests
 
 #Region "Helpers"
 
-    ''' <summary>
-    ''' Tolerancia 0: the lane never refuses a shift near its end, whatever the time of day the
-    ''' test runs (the harness also moves the shifts for the lanes it starts; the auditor's lane
-    ''' is started by its test). Extra Carril settings of the case may follow.
-    ''' </summary>
-    Private Shared Sub Preparar(Optional ajustes As String = "")
-        Carril.Ejecutar("Update Carril Set Tolerancia=0" & If(ajustes = "", "", ", " & ajustes))
+    ''' <summary>The Carril settings of a case (Restaurar puts the seed's back).</summary>
+    Private Shared Sub Preparar(ajustes As String)
+        Carril.Ejecutar("Update Carril Set " & ajustes)
     End Sub
 
     ''' <summary>The seed's lane settings the tests change.</summary>
@@ -29,16 +25,6 @@ Public Class TurnoTests
                         "TLPCorteAutomatico=0, SolicitarAutorizacion=1, AccionRemoto=0, Activo=1")
         Carril.Ejecutar("Update Caseta Set EsActivo=1")
         Carril.Ejecutar("Update Plazas Set MostrarCancelados=0")
-    End Sub
-
-    ''' <summary>
-    ''' Makes a lane the test starts itself the program's default frmCarril, as OnCreateMainForm
-    ''' does (the harness does so for the lanes it starts), so that frmCorte reaches it.
-    ''' </summary>
-    Private Shared Sub HacerPrincipal(forma As frmCarril)
-        Dim proyecto = GetType(frmCarril).Assembly.GetType("Peaje.My.MyProject")
-        Dim formas = proyecto.GetProperty("Forms", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing)
-        formas.GetType().GetField("m_frmCarril", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(formas, forma)
     End Sub
 
     Private Shared Function Sesion(carril As Carril) As Sesion
@@ -122,17 +108,16 @@ Public Class TurnoTests
     <Fact>
     Public Sub AuditorAbreElCarrilEnModoAuditoriaYSuCorteReiniciaElCarril()
         Carril.Ejecutar("Update DetalleTurno Set Cerrado=1")
-        Preparar()
+        ' The harness moves the shifts away from their end only for the lanes it starts itself: this
+        ' one opens its shift with no tolerance instead.
+        Carril.Ejecutar("Update Carril Set Tolerancia=0")
         Dim forma As New frmCarril()
         Try
             Using carril As New Carril(forma)
-                HacerPrincipal(forma)
-                ' What frmCarril_Load runs before the licence (its configuration, then the
-                ' auditor's start screen it shows when Configuracion.XML sets IniciarAuditor=1),
-                ' and what the harness runs after the licence.
-                GetType(Form).GetEvent("Load").RemoveEventHandler(forma, [Delegate].CreateDelegate(GetType(EventHandler), forma, "frmCarril_Load"))
-                forma.Show()
-                carril.Llamar("CargarConfiguracion")
+                ' What frmCarril_Load runs: its configuration before the licence, the auditor's
+                ' start screen it shows when Configuracion.XML sets IniciarAuditor=1, and (Iniciar)
+                ' what it runs after the licence.
+                carril.Mostrar()
                 carril.AlAbrir("frmInicio", Sub(f)
                                                 Dim inicio = DirectCast(f, frmInicio)
                                                 inicio.txtUsr.Text = "2001"
@@ -143,16 +128,12 @@ Public Class TurnoTests
                 Assert.True(pantalla._procesar)
                 Assert.Equal({"1", "1", "1001", "1234", "2001", "4321", "0"}, pantalla._lista.Cast(Of Object).Select(Function(v) CStr(v)).ToArray())
                 carril.Fijar("_listaAuditoria", pantalla._lista)
-                carril.Fijar("_conexionDatos", New Negocio.ConexionDatos(True, 0))
-                carril.Fijar("_conexionTLP", New Negocio.ConexionDatos(True, 1))
-                carril.Fijar("_conexionResidente", New Negocio.ConexionDatos(True, 2))
-                carril.Llamar("inicializar")
-                carril.Llamar("CrearBotonesPago")
-                carril.Fijar("_cargado", True)
+                ' The shift dialog fills and sends itself for the auditor's cashier.
+                carril.AlAbrir("frmCorte", Sub(f) SiSigueAbierto(carril, f, 10, AddressOf Carril.AbrirTurno))
+                carril.Iniciar()
 
-                ' The shift dialog filled and sent itself for the auditor's cashier.
                 Assert.True(Sesion(carril).EsAuditor)
-                Assert.DoesNotContain(carril.Avisos, Function(a) a.StartsWith("frmCorte:"))
+                Assert.DoesNotContain(carril.Avisos, Function(a) a.StartsWith("Sin respuesta"))
                 Assert.Contains(carril.Avisos, Function(a) a.StartsWith("frmAviso: Carril abierto"))
                 Dim abierto = UltimoTurno()
                 Assert.Equal(1001, CInt(abierto("UsuarioID")))
@@ -216,7 +197,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub CajeroYJefeDeTurnoAbrenElTurno()
-        Preparar()
         Try
             Using carril As New Carril()
                 Dim turno = UltimoTurno()
@@ -241,7 +221,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub DialogoDeTurnoRechazaClavesInvalidasYSePuedeCancelar()
-        Preparar()
         Try
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()("DetalleTurnoID")
@@ -270,8 +249,7 @@ Public Class TurnoTests
     <Fact>
     Public Sub CercaDelFinDelTurnoNoSeAbreNiSeCortaElTurno()
         ' A tolerance longer than any shift: the lane is always within it of the shift's end.
-        Preparar()
-        Carril.Ejecutar("Update Carril Set Tolerancia=1500")
+        Preparar("Tolerancia=1500")
         Try
             Using carril As New Carril()
                 Assert.DoesNotContain(carril.Avisos, Function(a) a.StartsWith("frmCorte:"))
@@ -400,7 +378,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub SinForzarCorteElFinDeTurnoSoloParpadea()
-        Preparar()
         Try
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()("DetalleTurnoID")
@@ -470,6 +447,8 @@ Public Class TurnoTests
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()
                 Assert.Equal(1001, CInt(abierto("UsuarioID")))
+                ' The shift dialog fills and sends itself; the seed's cashier answers only if it stays open.
+                carril.AlAbrir("frmCorte", Sub(f) SiSigueAbierto(carril, f, 10, AddressOf Carril.AbrirTurno))
                 carril.Avisos.Clear()
                 Sesion(carril).FecHrDebeCerrar = Now.AddSeconds(-1)
                 carril.Llamar("tmrCorte_Tick", Nothing, EventArgs.Empty)
@@ -478,8 +457,7 @@ Public Class TurnoTests
                 Dim nuevo = UltimoTurno()
                 Assert.Equal(50005, CInt(nuevo("UsuarioID")))
                 Assert.False(CBool(nuevo("Cerrado")))
-                ' Nobody answered a dialog: the shift dialog filled and sent itself.
-                Assert.DoesNotContain(carril.Avisos, Function(a) a.StartsWith("frmCorte:"))
+                Assert.DoesNotContain(carril.Avisos, Function(a) a.StartsWith("Sin respuesta"))
                 Assert.Contains(carril.Avisos, Function(a) a.StartsWith("frmAviso: Carril abierto el día"))
             End Using
         Finally
@@ -495,7 +473,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub PlazaCierraYAbreElTurnoPorUdp()
-        Preparar()
         Try
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()("DetalleTurnoID")
@@ -529,7 +506,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub DatagramaConClavesInvalidasNoCortaElTurno()
-        Preparar()
         Try
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()("DetalleTurnoID")
@@ -590,7 +566,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub CierreDelProgramaDejaElCarrilCerradoYLoRegistra()
-        Preparar()
         Try
             Using carril As New Carril()
                 ' FormClosing runs FinalizarSesion: CerrarFormulario, then End. The test runs the
@@ -611,7 +586,6 @@ Public Class TurnoTests
 
     <Fact>
     Public Sub CodigosOcultosDelTecnicoEnElDialogoDeTurno()
-        Preparar()
         Try
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()("DetalleTurnoID")
