@@ -110,12 +110,8 @@ Partial Public Class ConexionDatos
     Public Function ActualizarAforoTemporal_EAP(tabla As String, vehiculoID_EAP As String, tipoVehiculo_EAP As String, importe_EAP As Decimal,
                                                 tipoEje_EAP As String, cantidadEje_EAP As Integer, tarifaEE_EAP As Decimal, consecutivo As Integer,
                                                 importeEE_EAP As Decimal, fechaDeteccionEAP As Object) As Exception
-        Return Ejecutar("UPDATE " & tabla & " SET VehiculoID_EAP=@VehiculoID_EAP, TipoVehiculo_EAP=@TipoVehiculo_EAP, Importe_EAP=@Importe_EAP, " &
-                        "TipoEje_EAP=@TipoEje_EAP, CantidadEje_EAP=@CantidadEje_EAP, TarifaEE_EAP=@TarifaEE_EAP, ImporteEE_EAP=@ImporteEE_EAP, " &
-                        "FechaDeteccionEAP=@FechaDeteccionEAP WHERE Consecutivo=@Consecutivo",
-                        "@VehiculoID_EAP", vehiculoID_EAP, "@TipoVehiculo_EAP", tipoVehiculo_EAP, "@Importe_EAP", importe_EAP,
-                        "@TipoEje_EAP", tipoEje_EAP, "@CantidadEje_EAP", cantidadEje_EAP, "@TarifaEE_EAP", tarifaEE_EAP,
-                        "@ImporteEE_EAP", importeEE_EAP, "@FechaDeteccionEAP", fechaDeteccionEAP, "@Consecutivo", consecutivo)
+        Return ActualizarEAP(tabla, "Consecutivo", consecutivo, vehiculoID_EAP, tipoVehiculo_EAP, importe_EAP, tipoEje_EAP, cantidadEje_EAP,
+                             tarifaEE_EAP, importeEE_EAP, fechaDeteccionEAP)
     End Function
 
     ''' <summary>
@@ -124,12 +120,20 @@ Partial Public Class ConexionDatos
     Public Function ActualizarAforo(tabla As String, vehiculoID_EAP As String, tipoVehiculo_EAP As String, importe_EAP As Decimal,
                                     tipoEje_EAP As String, cantidadEje_EAP As Integer, tarifaEE_EAP As Decimal, importeEE_EAP As Decimal,
                                     fechaDeteccionEAP As Object, fechaMarcacionCR As Object) As Exception
+        Return ActualizarEAP(tabla, "FechaMarcacionCR", fechaMarcacionCR, vehiculoID_EAP, tipoVehiculo_EAP, importe_EAP, tipoEje_EAP, cantidadEje_EAP,
+                             tarifaEE_EAP, importeEE_EAP, fechaDeteccionEAP)
+    End Function
+
+    ''' <summary>Writes the exit detection's columns of tabla on the crossings whose column columna holds valor.</summary>
+    Private Function ActualizarEAP(tabla As String, columna As String, valor As Object, vehiculoID_EAP As String, tipoVehiculo_EAP As String,
+                                   importe_EAP As Decimal, tipoEje_EAP As String, cantidadEje_EAP As Integer, tarifaEE_EAP As Decimal,
+                                   importeEE_EAP As Decimal, fechaDeteccionEAP As Object) As Exception
         Return Ejecutar("UPDATE " & tabla & " SET VehiculoID_EAP=@VehiculoID_EAP, TipoVehiculo_EAP=@TipoVehiculo_EAP, Importe_EAP=@Importe_EAP, " &
                         "TipoEje_EAP=@TipoEje_EAP, CantidadEje_EAP=@CantidadEje_EAP, TarifaEE_EAP=@TarifaEE_EAP, ImporteEE_EAP=@ImporteEE_EAP, " &
-                        "FechaDeteccionEAP=@FechaDeteccionEAP WHERE FechaMarcacionCR=@FechaMarcacionCR",
+                        "FechaDeteccionEAP=@FechaDeteccionEAP WHERE " & columna & "=@Valor",
                         "@VehiculoID_EAP", vehiculoID_EAP, "@TipoVehiculo_EAP", tipoVehiculo_EAP, "@Importe_EAP", importe_EAP,
                         "@TipoEje_EAP", tipoEje_EAP, "@CantidadEje_EAP", cantidadEje_EAP, "@TarifaEE_EAP", tarifaEE_EAP,
-                        "@ImporteEE_EAP", importeEE_EAP, "@FechaDeteccionEAP", fechaDeteccionEAP, "@FechaMarcacionCR", fechaMarcacionCR)
+                        "@ImporteEE_EAP", importeEE_EAP, "@FechaDeteccionEAP", fechaDeteccionEAP, "@Valor", valor)
     End Function
 
     ''' <summary>
