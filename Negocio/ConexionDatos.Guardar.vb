@@ -159,7 +159,9 @@ Partial Public Class ConexionDatos
 
     ''' <summary>
     ''' Queues a detected vehicle (DetectadosPRE, with its copy in DetectadosPRELog); its key goes
-    ''' to _ultimoID and _respuestaID is 1 when both rows were written.
+    ''' to _ultimoID and _respuestaID is 1 when both rows were written. The row is queued with no
+    ''' tag: the crossing's tag validation attaches one later (GuardarDetectadosTelepeaje), so the tag
+    ''' fields the lane's reused object still holds from an earlier vehicle are not written.
     ''' </summary>
     Public Sub GuardarDetectadosPRE(detectado As DetectadoPRE)
         Dim columnas As Object() = {"VehiculoID_ECT", detectado.VehiculoID_ECT, "TipoVehiculo_ECT", detectado.TipoVehiculo_ECT,
@@ -168,7 +170,7 @@ Partial Public Class ConexionDatos
             "TipoVehiculo_CR", detectado.TipoVehiculo_CR, "Importe_CR", detectado.Importe_CR, "TarifaEE_CR", detectado.TarifaEE_CR,
             "TipoEje_CR", detectado.TipoEje_CR, "CantidadEje_CR", detectado.CantidadEje_CR, "ImporteEE_CR", detectado.ImporteEE_CR,
             "FechaDeteccionECT", detectado.FechaDeteccionECT, "FechaMarcacionCR", detectado.FechaMarcacionCR, "Procesado", detectado.Procesado,
-            "TagID", detectado.TagID, "EstatusTag", detectado.EstatusTag, "DescripcionTag", detectado.DescripcionTag, "SaldoTag", detectado.SaldoTag}
+            "TagID", "", "EstatusTag", False, "DescripcionTag", "", "SaldoTag", 0D}
         If Insertar("DetectadosPRE", columnas) IsNot Nothing Then Return
         Dim id As Long = 0
         If Maximo("SELECT MAX(DetectadosPREID) FROM DetectadosPRE", id) IsNot Nothing Then

@@ -383,9 +383,11 @@ Partial Public Class frmCarril
 
     Private Sub _socketPisoEAP_DatosRecibidos(datos As String) Handles _socketPisoEAP.DatosRecibidos
         Try
-            While _textoPisoEAP.Length > 0
+            While _textoPisoEAP.Length > 0 Or _strDataEAP.Length > 0
             End While
-            _textoPisoEAP = datos & Chr(13) & Chr(10)
+            ' A POS lane's reading is processed by TmrPOS_Tick (DetectarEAP), a PRE lane's by
+            ' tmrPisoEAPSocket_Tick (DetectarVehiculoEAP).
+            If _sesion.Aforo = "POS" Then _strDataEAP = datos & Chr(13) & Chr(10) Else _textoPisoEAP = datos & Chr(13) & Chr(10)
         Catch ex As Exception
             MostrarExcepcion("Falla escucha socket causa: " & ex.ToString, 2)
         End Try

@@ -118,9 +118,9 @@ Partial Public Class frmCarril
             Dim txt As String = Now().ToString("yyyy-MM-dd HH:mm:ss") & Space(5) & "Recibe:" & Space(5) & cadena
             GuardarLogTarjeta(txt)
             Dim primerCaracter As String = ""
-            ' Strings containing "rele" skip this scan. Because of Option Compare Text, the match
-            ' ignores case.
-            If Not InStr(cadena, "rele", CompareMethod.Text) > 0 Then
+            ' Strings containing "rele", and the tag panel's "EP" signals, skip this scan. Because
+            ' of Option Compare Text, the match ignores case.
+            If Not InStr(cadena, "rele", CompareMethod.Text) > 0 And Not InStr(cadena, "EP", CompareMethod.Text) > 0 Then
 
                 Dim c As String = cadena.Trim()
                 For Each caracter As Char In c

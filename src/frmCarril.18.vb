@@ -122,6 +122,8 @@ Partial Public Class frmCarril
                     _sesion.CasetaIDAlterna = ""
                     _sesion.CarrilIDAlterno = 0
                     _sesion.Aforo = CStr(row("Aforo"))
+                    ' A POS lane hears its post-booth classifier through TmrPOS_Tick.
+                    tmrPisoPos.Enabled = (_sesion.Aforo = "POS")
                     _sesion.MostrarDisplay = CBool(row("MostrarDisplay"))
                     _sesion.MostrarMarcacion = CBool(row("MostrarMarcacion"))
                     _sesion.Mini = CBool(IIf(IsDBNull(row("Mini")), False, row("Mini")))

@@ -24,18 +24,18 @@ Partial Public Class frmCarril
 #Region "Procedimientos"
     ''' <summary>
     ''' Runs on the serial port's own thread, not the UI thread. The empty loop exits only once
-    ''' _cadenaPisoEAP is empty, so a reading that has not been cleared is never overwritten by the
-    ''' next one.
+    ''' _cadenaPisoEAP and _strDataEAP are empty, so a reading that has not been cleared is never
+    ''' overwritten by the next one.
     ''' </summary>
     Private Sub PuertoPisoEAP_DataReceived(sender As System.Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles PuertoPisoEAP.DataReceived
         Try
-            While _cadenaPisoEAP.Length > 0
+            While _cadenaPisoEAP.Length > 0 Or _strDataEAP.Length > 0
 
             End While
 
             ' ReadExisting returns only what is buffered at this moment, so one sensor message can
-            ' arrive split across several events.
-            _cadenaPisoEAP = PuertoPisoEAP.ReadExisting
+            ' arrive split across several events. A POS lane's reading goes to TmrPOS_Tick.
+            If _sesion.Aforo = "POS" Then _strDataEAP = PuertoPisoEAP.ReadExisting Else _cadenaPisoEAP = PuertoPisoEAP.ReadExisting
 
         Catch Excepcion As Exception
             Dim _archivo As New LogTxt

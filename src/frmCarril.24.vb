@@ -52,8 +52,10 @@ Partial Public Class frmCarril
                 ' the Catch.
                 Select Case Mid(Entrada, 1, 1)
                     Case "T" 'Vehículo clase 1
-                        ' Only three-character inputs are mapped. Longer or shorter ones leave the
-                        ' classification empty.
+                        ' Three-character frames are mapped. A longer input is already a full
+                        ' class, as the simulator (frmPruebas) sends it, and is taken as it is.
+                        ' Shorter ones leave the classification empty.
+                        If Len(Entrada) > 3 Then _clasificacionVehicular = Entrada
                         If Len(Entrada) = 3 Then
                             Select Case Entrada 'Clasificación vehicular
                                 Case "T1M"

@@ -553,6 +553,7 @@ Public Class CobroTests
                      Clic(carril.Forma.btnReclasificacion)
                      Assert.Equal("T04C", carril.Forma.lblVehiculoPRE.Text)
                      Assert.Equal("120.00", carril.Forma.lblTarifa.Text)
+                     Assert.Equal("Reclasificado", carril.Forma.btnReclasificacion.Text)
                      Clic(carril.Forma.PictureVehiculoDetectado)
                      Dim cruce = CrucesDesde("Aforo", aforo).Single()
                      Assert.Equal("T02", cruce("VehiculoID_ECT"))

@@ -28,7 +28,7 @@ Public Class DispositivosTests
     End Sub
 
     ''' <summary>
-    ''' Starts the lane linked to the board; the lane drops the link quietly before the board goes.
+    ''' Starts the lane linked to the board; the lane drops its links quietly before the devices go.
     ''' </summary>
     Private Shared Sub ConTablero(preparar As String, restaurar As String, prueba As Action(Of Carril, Equipo))
         Using tablero = Equipo.Tarjeta()
@@ -39,6 +39,7 @@ Public Class DispositivosTests
                                  prueba(carril, tablero)
                              Finally
                                  carril.Forma._socketTarjeta.Desconectar()
+                                 carril.Forma._socketPisoEAP.Desconectar()
                              End Try
                          End Using
                      End Sub)
@@ -110,13 +111,18 @@ Public Class DispositivosTests
                        Dim alarmas = Ultimo("DetalleAlarma")
                        Dim aforo = Ultimo("Aforo")
                        carril.Llamar("InsertarDetectadosPRE", "T02C")
+                       carril.Llamar("InsertarDetectadosPRE", "T04B")
                        tablero.Limpiar()
                        tablero.Enviar("$000" & vbCrLf)
                        EsperarHasta(Function() AlarmasDesde(alarmas).Contains(50))
                        Assert.Equal("OK", Valor("Select Estatus From EstadoDispositivos Where ID=9"))
                        ' The exit loop with no paid crossing pending books the queued vehicle as an evader.
                        tablero.Enviar("E1" & vbCrLf)
-                       EsperarHasta(Function() CInt(Valor("Select Count(*) From DetectadosPRE")) = 0)
+                       EsperarHasta(Function() CInt(Valor("Select Count(*) From DetectadosPRE")) = 1)
+                       ' The tag panel's signal books nobody (this lane doesn't operate by tag).
+                       tablero.Enviar("EP1" & vbCrLf)
+                       EsperarHasta(Function() carril.Forma.TextBox1.Text.Contains("EP1"))
+                       Assert.Equal("T04", Valor("Select VehiculoID_ECT From DetectadosPRE"))
                        Dim fila = Carril.Ejecutar("Select PagoID, VehiculoID_ECT From Aforo Where Consecutivo>" & aforo).Rows.Cast(Of DataRow)().Single()
                        Carril.Ejecutar("Delete From Aforo Where Consecutivo>" & aforo)
                        Assert.Equal("ELU", fila("PagoID"))
@@ -146,28 +152,46 @@ Public Class DispositivosTests
                    End Sub)
     End Sub
 
+    ''' <summary>A charged crossing of a POS lane, waiting for the post-booth class.</summary>
+    Private Const CruceCobrado As String = "Insert Into AforoTemporal (CasetaID, FechaOperacion, TurnoID, CarrilID, Cuerpo, Secuencial, Folio, VehiculoID_CR, " &
+        "TipoVehiculo_CR, Importe_CR, PagoID, Pagado, Fecha) Values (1, CURDATE(), 1, 1, 'A', 1, 1, 'T02', 'B', 90, 'NOR', 0, NOW())"
+
     <Fact>
     Public Sub ClasificadorPosGuardaLaClaseEnElCruceCobradoYCierraLaBarrera()
         Dim temporal = Ultimo("AforoTemporal")
-        ConTablero("Update Plazas Set TipoClasificacion='eap'; Delete From DetectadosTemporal; " &
-                   "Insert Into AforoTemporal (CasetaID, FechaOperacion, TurnoID, CarrilID, Cuerpo, Secuencial, Folio, VehiculoID_CR, " &
-                   "TipoVehiculo_CR, Importe_CR, PagoID, Pagado, Fecha) Values (1, CURDATE(), 1, 1, 'A', 1, 1, 'T02', 'C', 90, 'NOR', 0, NOW())",
-                   "Update Plazas Set TipoClasificacion=''; Delete From DetectadosTemporal; Delete From AforoTemporal Where Consecutivo>" & temporal,
-                   Sub(carril, tablero)
-                       Dim eap = CInt(Valor("Select IsNull(Max(DetectadosEAPID),0) From DetectadosEAP"))
-                       ' The lane runs in an operation that closes the post-booth barrier itself.
-                       carril.Campo("_sesion").Operacion = "EMERGENTE"
-                       tablero.Limpiar()
-                       carril.Llamar("ProcesarDetectadoEAP", "T02")
-                       Dim fila = Carril.Ejecutar("Select VehiculoID_EAP, TipoVehiculo_EAP, Importe_EAP From AforoTemporal Where Consecutivo>" & temporal).Rows(0)
-                       Assert.Equal("T02", fila("VehiculoID_EAP"))
-                       Assert.Equal("C", fila("TipoVehiculo_EAP"))
-                       Assert.Equal(90D, CDec(fila("Importe_EAP")))
-                       Assert.Equal("NOR", Valor("Select PagoID From DetectadosEAP Where DetectadosEAPID>" & eap))
-                       Carril.Ejecutar("Delete From DetectadosEAP Where DetectadosEAPID>" & eap)
-                       EsperarHasta(Function() tablero.Recibido.Contains("R40"))
-                       Assert.Equal("R31R30R40", tablero.Recibido)
-                   End Sub)
+        Dim eap = CInt(Valor("Select IsNull(Max(DetectadosEAPID),0) From DetectadosEAP"))
+        Using clasificador = Equipo.Clasificador()
+            ConTablero(clasificador.Activar & "; Update Plazas Set TipoClasificacion='eap'; Update Carril Set TiempoEAP=0; Delete From DetectadosTemporal; " & CruceCobrado,
+                       clasificador.Desactivar & "; Update Plazas Set TipoClasificacion=''; Update Carril Set TiempoEAP=5; Delete From DetectadosTemporal; " &
+                       "Delete From AforoTemporal Where Consecutivo>" & temporal & "; Delete From DetectadosEAP Where DetectadosEAPID>" & eap,
+                       Sub(carril, tablero)
+                           ' The lane runs in an operation that closes the post-booth barrier itself.
+                           carril.Campo("_sesion").Operacion = "EMERGENTE"
+                           tablero.Limpiar()
+                           ' The classifier on its TCP link reads a class 3 truck.
+                           clasificador.Enviar("T03")
+                           EsperarHasta(Function() CInt(Valor("Select Count(*) From DetectadosEAP Where DetectadosEAPID>" & eap)) > 0)
+                           Dim fila = Carril.Ejecutar("Select VehiculoID_EAP, TipoVehiculo_EAP, Importe_EAP From AforoTemporal Where Consecutivo>" & temporal).Rows(0)
+                           Assert.Equal("T03 C 90", fila("VehiculoID_EAP") & " " & fila("TipoVehiculo_EAP") & " " & CDec(fila("Importe_EAP")).ToString("0"))
+                           Assert.Equal("NOR", Valor("Select PagoID From DetectadosEAP Where DetectadosEAPID>" & eap))
+                           EsperarHasta(Function() tablero.Recibido.Contains("R40"))
+                           Assert.Equal("R31R30R40", tablero.Recibido)
+
+                           ' A class picked in the simulator's POS list is stored against the next charged crossing too.
+                           Carril.Ejecutar(CruceCobrado)
+                           carril.Campo("_iniLog").MostrarPruebas = 1
+                           carril.Llamar("PicturePruebas_Click", Nothing, EventArgs.Empty)
+                           Dim pruebas = Application.OpenForms.OfType(Of frmPruebas)().Single()
+                           Try
+                               pruebas.cboTipoClase.SelectedItem = "POS"
+                               pruebas.cboClase.SelectedItem = "T07C"
+                           Finally
+                               pruebas.Close()
+                           End Try
+                           fila = Carril.Ejecutar("Select VehiculoID_EAP, TipoVehiculo_EAP From AforoTemporal Where Consecutivo>" & temporal & " Order By Consecutivo Desc").Rows(0)
+                           Assert.Equal("T07 C", fila("VehiculoID_EAP") & " " & fila("TipoVehiculo_EAP"))
+                       End Sub)
+        End Using
     End Sub
 
     <Fact>

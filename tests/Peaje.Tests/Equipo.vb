@@ -44,6 +44,11 @@ Friend NotInheritable Class Equipo
         Return New Equipo("IMPRESORA", "EPSON")
     End Function
 
+    ''' <summary>The post-booth classifier (BANDA), which sends a frame ("T03") for each vehicle it classifies.</summary>
+    Public Shared Function Clasificador() As Equipo
+        Return New Equipo("PISOEAP", "BANDA")
+    End Function
+
     Private Sub Atender()
         Try
             Do
@@ -92,8 +97,9 @@ Friend NotInheritable Class Equipo
         End SyncLock
     End Sub
 
-    ''' <summary>Sends a signal to the lane, as the device does.</summary>
+    ''' <summary>Sends a signal to the lane, as the device does, once the lane has linked to it.</summary>
     Public Sub Enviar(texto As String)
+        EsperarHasta(Function() _cliente IsNot Nothing)
         Dim bytes = Encoding.ASCII.GetBytes(texto)
         _cliente.GetStream().Write(bytes, 0, bytes.Length)
     End Sub

@@ -293,6 +293,18 @@ Public Class TelepeajeTests
                 Dim fila = Cruces(Tag).Rows(0)
                 Assert.Equal("IAV", fila("PagoID"))
                 Assert.Equal(450D, Saldo(Tag))
+
+                ' The next vehicle crosses with no tag read: it is queued with no tag, and IAV refuses it.
+                carril.Fijar("_ultimoPago", Now.AddSeconds(-10))
+                Piso(carril, "T04")
+                Dim detectado = Carril.Ejecutar("Select * From DetectadosPRE").Rows(0)
+                Assert.Equal("", detectado("TagID"))
+                Assert.False(CBool(detectado("EstatusTag")))
+                Assert.Equal("", detectado("DescripcionTag"))
+                Assert.Equal(0D, CDec(detectado("SaldoTag")))
+                boton.PerformClick()
+                Assert.Contains(carril.Avisos, Function(a) a.Contains("Cobro no válido."))
+                Assert.Equal(450D, Saldo(Tag))
             End Using
         End Using
     End Sub
