@@ -198,7 +198,7 @@ Partial Public Class ConexionDatos
         Return resultado
     End Function
 
-    Private Function Llenar(destino As DataSet, consulta As String, ParamArray parametros() As Object) As DataSet
+    Friend Function Llenar(destino As DataSet, consulta As String, ParamArray parametros() As Object) As DataSet
         Try
             Using conexion As DbConnection = Conectar(), comando As DbCommand = CrearComando(conexion, consulta, parametros),
                   adaptador As DbDataAdapter = _fabrica.CreateDataAdapter()

@@ -8,8 +8,8 @@ Imports Negocio.Entidades
 ''' (CarrilID, Cuerpo), the shift (FechaOperacion, TurnoID, HoraInicio, and FechaFin/HoraFin of the
 ''' report), the cashier (UsuarioID) and the kind of report (TipoReporte). A failure leaves the
 ''' reason in _estatusTexto and makes the report functions return "".
-''' The queries carry only numbers and dates this class formats itself; the lane and cashier are
-''' picked from the rows afterwards.
+''' The queries carry only numbers and dates this class formats itself, or parameters; the lane and
+''' cashier are picked from the rows afterwards.
 ''' </summary>
 Public Class OperacionCarril
 
@@ -63,7 +63,7 @@ Public Class OperacionCarril
             Linea(informe, Centrar(titulo))
             Linea(informe, "Plaza: " & _sesion.Caseta)
             Linea(informe, "Carril: " & _sesion.CarrilID & _sesion.Cuerpo & "   Turno: " & _sesion.TurnoID)
-            Linea(informe, "CR: " & Convert.ToString(_sesion.UsuarioID).Trim() & " " & ObtenerNombreCorto(_sesion.UsuarioNombre))
+            Linea(informe, "CR: " & Convert.ToString(_sesion.UsuarioID).Trim() & " " & ObtenerNombreCorto(NombreCajero()))
             Linea(informe, "Fecha de operación: " & FechaSQL(_sesion.FechaOperacion))
             Linea(informe, "Inicio: " & _sesion.HoraInicio)
             Linea(informe, "Fin: " & FechaSQL(_sesion.FechaFin) & " " & _sesion.HoraFin)
@@ -167,6 +167,16 @@ Public Class OperacionCarril
                                  "VehiculoID_CR, TipoVehiculo_CR, Importe_CR, ImporteEE_CR, Cancelado From Aforo" & filtro)
         operaciones = Filas(conexion, "Select Cuerpo, UsuarioID, TipoOperacion, Importe From Operacion" & filtro & " and HoraInicio='" & HoraSQL(_sesion.HoraInicio) & "'")
     End Sub
+
+    ''' <summary>
+    ''' The shift's cashier (UsuarioID) as Usuario names them, "Nombre ApellidoPaterno": the tape of a
+    ''' past shift names its own cashier, not the one logged in. "" when Usuario has no such row.
+    ''' </summary>
+    Private Function NombreCajero() As String
+        Dim usuario As DataSet = Conectar().Llenar(New DataSet, "Select Nombre, ApellidoPaterno From Usuario Where UsuarioID=@UsuarioID", "@UsuarioID", _sesion.UsuarioID)
+        If usuario.Tables.Count = 0 OrElse usuario.Tables(0).Rows.Count = 0 Then Return String.Empty
+        Return Texto(usuario.Tables(0).Rows(0)("Nombre")) & " " & Texto(usuario.Tables(0).Rows(0)("ApellidoPaterno"))
+    End Function
 
     Private Function Filas(conexion As ConexionDatos, consulta As String) As List(Of DataRow)
         Dim datos As DataSet = conexion.ObtenerFuenteDeDatos(consulta)

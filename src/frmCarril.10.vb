@@ -478,8 +478,9 @@ Partial Public Class frmCarril
             _sesion.Msj = "Cerro Carril"
             _conexionDatos.GuardarDatosLog(_sesion.UsuarioID, LogMovimiento.Cerro_Carril, _sesion.Msj, _sesion.CarrilID, _sesion.Cuerpo)
             _esCierreNormal = True
-            Me.Close()
-            End
+            ' The lane's closing steps run here and end the program: while frmCorte is modal this
+            ' screen is disabled, and a Close on it may never reach FormClosing.
+            FinalizarSesion()
         End If
     End Sub
 End Class

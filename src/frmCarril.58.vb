@@ -150,7 +150,7 @@ Partial Public Class frmCarril
             Dim FechaInicioNew As Date
             Dim FechaFinNew As Date
             Dim ImporteEjeLigero As Decimal = 0
-            Dim ImporteEjePesado As Integer = 0
+            Dim ImporteEjePesado As Decimal = 0
             Dim FechaCarga As Date
             Dim Activo As Integer = 0
             Dim actTarifa = False
@@ -166,7 +166,7 @@ Partial Public Class frmCarril
                 FechaFinNew = CType(dr("FechaFin"), Date)
                 fechaInicio = FechaFinNew.ToString("yyyy-MM-dd")
                 ImporteEjeLigero = CType(dr("ImporteEjeLigero"), Decimal)
-                ImporteEjePesado = CType(dr("ImporteEjePesado"), Integer)
+                ImporteEjePesado = CType(dr("ImporteEjePesado"), Decimal)
                 FechaCarga = CType(dr("FechaCarga"), Date)
                 fechaInicio = FechaCarga.ToString("yyyy-MM-dd")
                 Activo = CType(dr("Activo"), Integer)
@@ -252,7 +252,7 @@ Partial Public Class frmCarril
             Dim FechaInicioNew As Date
             Dim FechaFinNew As Date
             Dim ImporteEjeLigero As Decimal = 0
-            Dim ImporteEjePesado As Integer = 0
+            Dim ImporteEjePesado As Decimal = 0
             Dim FechaCarga As Date
             Dim Activo As Integer = 0
             Dim actTarifa = False
@@ -269,7 +269,7 @@ Partial Public Class frmCarril
                 FechaFinNew = CType(dr("FechaFin"), Date)
                 fechaInicio = FechaFinNew.ToString("yyyy-MM-dd")
                 ImporteEjeLigero = CType(dr("ImporteEjeLigero"), Decimal)
-                ImporteEjePesado = CType(dr("ImporteEjePesado"), Integer)
+                ImporteEjePesado = CType(dr("ImporteEjePesado"), Decimal)
                 FechaCarga = CType(dr("FechaCarga"), Date)
                 fechaInicio = FechaCarga.ToString("yyyy-MM-dd")
                 Activo = CType(dr("Activo"), Integer)

@@ -529,7 +529,18 @@ where DT.Cerrado=0 And DT.CasetaID=" & CasetaTurnoAbierto
     End Sub
 
 
+    Private Sub frmInicio_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        tmrBateria.Stop()
+    End Sub
+
     Private Sub tmrBateria_Tick(sender As Object, e As EventArgs) Handles tmrBateria.Tick
+        ' A host with no battery reading (Mono implements no PowerStatus) leaves the readout as it is.
+        Try
+            Dim lectura As PowerStatus = SystemInformation.PowerStatus
+        Catch ex As NotImplementedException
+            tmrBateria.Stop()
+            Exit Sub
+        End Try
         Dim tp As Type = GetType(System.Windows.Forms.PowerStatus)
         Dim MiInfo() As System.Reflection.PropertyInfo = tp.GetProperties
 

@@ -72,6 +72,16 @@ Friend Module Ayudas
         carril.Fijar("_transaciones", New Negocio.Transacciones(Nothing, cadena.ConnectionString, False))
     End Sub
 
+    ''' <summary>
+    ''' Runs a shared method of a test class in a process of its own (see Programa), on this display,
+    ''' and waits for it to end (at most a minute): for the lane steps that end the program.
+    ''' </summary>
+    Public Function Aparte(clase As String, metodo As String) As Process
+        Dim proceso = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Peaje.Tests.exe") & """ " & clase & " " & metodo) With {.UseShellExecute = False})
+        Assert.True(proceso.WaitForExit(60000))
+        Return proceso
+    End Function
+
     ''' <summary>A TCP port of 127.0.0.1 that nothing listens on.</summary>
     Public Function PuertoLibre() As Integer
         Dim libre As New TcpListener(IPAddress.Loopback, 0)
@@ -81,4 +91,15 @@ Friend Module Ayudas
         Return puerto
     End Function
 
+End Module
+
+''' <summary>
+''' Run as a program (mono Peaje.Tests.exe Clase Metodo), the test assembly runs one shared method of
+''' one of its classes in a process of its own: for the lane steps that end the program (End).
+''' </summary>
+Friend Module Programa
+    <STAThread>
+    Sub Main(argumentos As String())
+        GetType(Programa).Assembly.GetType("Peaje.Tests." & argumentos(0)).GetMethod(argumentos(1), BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
+    End Sub
 End Module

@@ -349,7 +349,7 @@ Public Class ConfiguracionTests
                 Carril.Ejecutar("Delete From peaje_remoto.tarifa")
                 Carril.Ejecutar("Insert Into peaje_remoto.tarifa (CasetaID, TramoID, TipoPagoID, VehiculoID, Importe, FechaInicio, FechaFin, ImporteEjeLigero, ImporteEjePesado, FechaCarga, Activo) Values " &
                                 "(1, 1, 'NOR', 'T01A', 40, '2019-01-01', '2099-12-31', 20, 30, '2019-01-01', 1), " &
-                                "(1, 1, 'NOR', 'T01A', 55, '2031-01-01', '2099-12-31', 21, 31, '2030-12-01', 0), " &
+                                "(1, 1, 'NOR', 'T01A', 55, '2031-01-01', '2099-12-31', 21, 37.50, '2030-12-01', 0), " &
                                 "(1, 1, 'NOR', 'T02C', 95, '2031-01-01', '2099-12-31', 21, 31, '2030-12-01', 0)")
                 Try
                     Using carril As New Carril()
@@ -361,8 +361,8 @@ Public Class ConfiguracionTests
                                                              estatus = actualizacion.txtEstatus2.Text
                                                          End Sub)
                         Assert.Equal("Se realizaron los cambios satisfactoriamente", estatus)
-                        Dim filas = Carril.Ejecutar("Select TipoPagoID, VehiculoID, Importe, FechaInicio, Activo From Tarifa Order By VehiculoID")
-                        Assert.Equal({"T01A 55 True", "T02C 95 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & CDec(r("Importe")).ToString("0") & " " & CBool(r("Activo"))))
+                        Dim filas = Carril.Ejecutar("Select TipoPagoID, VehiculoID, Importe, ImporteEjePesado, FechaInicio, Activo From Tarifa Order By VehiculoID")
+                        Assert.Equal({"T01A 55 37.50 True", "T02C 95 31.00 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & CDec(r("Importe")).ToString("0") & " " & CDec(r("ImporteEjePesado")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CBool(r("Activo"))))
                         Assert.All(filas.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(#1/1/2031#, CDate(r("FechaInicio"))))
                     End Using
                 Finally
@@ -397,7 +397,7 @@ Public Class ConfiguracionTests
     Public Sub TarifaDesdeExcelReemplazaLaVigente()
         Dim libro = CrearLibro({
             New Object() {"CasetaID", "TramoID", "TipoPagoID", "VehiculoID", "Importe", "FechaInicio", "FechaFin", "ImporteEjeLigero", "ImporteEjePesado", "FechaCarga", "Activo"},
-            New Object() {1, 1, "NOR", "T01A", 61.5, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0},
+            New Object() {1, 1, "NOR", "T01A", 61.5, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 42.5, "2031-12-01 00:00:00", 0},
             New Object() {1, 1, "NOR", "T09C", 181, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
         Try
             ConTarifasRespaldadas(
@@ -414,8 +414,8 @@ Public Class ConfiguracionTests
                                                          End Sub)
                         Assert.Equal(2, filasLeidas)
                         Assert.Equal("Se realizaron los cambios satisfactoriamente", estatus)
-                        Dim filas = Carril.Ejecutar("Select VehiculoID, Importe, ImporteEjeLigero, FechaInicio, Activo From Tarifa Order By VehiculoID")
-                        Assert.Equal({"T01A 61.50 26.00 True", "T09C 181.00 26.00 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & CDec(r("Importe")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CDec(r("ImporteEjeLigero")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CBool(r("Activo"))))
+                        Dim filas = Carril.Ejecutar("Select VehiculoID, Importe, ImporteEjeLigero, ImporteEjePesado, FechaInicio, Activo From Tarifa Order By VehiculoID")
+                        Assert.Equal({"T01A 61.50 26.00 42.50 True", "T09C 181.00 26.00 36.00 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & String.Join(" ", {"Importe", "ImporteEjeLigero", "ImporteEjePesado"}.Select(Function(c) CDec(r(c)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))) & " " & CBool(r("Activo"))))
                     End Using
                 End Sub)
         Finally
@@ -655,12 +655,13 @@ Public Class ConfiguracionTests
     Public Sub TiraDeTurnoPasadoSeGeneraYVaALaImpresora()
         ' The tape is printed by lanes that operate ANTICIPADO, EMERGENTE or MODAL.
         Carril.Ejecutar("Update Carril Set Operacion='EMERGENTE', OperacionID=3")
+        Carril.Ejecutar("Insert Into Usuario (UsuarioID, CasetaID, Nombre, ApellidoPaterno, ApellidoMaterno, Password, UsuarioTipoID, Activo) Values (1002, 1, 'BRUNO', 'MEDINA', 'DOS', '5678', 5, 'Activo')")
         Dim turno As Integer
         Try
             Using carril As New Carril()
-                ' The shift before this one, as a cut closes it.
+                ' The shift before this one, as a cut closes it, of another cashier.
                 turno = CInt(Carril.Ejecutar("Select Max(DetalleTurnoID) From DetalleTurno Where Cerrado=1").Rows(0)(0))
-                Carril.Ejecutar("Update DetalleTurno Set TurnoID=2, UsuarioID=1001, HoraInicio='140000', FechaFin=FechaOperacion, HoraFin='215959' Where DetalleTurnoID=" & turno)
+                Carril.Ejecutar("Update DetalleTurno Set TurnoID=2, UsuarioID=1002, HoraInicio='140000', FechaFin=FechaOperacion, HoraFin='215959' Where DetalleTurnoID=" & turno)
                 Dim bitacora = CInt(Carril.Ejecutar("Select IsNull(Max(BitacoraID),0) From Bitacora").Rows(0)(0))
                 Dim filas As Integer
                 carril.AlAbrir("frmTira", Sub(f)
@@ -678,9 +679,12 @@ Public Class ConfiguracionTests
                 Assert.Equal({"13 Genera tira carril", "19 Imprime Tira carril"}, registros.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
                 ' The report was of the chosen shift.
                 Dim sesion = DirectCast(carril.Campo("_sesion"), Sesion)
-                Assert.Equal("2 1001 14:00:00 21:59:59 tira", String.Join(" ", sesion.TurnoID, sesion.UsuarioID, sesion.HoraInicio, sesion.HoraFin, sesion.TipoReporte))
+                Assert.Equal("2 1002 14:00:00 21:59:59 tira", String.Join(" ", sesion.TurnoID, sesion.UsuarioID, sesion.HoraInicio, sesion.HoraFin, sesion.TipoReporte))
+                ' The tape it printed names that shift's cashier, not the one logged in.
+                Assert.Contains(vbCrLf & "CR: 1002 BRUNO MEDINA" & vbCrLf, New Negocio.OperacionCarril(sesion).GenerarArqueo())
             End Using
         Finally
+            Carril.Ejecutar("Delete From Usuario Where UsuarioID=1002")
             Carril.Ejecutar("Update Carril Set Operacion='NORMAL', OperacionID=1")
             Carril.Ejecutar("Update DetalleTurno Set FechaFin=Null, HoraFin='' Where DetalleTurnoID=" & turno)
         End Try

@@ -120,12 +120,18 @@ Public Class TurnoTests
                 carril.Mostrar()
                 carril.AlAbrir("frmInicio", Sub(f)
                                                 Dim inicio = DirectCast(f, frmInicio)
+                                                ' Load stopped at its picture (see MostrarInicio) before it started the
+                                                ' battery readout, which a lane's screen runs while the auditor takes a
+                                                ' while at the keypad.
+                                                inicio.tmrBateria.Start()
+                                                Carril.Esperar(1500)
                                                 inicio.txtUsr.Text = "2001"
                                                 inicio.txtPws.Text = "4321"
                                                 inicio.btnEn.PerformClick()
                                             End Sub)
                 Dim pantalla = MostrarInicio()
                 Assert.True(pantalla._procesar)
+                Assert.False(pantalla.tmrBateria.Enabled)
                 Assert.Equal({"1", "1", "1001", "1234", "2001", "4321", "0"}, pantalla._lista.Cast(Of Object).Select(Function(v) CStr(v)).ToArray())
                 carril.Fijar("_listaAuditoria", pantalla._lista)
                 ' The shift dialog fills and sends itself for the auditor's cashier.
@@ -582,6 +588,37 @@ Public Class TurnoTests
             Carril.Ejecutar("Update EstatusTransacciones Set Cerrar=0")
             Restaurar()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Run in a process of its own (the close code ends the program): the lane, with its shift open
+    ''' and linked to the relay board, is given the technician's close code in the shift dialog.
+    ''' </summary>
+    Friend Shared Sub CerrarConElCodigoDelTecnico()
+        Dim carril As New Carril()
+        carril.AlAbrir("frmCorte", Sub(f) Capturar(DirectCast(f, frmCorte), "1" & Codigo(), "", "", ""))
+        Boton(carril.Forma, "btnCorte").PerformClick()
+        ' Reached only if the code did not end the program.
+        Environment.Exit(3)
+    End Sub
+
+    <Fact>
+    Public Sub CodigoDeCierreDelTecnicoCierraElCarrilComoLaVentana()
+        Using tablero = Equipo.Tarjeta()
+            Carril.Ejecutar(tablero.Activar)
+            Dim alarmas = Ultimo("DetalleAlarma")
+            Try
+                Assert.Equal(0, Aparte("TurnoTests", "CerrarConElCodigoDelTecnico").ExitCode)
+                Assert.Equal("Cierre Normal.", CStr(Valor("Select Descripcion From DetalleAlarma Where AlarmaID=1 And Consecutivo>" & alarmas & " Order By Consecutivo Desc Limit 1")))
+                Assert.Equal(1, CInt(Valor("Select Cerrar From EstatusTransacciones")))
+                ' The relay board's close sequence: signs, barriers and the red light.
+                Assert.EndsWith("R80R60R70R20R30R40", tablero.Recibido)
+            Finally
+                Carril.Ejecutar(tablero.Desactivar)
+                Carril.Ejecutar("Update EstatusTransacciones Set Cerrar=0")
+                Restaurar()
+            End Try
+        End Using
     End Sub
 
     <Fact>
