@@ -122,8 +122,8 @@ Partial Public Class frmCarril
                     _sesion.CasetaIDAlterna = ""
                     _sesion.CarrilIDAlterno = 0
                     _sesion.Aforo = CStr(row("Aforo"))
-                    ' A POS lane hears its post-booth classifier through TmrPOS_Tick.
-                    tmrPisoPos.Enabled = (_sesion.Aforo = "POS")
+                    ' A POS lane hears its post-booth classifier, where it has one, through TmrPOS_Tick.
+                    tmrPisoPos.Enabled = (_sesion.Aforo = "POS" And _validacion.Activo("PISOEAP", _dataSetDispositivos))
                     _sesion.MostrarDisplay = CBool(row("MostrarDisplay"))
                     _sesion.MostrarMarcacion = CBool(row("MostrarMarcacion"))
                     _sesion.Mini = CBool(IIf(IsDBNull(row("Mini")), False, row("Mini")))
