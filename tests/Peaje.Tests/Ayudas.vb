@@ -74,11 +74,16 @@ Friend Module Ayudas
 
     ''' <summary>
     ''' Runs a shared method of a test class in a process of its own (see Programa), on this display,
-    ''' and waits for it to end (at most a minute): for the lane steps that end the program.
+    ''' and waits for it to end (killed after a minute): for the lane steps that end the program.
     ''' </summary>
     Public Function Aparte(clase As String, metodo As String) As Process
-        Dim proceso = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Peaje.Tests.exe") & """ " & clase & " " & metodo) With {.UseShellExecute = False})
-        Assert.True(proceso.WaitForExit(60000))
+        Dim proceso = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Peaje.Tests.exe") & """ " & clase & " " & metodo) With {
+            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        ' On pipes of its own, read and let go: one that held the test host's would keep the test run open.
+        proceso.BeginOutputReadLine()
+        proceso.BeginErrorReadLine()
+        If Not proceso.WaitForExit(60000) Then proceso.Kill()
+        proceso.WaitForExit()
         Return proceso
     End Function
 

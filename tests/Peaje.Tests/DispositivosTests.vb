@@ -46,8 +46,9 @@ Public Class DispositivosTests
         End Using
     End Sub
 
+    ''' <summary>Alarms logged since the given one, but for 42 (device state), which the lane's device checks log on their own timer.</summary>
     Private Shared Function AlarmasDesde(consecutivo As Integer) As List(Of Integer)
-        Return Carril.Ejecutar("Select AlarmaID From DetalleAlarma Where Consecutivo>" & consecutivo & " Order By Consecutivo").Rows.Cast(Of DataRow)().Select(Function(f) CInt(f(0))).ToList()
+        Return Carril.Ejecutar("Select AlarmaID From DetalleAlarma Where AlarmaID<>42 And Consecutivo>" & consecutivo & " Order By Consecutivo").Rows.Cast(Of DataRow)().Select(Function(f) CInt(f(0))).ToList()
     End Function
 
     ''' <summary>A counting-PRE lane with the floor classifier (BANDA) and its alarms on.</summary>

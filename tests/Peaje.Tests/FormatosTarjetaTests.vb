@@ -128,6 +128,7 @@ Public Class FormatosTarjetaTests
         Dim aix As New DllAxis.DllTitulacionAIX With {._respuesta = "NOTOK"}
         aix.EnviarTitulacion("usuario", "clave", url, "{""text"":""C:1A Barrera Manual""}")
 
+        Assert.True(camara.Wait(10000))
         Dim peticion As String() = camara.Result
         Assert.Equal("OK", aix._respuesta)
         Assert.Equal("POST", peticion(0))
@@ -142,7 +143,7 @@ Public Class FormatosTarjetaTests
         Dim camara As Task(Of String()) = ServirCamara("{""error"":{""code"":2002,""message"":""Invalid text""}}", url)
         Dim aix As New DllAxis.DllTitulacionAIX With {._respuesta = "NOTOK"}
         aix.EnviarTitulacion("usuario", "clave", url, "{}")
-        camara.Wait()
+        Assert.True(camara.Wait(10000))
         Assert.NotEqual("OK", aix._respuesta)
     End Sub
 
