@@ -83,6 +83,10 @@ Friend NotInheritable Class Carril
         ' Load starts the relay board's listener before the licence check.
         Forma.tmrEscuchaTarjeta.Start()
         Iniciar()
+        ' The shift's opening checks the payment terminal on a thread of its own (EsLoginValido),
+        ' which logs the terminal's state and sets the notice text: it ends before the test goes on.
+        Dim pinpad = TryCast(Campo("_pinpadHilo"), Threading.Thread)
+        If pinpad IsNot Nothing Then EsperarHasta(Function() Not pinpad.IsAlive)
     End Sub
 
     ''' <summary>
