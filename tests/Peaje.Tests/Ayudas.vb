@@ -77,11 +77,8 @@ Friend Module Ayudas
     ''' and waits for it to end (killed after a minute): for the lane steps that end the program.
     ''' </summary>
     Public Function Aparte(clase As String, metodo As String) As Process
-        Dim proceso = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Peaje.Tests.exe") & """ " & clase & " " & metodo) With {
-            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .RedirectStandardError = True})
-        ' On pipes of its own, read and let go: one that held the test host's would keep the test run open.
-        proceso.BeginOutputReadLine()
-        proceso.BeginErrorReadLine()
+        Dim proceso = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Peaje.Tests.exe") & """ " & clase & " " & metodo) With {.UseShellExecute = False})
+        ' One that doesn't end is killed: its test fails instead of waiting.
         If Not proceso.WaitForExit(60000) Then proceso.Kill()
         proceso.WaitForExit()
         Return proceso
