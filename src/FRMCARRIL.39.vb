@@ -174,7 +174,7 @@ Partial Public Class frmCarril
                     'se registra alerta y no puede pagarse peaje
                     txtEstatusNFC.Text = tagID & " Saldo insuficiente " & estadoID
                     VerLogSerial(txtEstatusNFC.Text)
-                    _sesion.descripcion = _datosAviso.Mensaje
+                    _sesion.descripcion = txtEstatusNFC.Text
 
                     _excepcion = _conexionDatos.GuardarDetalleAlarmas(CInt(_sesion.UsuarioID), _sesion.Cuerpo, _sesion.CarrilID, CInt(_sesion.CarrilNacional), 1, _sesion.CasetaID, _sesion.descripcion, CInt(_sesion.TurnoID))
 
@@ -233,7 +233,7 @@ Partial Public Class frmCarril
             ' _ultimaFechaLecturaValida marks the last accepted read.
             _ultimaFechaLecturaValida = Now
             _detectadosTelepeaje.EstatusTag = estadoID
-            _detectadosTelepeaje.DescripcionTag = txtEstatusNFC.Text
+            _detectadosTelepeaje.DescripcionTag = "OK"
             _detectadosTelepeaje.SaldoTag = saldoRFID
             VerLogSerial(tagID & " OK Final ")
 
@@ -293,11 +293,11 @@ Partial Public Class frmCarril
                     If (InStr(str, vbCr) > 0) Then
                         arreglo = Split(str, vbCr)
                     ElseIf (InStr(str, vbCrLf) > 0) Then
-                        ' With a limit of 1, Split returns the whole string as one element, so a
-                        ' chunk holding only LF breaks is passed on as a single read.
+                        ' With a limit of 1, Split returns the whole string as one element. A
+                        ' chunk holding only LF breaks is split into one piece per line.
                         arreglo = Split(str, vbCrLf, 1)
                     ElseIf (InStr(str, vbLf) <> 0) Then
-                        arreglo = Split(str, vbLf, 1)
+                        arreglo = Split(str, vbLf)
                     End If
                     If arreglo Is Nothing Then
                         Exit Sub
@@ -577,7 +577,7 @@ Partial Public Class frmCarril
         Catch exception As Exception
             resultado = exception.Message
             estatus = resultado
-            _sesion.descripcion = "Falla guardar estatus EsSaldoTLPValido Causa: " & _estatus
+            _sesion.descripcion = "Falla guardar estatus EsSaldoTLPValido Causa: " & estatus
             _excepcion = _conexionDatos.GuardarDetalleAlarmas(CInt(_sesion.UsuarioID), _sesion.Cuerpo, _sesion.CarrilID, CInt(_sesion.CarrilNacional), 1, _sesion.CasetaID, _sesion.descripcion, CInt(_sesion.TurnoID))
 
             If (_excepcion IsNot Nothing) Then
