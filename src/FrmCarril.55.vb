@@ -80,17 +80,15 @@ Partial Public Class frmCarril
                 EnviarDatosDisplaySerial(str1, False)
                 EnviarDatosDisplaySerial(str2, False)
                 EnviarDatosDisplaySerial(str3, False)
-                ' The request is marked attended before the Accion update, so a failed update
-                ' still leaves it attended and skips the captions, alarm and relays below.
-                _tipoAccionRemoto = accion
-                ActualizarAccionesRemotas(accion)
-
                 _consulta = "Update Accion SET TipoAccionID=" & _sesion.TipoAccionID & ", Fecha='" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "';"
                 _excepcion = Nothing
                 _excepcion = _conexionDatos.Actualizar(_consulta)
                 If _excepcion IsNot Nothing Then
                     Exit Sub
                 End If
+                ' The request is marked attended only after the Accion update succeeds.
+                _tipoAccionRemoto = accion
+                ActualizarAccionesRemotas(accion)
 
                 ' CasetaID 32 and 54 show a fixed direction name; all others use Cuerpo. Only
                 ' Titulacion uses this value, while the other captions append Cuerpo directly.
@@ -105,7 +103,7 @@ Partial Public Class frmCarril
 
                 Dim Titulacion As String = "Pza:" & _sesion.CasetaID & ";Carril:" & _sesion.CarrilID & _descripcionSentido & ";" & "Modo Normal;CR:" & _sesion.UsuarioID & ";" & ";Fecha: " & Now.ToString("yyyy-MM-dd") & ";" & Now.ToString("HH:mm:ss") & ";REMOTO"
 
-                Dim TitulacionHik As String = "Pza:" & _sesion.CasetaID & ",Carril:" & _sesion.CarrilID & _sesion.Cuerpo & ",Modo Normal,CR:" & _sesion.UsuarioID & ",,Fecha: " & Now.ToString("yyyy-MM-dd") & ";" & Now.ToString("HH:mm:ss") & ",REMOTO"
+                Dim TitulacionHik As String = "Pza:" & _sesion.CasetaID & ",Carril:" & _sesion.CarrilID & _sesion.Cuerpo & ",Modo Normal,CR:" & _sesion.UsuarioID & ",,Fecha: " & Now.ToString("yyyy-MM-dd") & "," & Now.ToString("HH:mm:ss") & ",REMOTO"
 
 
                 Dim TitulacionEnviaAIX As String = "C:" & _sesion.CarrilID & _sesion.Cuerpo & "Modo Normal;CR:" & _sesion.UsuarioID _
@@ -169,7 +167,7 @@ Partial Public Class frmCarril
                 If _excepcion IsNot Nothing Then
                     Exit Sub
                 End If
-                ' Unlike action 13, the request is marked attended only after the Accion update
+                ' As in action 13, the request is marked attended only after the Accion update
                 ' succeeds.
                 _tipoAccionRemoto = accion
                 ActualizarAccionesRemotas(accion)
@@ -262,6 +260,7 @@ Partial Public Class frmCarril
         End If
         Dim frm As New frmCancelacion
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 #End Region
@@ -506,11 +505,10 @@ Partial Public Class frmCarril
                 codigosDeBarras = Split(entrada, Chr(13), , CompareMethod.Text)
             ElseIf InStr(entrada, vbCrLf, CompareMethod.Text) > 0 Then
                 ' Split with a limit of 1 returns the whole input as a single element, so in this
-                ' branch and the next the line breaks stay in and are removed later by
-                ' QuitarSaltosLinea.
+                ' branch the line breaks stay in and are removed later by QuitarSaltosLinea.
                 codigosDeBarras = Split(entrada, vbCrLf, 1, CompareMethod.Text)
             ElseIf InStr(entrada, Chr(10), CompareMethod.Text) > 0 Then
-                codigosDeBarras = Split(entrada, Chr(10), 1, CompareMethod.Text)
+                codigosDeBarras = Split(entrada, Chr(10), , CompareMethod.Text)
             End If
 
             If codigosDeBarras Is Nothing Then Exit Sub
