@@ -102,7 +102,7 @@ Module TagsRsp
     '--------------------------------------------------------------------------
     'função: ESCRITURA DE PAGINA PARA 14443-A ULTRALIGHT
     '--------------------------------------------------------------------------
-    Public Declare Function rf_ul_write Lib "MasterRD.dll" (ByVal icdev As Short, ByVal page As Byte, ByVal pData As Byte) As Integer
+    Public Declare Function rf_ul_write Lib "MasterRD.dll" (ByVal icdev As Short, ByVal page As Byte, ByRef pData As Byte) As Integer
 
 
     '--------------------------------------------------------------------------
