@@ -44,6 +44,7 @@ Public Class VistaCarril
         ' one page.
         If Not String.IsNullOrEmpty(CadenaTitulacion) Then
             'si se requiere imprimir una titulacion
+            RemoveHandler _imprimiTitulacion.PrintPage, AddressOf ImprimirTitulacion
             AddHandler _imprimiTitulacion.PrintPage, AddressOf ImprimirTitulacion
             _imprimiTitulacion.Print()
         End If
@@ -74,6 +75,7 @@ Public Class VistaCarril
             End If
             e.Graphics.DrawString(linea, miFont, Brushes.Black, 0, alturaTitulo)
         Next
+        miFont.Dispose()
 
         e.HasMorePages = False  'aqui debe ser False para que no imprima 2 boletos
         CadenaTitulacion = "" 'Para que solo imprima una vez
