@@ -103,6 +103,8 @@ Public Class cuVentaBanda
                 LecturaNoCorrecta()
             End If
 
+        Else
+            CmdLeer.Enabled = True
         End If
 
     End Sub
@@ -207,6 +209,7 @@ Public Class cuVentaBanda
                 infoDCC = cpIntegraEMV.ObtieneDatosDCC()
                 Dim dcc_Frm As New frmDCC
                 dcc_Frm.ShowDialog()
+                dcc_Frm.Dispose()
                 cpIntegraEMV.SetTipoDCC(TypeDCC)
 
                 'Enviar Transaccion
@@ -366,9 +369,13 @@ Public Class cuVentaBanda
             txtMontoRetiro.Visible = False
             cpIntegraEMV.dbgClearDCC()
 
-        Catch
+        Catch ex As Exception
+            tmrDisplay.Enabled = False
             cpIntegraEMV.dbgEndOperation()
             cpIntegraEMV.dbgCancelOperation()
+            TxtParametros.Text = "Ocurrio un problema al enviar el cobro: " & ex.Message
+            MessageBox.Show("Ocurrio un problema al enviar el cobro: " & ex.Message)
+            LecturaNoCorrecta()
         End Try
 
     End Sub
@@ -437,11 +444,6 @@ Public Class cuVentaBanda
 
         validaBandax = False
         operativa = "Venta Banda"
-        If txtRef.Text = "" OrElse txtOperType.Text = "" OrElse txtTx_Amount.Text = "" OrElse txtCurrency.Text = "" Then
-            MessageBox.Show("Ingrese la información solicitada")
-            validaBandax = False
-        End If
-
         ' Card type is set to V/MC on every validation, so that is the cbxType value sent after a
         ' read.
         cbxType.Text = "V/MC"
