@@ -55,7 +55,7 @@ Public Class frmActualizacionRemotoUsuarios
             If Not (Me.dgvImport.Rows.Count > 0) Then Return
             For Each row As DataGridViewRow In Me.dgvImport.Rows
                 ' Stops at the first row with no UsuarioID, so any rows after it are not loaded.
-                If (row.Cells("UsuarioID").Value Is Nothing) Then Exit For
+                If String.IsNullOrWhiteSpace(Convert.ToString(row.Cells("UsuarioID").Value)) Then Exit For
                 'para llenar dataset
                 Dim rowu As DataRow = _dataSetUsuario.Tables(0).NewRow()
                 ' Text placed in the Integer and DateTime columns is converted. Text that will not
