@@ -117,7 +117,7 @@ Public Class frmBitacoraEventos
                 dgvPago.Rows(i).Cells(10).Value = "Imprimir"
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub ObtenerTurno()
@@ -136,7 +136,7 @@ Public Class frmBitacoraEventos
             cboTurnoID.ValueMember = "TurnoID"
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs)
@@ -259,9 +259,6 @@ Public Class frmBitacoraEventos
     Private Sub cboTurnoID_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTurnoID.SelectedIndexChanged
         If _cargado = False Then Exit Sub
         Try
-            If cboTurnoID.SelectedIndex = 0 Then
-                Exit Sub
-            End If
             ListEventosAforo()
         Catch
         End Try
@@ -301,7 +298,7 @@ Public Class frmBitacoraEventos
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub PictureImprimir_Click(sender As Object, e As EventArgs) Handles PictureImprimir.Click
@@ -356,26 +353,29 @@ Public Class frmBitacoraEventos
             Dim sw As StreamWriter
 
             sw = My.Computer.FileSystem.OpenTextFileWriter(ruta, True)
+            Try
 
-            Dim txtCadena As String: txtCadena = String.Empty
-            Dim txtRegistro As String = ""
+                Dim txtCadena As String: txtCadena = String.Empty
+                Dim txtRegistro As String = ""
 
-            For fila As Integer = 0 To dvgAforo.RowCount - 1
+                For fila As Integer = 0 To dvgAforo.RowCount - 1
 
 
-                txtCadena = String.Empty
+                    txtCadena = String.Empty
 
-                For colum As Integer = 0 To dvgAforo.ColumnCount - 1
+                    For colum As Integer = 0 To dvgAforo.ColumnCount - 1
 
-                    txtCadena += dvgAforo.Rows(fila).Cells(colum).Value.ToString + "|"
+                        txtCadena += dvgAforo.Rows(fila).Cells(colum).Value.ToString + "|"
 
+                    Next
+
+                    txtCadena = txtCadena.Substring(0, txtCadena.Length - 1)
+                    sw.WriteLine(EncodeStrToBase64(txtCadena))
                 Next
 
-                txtCadena = txtCadena.Substring(0, txtCadena.Length - 1)
-                sw.WriteLine(EncodeStrToBase64(txtCadena))
-            Next
-
-            sw.Close()
+            Finally
+                sw.Close()
+            End Try
 
             If My.Computer.FileSystem.FileExists(ruta) Then
                 My.Computer.FileSystem.CopyFile(ruta, Path.Combine(cboRuta.Text, fileName), True)
@@ -457,79 +457,85 @@ Public Class frmBitacoraEventos
                 Dim totalFilasActualizadas As Long = 0
                 Dim totalRegistro As Int32 = 0
 
-                totalFilasEncontradas = System.IO.File.ReadAllLines(ruta).Length
+                Try
+                    totalFilasEncontradas = System.IO.File.ReadAllLines(ruta).Length
 
 
-                Do
-                    registro = sr.ReadLine
-                    If Not registro Is Nothing Then
+                    Do
+                        registro = sr.ReadLine
+                        If Not registro Is Nothing Then
 
-                        If InStr(registro, "|") > 0 Then
-                            datos = Split(registro, "|")
+                            If InStr(registro, "|") > 0 Then
+                                datos = Split(registro, "|")
 
-                            If datos.Length > 0 Then
-                                datos(0) = Replace(datos(0), "'", "''")
-                                datos(1) = Replace(datos(1), "'", "''")
-                                fechaSaldo = CDate(datos(2))
-                                fechaProceso = CDate(datos(4))
-                                fechaSaldoTxt = fechaSaldo.ToString("yyyy-MM-dd HH:mm:ss")
-                                fechaProcesoTxt = fechaProceso.ToString("yyyy-MM-dd HH:mm:ss")
+                                If datos.Length >= 8 Then
+                                    datos(0) = Replace(datos(0), "'", "''")
+                                    datos(1) = Replace(datos(1), "'", "''")
+                                    If Not (IsDate(datos(2)) AndAlso IsDate(datos(4))) Then
+                                        Continue Do
+                                    End If
+                                    fechaSaldo = CDate(datos(2))
+                                    fechaProceso = CDate(datos(4))
+                                    fechaSaldoTxt = fechaSaldo.ToString("yyyy-MM-dd HH:mm:ss")
+                                    fechaProcesoTxt = fechaProceso.ToString("yyyy-MM-dd HH:mm:ss")
 
-                                Dim saldo As Decimal
-                                Dim claseId As Long
-                                Dim estadoId As Long
-                                Dim situacionId As Long
-                                If Not (Decimal.TryParse(datos(3).Trim, NumberStyles.Float, CultureInfo.InvariantCulture, saldo) AndAlso
-                                        Long.TryParse(datos(5).Trim, NumberStyles.Integer, CultureInfo.InvariantCulture, claseId) AndAlso
-                                        Long.TryParse(datos(6).Trim, NumberStyles.Integer, CultureInfo.InvariantCulture, estadoId) AndAlso
-                                        Long.TryParse(datos(7).Trim, NumberStyles.Integer, CultureInfo.InvariantCulture, situacionId)) Then
-                                    Continue Do
+                                    Dim saldo As Decimal
+                                    Dim claseId As Long
+                                    Dim estadoId As Long
+                                    Dim situacionId As Long
+                                    If Not (Decimal.TryParse(datos(3).Trim, NumberStyles.Float, CultureInfo.InvariantCulture, saldo) AndAlso
+                                            Long.TryParse(datos(5).Trim, NumberStyles.Integer, CultureInfo.InvariantCulture, claseId) AndAlso
+                                            Long.TryParse(datos(6).Trim, NumberStyles.Integer, CultureInfo.InvariantCulture, estadoId) AndAlso
+                                            Long.TryParse(datos(7).Trim, NumberStyles.Integer, CultureInfo.InvariantCulture, situacionId)) Then
+                                        Continue Do
+                                    End If
+                                    Dim saldoTxt As String = saldo.ToString(CultureInfo.InvariantCulture)
+                                    Dim claseTxt As String = claseId.ToString(CultureInfo.InvariantCulture)
+                                    Dim estadoTxt As String = estadoId.ToString(CultureInfo.InvariantCulture)
+                                    Dim situacionTxt As String = situacionId.ToString(CultureInfo.InvariantCulture)
+
+                                    totalRegistro = 0
+                                    operacion = Nothing
+                                    txtSql = "select count(*) as Total from Telepeaje..Toll where TagID='" & datos(0).ToString.Trim & "';"
+                                    operacion = conexion.Maximo(txtSql, totalRegistro)
+
+                                    Select Case totalRegistro
+                                        Case 0
+                                            txtSql = "Insert Into Telepeaje..Toll(TagID,TipoTag,FechaSaldo,Saldo,FechaProceso,ClaseID,EstadoID,SituacionID) " _
+                                                    & "Values('" & datos(0) & "','" & datos(1) & "','" & fechaSaldoTxt _
+                                                    & "'," & saldoTxt _
+                                                    & ",'" & fechaProcesoTxt & "'," & claseTxt _
+                                                    & "," & estadoTxt & "," & situacionTxt & ");"
+
+                                        Case 1
+                                            txtSql = "Update Telepeaje..Toll SET TagID='" & datos(0) _
+                                                    & "',TipoTag='" & datos(1) _
+                                                    & "',FechaSaldo='" & fechaSaldoTxt _
+                                                    & "',Saldo=" & saldoTxt _
+                                                    & ",FechaProceso='" & fechaProcesoTxt _
+                                                    & "',ClaseID=" & claseTxt _
+                                                    & ",EstadoID=" & estadoTxt _
+                                                    & ",SituacionID=" & situacionTxt _
+                                                    & " where TagID='" & datos(0).ToString.Trim & "';"
+                                    End Select
+
+                                    operacion = Nothing
+                                    operacion = conexion.Actualizar(txtSql)
+
+                                    If operacion Is Nothing Then
+                                        totalFilasActualizadas += 1
+                                    End If
                                 End If
-                                Dim saldoTxt As String = saldo.ToString(CultureInfo.InvariantCulture)
-                                Dim claseTxt As String = claseId.ToString(CultureInfo.InvariantCulture)
-                                Dim estadoTxt As String = estadoId.ToString(CultureInfo.InvariantCulture)
-                                Dim situacionTxt As String = situacionId.ToString(CultureInfo.InvariantCulture)
 
-                                totalRegistro = 0
-                                operacion = Nothing
-                                txtSql = "select count(*) as Total from Telepeaje..Toll where TagID='" & datos(0).ToString.Trim & "';"
-                                operacion = conexion.Maximo(txtSql, totalRegistro)
-
-                                Select Case totalRegistro
-                                    Case 0
-                                        txtSql = "Insert Into Telepeaje..Toll(TagID,TipoTag,FechaSaldo,Saldo,FechaProceso,ClaseID,EstadoID,SituacionID) " _
-                                                & "Values('" & datos(0) & "','" & datos(1) & "','" & fechaSaldoTxt _
-                                                & "'," & saldoTxt _
-                                                & ",'" & fechaProcesoTxt & "'," & claseTxt _
-                                                & "," & estadoTxt & "," & situacionTxt & ");"
-
-                                    Case 1
-                                        txtSql = "Update Telepeaje..Toll SET TagID='" & datos(0) _
-                                                & "',TipoTag='" & datos(1) _
-                                                & "',FechaSaldo='" & fechaSaldoTxt _
-                                                & "',Saldo=" & saldoTxt _
-                                                & ",FechaProceso='" & fechaProcesoTxt _
-                                                & "',ClaseID=" & claseTxt _
-                                                & ",EstadoID=" & estadoTxt _
-                                                & ",SituacionID=" & situacionTxt _
-                                                & " where TagID='" & datos(0).ToString.Trim & "';"
-                                End Select
-
-                                operacion = Nothing
-                                operacion = conexion.Actualizar(txtSql)
-
-                                If operacion Is Nothing Then
-                                    totalFilasActualizadas += 1
-                                End If
                             End If
 
                         End If
 
-                    End If
 
-
-                Loop While Not registro Is Nothing
-                sr.Close()
+                    Loop While Not registro Is Nothing
+                Finally
+                    sr.Close()
+                End Try
 
                 MessageBox.Show("Filas recibidas:" & totalFilasEncontradas & vbCrLf &
                                 "Filas Procesadas:" & totalFilasActualizadas & vbCrLf &
