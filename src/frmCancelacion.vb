@@ -72,7 +72,7 @@ Public Class frmCancelacion
             End If
 
         Catch ex As Exception
-
+            _esBotonDelete = False
         End Try
     End Sub
 
@@ -321,11 +321,16 @@ Public Class frmCancelacion
         If Not String.IsNullOrEmpty(txtFolio11.Text) Then
             Folios.Add(txtFolio11.Text)
         End If
+        ' Every folio must be a whole number before any is sent. If one is not, such as "." or
+        ' "12.5", nothing is sent and the form stays open.
         For Each item As String In Folios
-            ' CInt rounds text with a decimal point to the nearest even integer, so "12.5" gives
-            ' 12 and "13.5" gives 14. Text that is not a number, such as ".", throws here. Folios
-            ' before it have already been sent, and the form stays open.
-            My.Forms.frmCarril.CancelarCruce(CInt(item))
+            Dim numero As Integer
+            If Not Integer.TryParse(item, numero) Then
+                Return
+            End If
+        Next
+        For Each item As String In Folios
+            My.Forms.frmCarril.CancelarCruce(Integer.Parse(item))
         Next
         ' The form closes only after every folio has been sent.
         Me.Close()
