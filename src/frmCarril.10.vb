@@ -404,7 +404,7 @@ Partial Public Class frmCarril
 
                     Dim ArrTextoRemoto = Split(textoRemoto, "-", -1, vbTextCompare)
 
-                    If ArrTextoRemoto.Length <= 0 Then Exit Sub
+                    If ArrTextoRemoto.Length < 6 Then Exit Sub
 
                     Me._sesion.UsuarioID = ArrTextoRemoto(3).Trim
                     Me._sesion.UsuarioPWS = ArrTextoRemoto(4).Trim
@@ -416,7 +416,7 @@ Partial Public Class frmCarril
 
                     dataSetUsuario = New DataSet()
                     Dim consulta As String
-                    consulta = "select Nombre + SPACE(1) + ApellidoPaterno + SPACE(1) + ApellidoPaterno as Nombre
+                    consulta = "select Nombre + SPACE(1) + ApellidoPaterno + SPACE(1) + ApellidoMaterno as Nombre
                                              from Usuario 
                                             where UsuarioID='" & Me._sesion.UsuarioID.Trim.Replace("'", "''") & "' And [Password]='" & Me._sesion.UsuarioPWS.Trim.Replace("'", "''") & "';"
                     dataSetUsuario = Me._conexionDatos.ObtenerFuenteDeDatos(consulta)
@@ -433,7 +433,7 @@ Partial Public Class frmCarril
 
                     dataSetUsuario = New DataSet()
 
-                    consulta = "select Nombre + SPACE(1) + ApellidoPaterno + SPACE(1) + ApellidoPaterno as Nombre
+                    consulta = "select Nombre + SPACE(1) + ApellidoPaterno + SPACE(1) + ApellidoMaterno as Nombre
                                              from Usuario 
                                             where UsuarioID='" & Me._sesion.JefeTurnoID.Trim.Replace("'", "''") & "' And [Password]='" & Me._sesion.JefeTurnoPWS.Trim.Replace("'", "''") & "';"
                     dataSetUsuario = Me._conexionDatos.ObtenerFuenteDeDatos(consulta)
@@ -446,6 +446,8 @@ Partial Public Class frmCarril
                     Me._corte.Importe = ArrTextoRemoto(5)
             End Select
 
+            If esRemoto AndAlso Not credencialesValidas Then Exit Sub
+
             password = (Now.Day.ToString.PadLeft(2, "0") & Now.Hour.ToString.PadLeft(2, "0"))
 
             If password = _sesion.UsuarioPWS Then
@@ -454,8 +456,6 @@ Partial Public Class frmCarril
                 Me.Close()
                 End
             End If
-
-            If esRemoto AndAlso Not credencialesValidas Then Exit Sub
 
             Me._sesion.Msj = "Inicia Corte"
             Me._conexionDatos.GuardarDatosLog(_sesion.UsuarioID, LogMovimiento.Cerro_Carril, Me._sesion.Msj, Me._sesion.CarrilID, _sesion.Cuerpo)
