@@ -74,7 +74,9 @@ Partial Public Class frmCarril
         EstatusSemaforo("", "Alto")
         ActivarRelevador(_tarjeta.MarquesinaOperacion, 0, "MarquesinaOperacion", _tarjeta.Retardo, _tarjeta.porIP)
         _abierto = True
+        If PictureOperacion.Image IsNot Nothing Then PictureOperacion.Image.Dispose()
         PictureOperacion.Image = Image.FromFile("../../Resources/cerrado.png")
+        If PictureOperacionPos.Image IsNot Nothing Then PictureOperacionPos.Image.Dispose()
         PictureOperacionPos.Image = Image.FromFile("../../Resources/cerrado.png")
         ActivarRelevador(_tarjeta.MarquesinaCR, 0, "MarquesinaCR", _tarjeta.Retardo, _tarjeta.porIP)
         ActivarRelevador(_tarjeta.MarquesinaIAV, 0, "MarquesinaIAV", _tarjeta.Retardo, _tarjeta.porIP)
@@ -140,7 +142,9 @@ Partial Public Class frmCarril
         ' lanes get the canopy signs and barrier switched back.
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.MarquesinaOperacion, 1, "MarquesinaOperacion", _tarjeta.Retardo, _tarjeta.porIP)
         _abierto = False
+        If PictureOperacion.Image IsNot Nothing Then PictureOperacion.Image.Dispose()
         PictureOperacion.Image = Image.FromFile("../../Resources/abierto.png")
+        If PictureOperacionPos.Image IsNot Nothing Then PictureOperacionPos.Image.Dispose()
         PictureOperacionPos.Image = Image.FromFile("../../Resources/abierto.png")
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.MarquesinaCR, 1, "MarquesinaCR", _tarjeta.Retardo, _tarjeta.porIP)
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.MarquesinaIAV, 1, "MarquesinaIAV", _tarjeta.Retardo, _tarjeta.porIP)
@@ -439,11 +443,11 @@ Partial Public Class frmCarril
             ElseIf InStr(str, vbCrLf) > 0 Then
                 renglones = Split(str, vbCrLf, 1)
             ElseIf InStr(str, vbLf) <> 0 Then
-                renglones = Split(str, vbLf, 1)
+                renglones = Split(str, vbLf)
             End If
             If renglones Is Nothing Then Return
             For i = 0 To renglones.GetUpperBound(0)
-                If Strings.Left(renglones(i).ToString(), 1) <> "$" Then
+                If Strings.Left(renglones(i).ToString().Trim(), 1) <> "$" Then
                     If renglones(i).ToString() IsNot Nothing Then
                         ' Rows of one character or less are ignored both before and after line
                         ' breaks are removed.
@@ -517,11 +521,11 @@ Partial Public Class frmCarril
             ' "p0" ends vehicle presence. The count record is saved only if a vehicle was present,
             ' and only before the presence state is reset below.
             Case "p0"
-                Hilos.VehiculoPos = "T01A"
+                If String.IsNullOrEmpty(Hilos.VehiculoPos) Then Hilos.VehiculoPos = "T01A"
                 If _presenciaVeh And Not String.IsNullOrEmpty(Hilos.VehiculoPos) Then
                     Dim aforoP As String = "Aforo"
                     If _sesion.Aforo = "POS" Then aforoP = "POS"
-                    GuardarDatosAforoTemporal_EAP(aforoP, Hilos.VehiculoPos)
+                    GuardarDatosAforoTemporal_EAP(Hilos.VehiculoPos, aforoP)
                 End If
                 _presenciaVeh = False
                 _hubieronChips = False
