@@ -491,7 +491,7 @@ Partial Public Class frmCarril
                             Case Is = "14" 'Auto+Ejes
                                 VehiculoIDN = "T01L04A"
                                 VehiculoCTRL = "T01A+4"
-                                VehiculoDetalle = "Auto +  Ejes"
+                                VehiculoDetalle = "Auto + 4 Ejes"
                                 InsertarVehiculo(True, VehiculoIDN, VehiculoDetalle, VehiculoCTRL, True, "", False)
                             Case Is = "15" 'Auto+Ejes
                                 VehiculoIDN = "T01L05A"
