@@ -39,7 +39,7 @@ Partial Public Class frmCarril
             If _iniLog.ControlTarjeta = 1 Then
                 _tablaAperturaBarrea.Rows.Clear()
                 _msj = "Bienvenido"
-                If lblTipoAuto.Text.Trim().Length >= 0 Then _msj = lblTipoAuto.Text & vbCrLf & "$" & lblTarifa.Text
+                If lblTipoAuto.Text.Trim().Length > 0 Then _msj = lblTipoAuto.Text & vbCrLf & "$" & lblTarifa.Text
             Else
                 ' The barrier is closed only when no barrier openings remain pending.
                 If _tablaAperturaBarrea.Rows.Count <= 0 Then
@@ -60,7 +60,7 @@ Partial Public Class frmCarril
 
                     _msj = "Bienvenido"
 
-                    If lblTipoAuto.Text.Trim().Length >= 0 Then _msj = lblTipoAuto.Text & vbCrLf & "$" & lblTarifa.Text
+                    If lblTipoAuto.Text.Trim().Length > 0 Then _msj = lblTipoAuto.Text & vbCrLf & "$" & lblTarifa.Text
 
                 End If
             End If
@@ -504,7 +504,8 @@ Partial Public Class frmCarril
 
 
         Catch ex As Exception
-
+            txtEstatusNFC.Text = ex.Message
+            GuardarLogTarjeta(Now().ToString("yyyy-MM-dd HH:mm:ss") & Space(5) & "Falla:" & Space(5) & ex.Message)
         End Try
 
     End Sub
