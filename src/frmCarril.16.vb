@@ -257,7 +257,7 @@ Partial Public Class frmCarril
             ' for printing and the AIX call.
             If _titularporPOS Then
                 Dim Titu As String = ""
-                _textoTitulacion = ""
+                If Opc <> 3 Then _textoTitulacion = ""
                 Select Case Opc
                     Case 1
                         If Opc2 <> 3 Then
@@ -285,6 +285,7 @@ Partial Public Class frmCarril
                             EnviarTitulacionAIX(_iniLog.UsuarioAIX, _iniLog.PasswordAIX, _sesion.URL + _textoTitulacion)
                         End If
                         If Not String.IsNullOrEmpty(_textoTitulacion) And _iniLog.TitulacionPorAIX = 0 Then
+                            RemoveHandler _imprimiTitulacion.PrintPage, AddressOf Me.ImprimirTitulacion
                             AddHandler _imprimiTitulacion.PrintPage, AddressOf Me.ImprimirTitulacion
                             _imprimiTitulacion.Print()
                         End If
@@ -578,7 +579,7 @@ Partial Public Class frmCarril
                         End If
 
                         For i = 0 To UBound(matriz)
-                            If MarcaInsertador = "ECLIPSE" Then
+                            If MarcaInsertador = "ECLIPSE" Or MarcaInsertador2 = "ECLIPSE" Then
                                 If i > 7 Then Exit For
                             End If
                             ' Lines are cut to 28 characters here, against 50 in Opc 1.
