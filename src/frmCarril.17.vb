@@ -17,7 +17,7 @@ Partial Public Class frmCarril
         Try
 
             ' An empty string or a closed port is logged as NOTOK. A Nothing argument throws, and
-            ' the empty Catch then drops it without any log entry.
+            ' the Catch logs it as NOTOK as well.
             If datos.Length > 0 AndAlso PtoInsertador.IsOpen Then
                 PtoInsertador.NewLine = vbCrLf
                 ' Write sends no line ending; NewLine only affects WriteLine and ReadLine.
@@ -28,7 +28,8 @@ Partial Public Class frmCarril
                 GuardarLogAccess("Titulacion", GenerarComando, "NOTOK")
             End If
         Catch ex As Exception
-
+            lblEstatus.AppendText("Falla en insertar Puerto Titulación.." & ex.Message & vbCrLf)
+            GuardarLogAccess("Titulacion", GenerarComando, "NOTOK")
         End Try
 
     End Sub
@@ -51,7 +52,7 @@ Partial Public Class frmCarril
 
     ''' <summary>
     ''' Cadena is ByRef, so the caller's variable ends up holding the filled text as well as the
-    ''' return value. The Catch below returns the exception text instead of a ticket, after showing
+    ''' return value. The Catch below returns an empty string instead of a ticket, after showing
     ''' a warning.
     ''' </summary>
     Public Function ReemplazaTexto(ByRef Cadena As String) As String
@@ -169,7 +170,7 @@ Partial Public Class frmCarril
             _frmAviso = New frmAviso
             _frmAviso.ShowDialog()
 
-            Return ex.ToString()
+            Return String.Empty
         End Try
     End Function
 
@@ -223,6 +224,7 @@ Partial Public Class frmCarril
             MatrizTitulacion(indMatTitulacion) = "--FIN--"
 
         Catch ex As Exception
+            FileClose()
             lblEstatus.AppendText("Falla al consultar la cadena de titulación." & vbCrLf)
         End Try
     End Sub
@@ -339,6 +341,7 @@ Partial Public Class frmCarril
             Dim sql As String = "select top 1 CasetaID from Carril where Activo=1;"
             Dim valorCasetaID As Long = 0
             Dim ex As Exception = _conexionDatos.Maximo(sql, valorCasetaID)
+            If ex IsNot Nothing Then Throw ex
 
             If valorCasetaID = 0 Then
                 _datosAviso.Espera = 1
