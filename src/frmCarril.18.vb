@@ -443,11 +443,14 @@ Partial Public Class frmCarril
             ' A new UDP client is created for each message and closed right after. Connect only
             ' fixes the target address, with no handshake.
             Dim dgramSocket As New System.Net.Sockets.UdpClient
-            dgramSocket.Connect(IPMarquesina, PtoMarquesina)
-            ' ASCII encoding turns any non-ASCII character, such as accented letters, into "?".
-            Dim Data = System.Text.Encoding.ASCII.GetBytes(peSalida)
-            dgramSocket.Send(Data, Data.Length)
-            dgramSocket.Close()
+            Try
+                dgramSocket.Connect(IPMarquesina, PtoMarquesina)
+                ' ASCII encoding turns any non-ASCII character, such as accented letters, into "?".
+                Dim Data = System.Text.Encoding.ASCII.GetBytes(peSalida)
+                dgramSocket.Send(Data, Data.Length)
+            Finally
+                dgramSocket.Close()
+            End Try
         End If
     End Sub
 
