@@ -187,12 +187,14 @@ Partial Public Class frmCarril
                             _operar = New Negocio.OperacionCarril(_sesionTiraCorte)
                             Dim _ticket As String = _operar.GenerarTXT
                             If String.IsNullOrEmpty(_ticket) Then
+                                _sesion.descripcion = "Falla al generar TXT Causa: " + _operar._estatusTexto
                                 _datosAviso.Espera = 3
                                 _datosAviso.Mensaje = "Falla al generar TXT Causa: " + _operar._estatusTexto
                                 _frmAviso = New frmAviso()
                                 _frmAviso.ShowDialog()
 
                             Else
+                                _sesion.descripcion = "Genera TXT"
                             End If
 
 
@@ -305,13 +307,6 @@ Partial Public Class frmCarril
                             LLamarCancelacion()
                         End If
 
-
-                        If .OperacionID = 2 Or .OperacionID = 3 Then
-                            If Me._iniLog.MostrarCancelados = 1 Then
-                                LLamarCancelacion()
-                            End If
-
-                        End If
                         ImprimirTiraCarril()
 
                         ' The new shift starts one second after the closing stamp, so the two rows
@@ -436,6 +431,9 @@ Partial Public Class frmCarril
             _frmAviso.ShowDialog()
             exc = Nothing
             exc = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, 3, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
+            If exc IsNot Nothing Then
+                _conexionDatos.GuardarDatosLog(Me._sesion.UsuarioID, 13, "Falla al guardar alarma. Causa: " & exc.Message, _sesion.CarrilID, _sesion.Cuerpo)
+            End If
 
             Me.Cursor = Cursors.WaitCursor
             ' The manual-marking panel stays disabled while the lane data reloads. The Catch
