@@ -213,6 +213,8 @@ Partial Public Class frmCarril
             End If
         Catch ex As Exception
             lblEstatus.AppendText(ex.Message & Space(3) & CType(Now, String))
+            MostrarExcepcion("Falla al cargar tarifas. " & ex.Message, 2)
+            End
         Finally
 
         End Try
@@ -292,6 +294,7 @@ Partial Public Class frmCarril
         ' The printer is marked inactive at the start of every call and set active only once a
         ' connection succeeds.
         ImpresoraActiva = False
+        If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
         PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraInactiva.png")
         If Abrir = False Then
             ' Both flags are set together from the IP column when opening, so closing follows the
@@ -302,6 +305,9 @@ Partial Public Class frmCarril
                 If PuertoImpresora.IsOpen Then
                     PuertoImpresora.Close()
                     lblEstatus.AppendText("Puerto de Impresora: " & PuertoImpresora.PortName & " cerrado a las " & Now.ToString & vbNewLine)
+                End If
+                If PuertoImpresoraInferior IsNot Nothing AndAlso PuertoImpresoraInferior.IsOpen Then
+                    PuertoImpresoraInferior.Close()
                 End If
             End If
         Else
@@ -323,6 +329,7 @@ Partial Public Class frmCarril
                 Application.DoEvents()
                 Try
                     '********************************* abre el puerto
+                    If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
                     PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraInactiva.png")
                     ImpresoraActiva = False
                     If _esIP = True Then
@@ -340,6 +347,7 @@ Partial Public Class frmCarril
                         End If
                         _marcaImpresora = _dataSet.Tables(0).Rows(0).Item("Marca")
                         _sesion.MarcaImpresora = _marcaImpresora
+                        If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
                         PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraActiva.png")
                         ImpresoraActiva = True
                     Else
@@ -362,6 +370,7 @@ Partial Public Class frmCarril
 
                         _sesion.MarcaImpresora = _marcaImpresora
                         ImpresoraActiva = True
+                        If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
                         PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraActiva.png")
                         If _marcaImpresora <> "STAR" Then
                             ImpresoraActiva = True
