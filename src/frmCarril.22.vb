@@ -21,6 +21,8 @@ Imports System.Data.SqlClient
 Partial Public Class frmCarril
     Inherits System.Windows.Forms.Form
 
+    Private _conexionAccessRemotoCarril As ConexionAccess
+
 #Region "Procedimientos"
     ''' <summary>
     ''' Runs on the serial port's own thread, not the UI thread. The empty loop exits only once
@@ -355,7 +357,7 @@ Partial Public Class frmCarril
         End If
 
         If String.IsNullOrEmpty(_cadenaAccessRemoto) = False Then
-            _conexionAccessLocal = New ConexionAccess(_cadenaAccessRemoto, _cadenaAccessRemoto, "", 100)
+            _conexionAccessRemotoCarril = New ConexionAccess(_cadenaAccessRemoto, _cadenaAccessRemoto, "", 100)
         End If
 
 
