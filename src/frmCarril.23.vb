@@ -40,6 +40,7 @@ Partial Public Class frmCarril
             Dim consulta As String = "Update EstadoDispositivos SET Estatus='" & _estatus & "', AlarmaID=" & Nalarma & ",Fecha='" & fecha & "' where ID=" & id
             _excepcion = _conexionDatos.Actualizar(consulta) 'Actualizar el estado Actual 
 
+            If _excepcion IsNot Nothing Then Exit Sub
             ' Under Option Compare Text, these Case labels and the "OK"/"NOTOK" tests are matched
             ' without regard to case. A dispositivo not listed here still gets its state row
             ' updated, but no detail alarm.
@@ -52,16 +53,16 @@ Partial Public Class frmCarril
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.CamaraPlacas = True
                         Else
                         End If
-                        _estaDispositivos.CamaraPlacas = True
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.CamaraPlacas = True Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.CamaraPlacas = False
                         Else
                         End If
-                        _estaDispositivos.CamaraPlacas = False
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.CamaraPlacas = False Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
@@ -75,16 +76,16 @@ Partial Public Class frmCarril
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.CamaraAuditoria = True
                         Else
                         End If
-                        _estaDispositivos.CamaraAuditoria = True
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.CamaraAuditoria = True Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.CamaraAuditoria = False
                         Else
                         End If
-                        _estaDispositivos.CamaraAuditoria = False
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.CamaraAuditoria = False Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
@@ -98,16 +99,16 @@ Partial Public Class frmCarril
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.Servidor = True
                         Else
                         End If
-                        _estaDispositivos.Servidor = True
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.Servidor = True Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.Servidor = False
                         Else
                         End If
-                        _estaDispositivos.Servidor = False
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.Servidor = False Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
@@ -122,16 +123,16 @@ Partial Public Class frmCarril
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.Display = True
                         Else
                         End If
-                        _estaDispositivos.Display = True
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.Display = True Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                         If _excepcion Is Nothing Then
+                            _estaDispositivos.Display = False
                         Else
                         End If
-                        _estaDispositivos.Display = False
                     ElseIf _estatus = "NOTOK" And _estaDispositivos.Display = False Then
                         _sesion.descripcion = strDescrip
                         _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, Nalarma, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
