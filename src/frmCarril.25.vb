@@ -17,6 +17,8 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmCarril
     Inherits System.Windows.Forms.Form
 
+    Private _cobroDEGuardado As Boolean
+
 
     ''' <summary>
     ''' This charges the oldest open evaded-vehicle record as payment type "ELU". It computes the
@@ -157,6 +159,10 @@ Partial Public Class frmCarril
             ' The detected, CR and EAP data in _clase1 all describe the same vehicle taken from
             ' the record, and the importe saved is the ECT one.
             GuardarDatosAforoTemporal_DE(_clase1.Importe_ECT, PagoID, _detectadosEAP.VehiculoID_EAP + _detectadosEAP.TipoVehiculo_EAP, 0, _clase1)
+            If Not _cobroDEGuardado Then
+                txtEstatusNFC.AppendText("Falla Cobro ELU:  " + Now.ToString("HH:mm:ss") + ControlChars.NewLine)
+                Exit Sub
+            End If
 
             'Al procesarlo se cambia la bandera para que pase al historico
             query = "Update DetectadosPRELog Set salida=1,Procesado=1 FROM DetectadosPRELog WHERE DetectadosPREID =(Select Min(DetectadosPREID) from DetectadosPRELog where Salida=0);"
@@ -242,6 +248,7 @@ Partial Public Class frmCarril
     ''' </summary>
     Private Sub GuardarDatosAforoTemporal_DE(tarifa As String, pagoID As String, vehiculoID As String, excentoID As String, clase As Entidades.ClaseVehicular)
         Try
+            _cobroDEGuardado = False
             TextBox7.Text = ""
 
             Dim texto As String = ""
@@ -473,6 +480,7 @@ Partial Public Class frmCarril
             GuardarLogCobro(texto)
 
             _guardaAforoTemporalDE = False
+            _cobroDEGuardado = True
 
         Catch ex As Exception
             _guardaAforoTemporalDE = False
