@@ -59,6 +59,7 @@ Partial Public Class frmCarril
             _datosAviso.Espera = 2
             ' The same notice form serves every validation below. The first two checks apply only
             ' in POS mode, so PRE passes with an empty vehicle ID.
+            If _frmAviso IsNot Nothing Then _frmAviso.Dispose()
             _frmAviso = New frmAviso
             ''''VALIDACIONES
             If claseVehiculo.VehiculoID_CR.Length <= 0 And _sesion.Aforo = "POS" Then
@@ -397,7 +398,7 @@ Partial Public Class frmCarril
 
             End If
 
-            Dim strNomFoto As String = _sesion.CasetaID & _sesion.CarrilID & _sesion.Cuerpo & fechaActual.ToString("yyyyMMddhhmmss") & ".jpg"
+            Dim strNomFoto As String = _sesion.CasetaID & _sesion.CarrilID & _sesion.Cuerpo & fechaActual.ToString("yyyyMMddHHmmss") & ".jpg"
             ' PRE with simulaPOS 1 and POS both use the temporary save, which also takes the USB
             ' backup path. PRE with simulaPOS 0 uses GuardarDatosAforo.
             Select Case _sesion.Aforo
@@ -1146,6 +1147,7 @@ Partial Public Class frmCarril
             MostrarExcepcion("Falla Guardar aforo Temporal: " & ex.ToString, 2)
         Finally
             ' The Finally block runs on every exit, including the validation returns.
+            _pagandoTemporal = False
             PictureResaltaTelepeaje.BackColor = Color.White
             groCobro.BackColor = Color.White
 
