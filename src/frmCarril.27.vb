@@ -296,11 +296,16 @@ Partial Public Class frmCarril
         ' The image name must match a png file under ../../Resources, relative to the working
         ' directory, or Image.FromFile throws. The barrier image changes only for "Alto" and
         ' "Siga".
+        Dim semaforoAnterior As Image = PictureSemaforo.Image
         PictureSemaforo.Image = Image.FromFile("../../Resources/" + imagen + ".png")
+        If semaforoAnterior IsNot Nothing Then semaforoAnterior.Dispose()
+        Dim barreraAnterior As Image = PictureMostrarBarrera.Image
         If imagen = "Alto" Then
             PictureMostrarBarrera.Image = Image.FromFile("../../Resources/barrier.png")
+            If barreraAnterior IsNot Nothing Then barreraAnterior.Dispose()
         ElseIf imagen = "Siga" Then
             PictureMostrarBarrera.Image = Image.FromFile("../../Resources/toll-road.png")
+            If barreraAnterior IsNot Nothing Then barreraAnterior.Dispose()
         End If
     End Sub
     Private Sub GuardarDatosAforoTemporal_EAP(ByVal vehiculoID_EAP As String, ByVal tabla As String)
@@ -477,6 +482,7 @@ Partial Public Class frmCarril
             _datosAviso.ColorF = System.Drawing.SystemColors.GradientActiveCaption
             ' One notice form is built and reused by every check below, and _datosAviso is filled
             ' before any of them shows.
+            If _frmAviso IsNot Nothing Then _frmAviso.Dispose()
             _frmAviso = New frmAviso
 
             ' The checks run in this order: tariffs, then payment types, then vehicle. The first
@@ -506,6 +512,7 @@ Partial Public Class frmCarril
             ' If ShowDialog throws, this flag stays True, because the catch does not reset it.
             _frmPagoAbierto = True
             _sesion.dataSetComisionBancaria = _dataSetComisionBancaria
+            If _frmPago IsNot Nothing Then _frmPago.Dispose()
             _frmPago = New frmPago(_dataSetTarifa, _dataSetDetalleTipoPago, vehiculo, _sesion, _iniLog.PosicionX, _iniLog.PosicionY)
 
             _frmPago.ShowDialog()
