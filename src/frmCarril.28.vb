@@ -112,6 +112,12 @@ Partial Public Class frmCarril
         _dtAforo = Nothing
     End Sub
 
+    Private Sub CambiarImagenReplicador(ruta As String)
+        Dim _anterior As Image = PictureReplicador.Image
+        PictureReplicador.Image = Image.FromFile(ruta)
+        If _anterior IsNot Nothing Then _anterior.Dispose()
+    End Sub
+
     Private Sub tmrTransacciones_Tick(sender As Object, e As EventArgs) Handles tmrTransacciones.Tick
         If Not _cargado Then Return
         ' The timer stays stopped while the work runs, so the next interval counts from the end of
@@ -168,7 +174,7 @@ Partial Public Class frmCarril
                     ' Enviado is converted to text before parsing, so only "True" or "False" are
                     ' accepted. Any other value raises an exception that goes to the catch.
                     If Boolean.Parse(_dt.Tables(0).Rows(0)!Enviado) Then
-                        PictureReplicador.Image = Image.FromFile(Environment.CurrentDirectory & "\sincroniza.gif")
+                        CambiarImagenReplicador(Environment.CurrentDirectory & "\sincroniza.gif")
                         ReplicadorActivo = True
 
                         If _iniLog.ProcesarAlarma = 1 Then
@@ -191,7 +197,7 @@ Partial Public Class frmCarril
                         End If
 
                     Else
-                        PictureReplicador.Image = Image.FromFile(Environment.CurrentDirectory & "\stopGif.gif")
+                        CambiarImagenReplicador(Environment.CurrentDirectory & "\stopGif.gif")
                         ReplicadorActivo = False
 
                         ' Unlike the online branch, the offline status row is written even when
@@ -231,7 +237,10 @@ Partial Public Class frmCarril
 
             End If
         Catch ex As Exception
-            PictureReplicador.Image = Image.FromFile("../../Resources/gears0.png")
+            Try
+                CambiarImagenReplicador("../../Resources/gears0.png")
+            Catch
+            End Try
             ReiniciarReplicador = 0
             ReplicadorActivo = False
         End Try
@@ -331,7 +340,7 @@ Partial Public Class frmCarril
                     End If
 
                     If My.Computer.Network.IsAvailable Then
-                        If Not My.Computer.Network.Ping(_ipReplicador) Then
+                        If Not String.IsNullOrEmpty(_ipReplicador) AndAlso Not My.Computer.Network.Ping(_ipReplicador) Then
                             lblEstatus.AppendText("IP no activa servidor no activo. " & Space(1) & Now & vbCrLf)
                         End If
                     Else
