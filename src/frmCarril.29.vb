@@ -121,7 +121,7 @@ Partial Public Class frmCarril
             Dim fr As New frmOpciones(_sesion)
             fr.ShowDialog()
             Dim resp As String = fr._tipoOperacion
-            fr.Close()
+            fr.Dispose()
 
             ' Option Compare Text makes this comparison and the Select Case below
             ' case-insensitive.
@@ -157,6 +157,7 @@ Partial Public Class frmCarril
                     _datosAviso.Mensaje = "Opción no válida."
                     _frmAviso = New frmAviso()
                     _frmAviso.ShowDialog()
+                    btnConfiguracion.Enabled = True
                     Exit Sub
             End Select
             If tipo <> "CONF" Then
@@ -220,7 +221,7 @@ Partial Public Class frmCarril
 
                 Dim frmc As New frmPrincipal(_sesion, PuertoImpresora)
                 frmc.ShowDialog()
-                frmc.Close()
+                frmc.Dispose()
                 btnConfiguracion.Enabled = True
 
                 ' Configuration may have changed the lane, so the automatic charge and cut flags
@@ -245,7 +246,7 @@ Partial Public Class frmCarril
 
 
 
-            Me.Finalize()
+            lblEstatus.AppendText(ex.Message & Microsoft.VisualBasic.Space(1) & Now & vbNewLine)
             Cursor = Cursors.Default
         End Try
 
