@@ -11,7 +11,7 @@ Partial Public Class frmCarril
     ''' Shows the incident picker and acts on the chosen alarm. It dispatches first on the alarm's
     ''' TipoID, then on specific AlarmaID values, and finally inserts a DetalleAlarma row. Every
     ''' Exit Sub below leaves before that insert, so those paths record nothing. Any exception is
-    ''' swallowed by the outer Catch, which also skips the insert.
+    ''' shown to the operator by the outer Catch, which also skips the insert.
     ''' </summary>
     Private Sub RegistrarIncidencias()
         Try
@@ -586,7 +586,7 @@ Partial Public Class frmCarril
             End If
 
         Catch ex As Exception
-
+            MostrarExcepcion(ex.Message, 2)
         End Try
     End Sub
 
