@@ -91,11 +91,11 @@ Public Class IBDual
     End Function
 
     ''' <summary>
-    ''' Writes the balances in pages 8 to 10; the answer is left in Estatus.
+    ''' Writes the balances in pages 8 to 10 ("OK", or why not).
     ''' </summary>
-    Public Sub GrabaPg8910Saldos(datos As String, clave As String)
-        Responder()
-    End Sub
+    Public Function GrabaPg8910Saldos(datos As String, clave As String) As String
+        Return Responder()
+    End Function
 
     Private Function Responder() As String
         Estatus = If(_puerto Is Nothing, "ERROR Puerto cerrado", SinTarjeta)

@@ -330,7 +330,15 @@ Partial Public Class frmCarril
                                 Dim Pag8910 As String = ""
 
                                 Pag8910 = _dllEncripado.AsciiADec(ireP8910) & _dllEncripado.AsciiADec(ireP8910Sig)
-                                ReaderPE4Sup.GrabaPg8910Saldos(Pag8910, KeyAPE4)
+                                If Ubicacion = "SUPERIOR" Then
+                                    retCodLF = ReaderPE4Sup.GrabaPg8910Saldos(Pag8910, KeyAPE4)
+                                Else
+                                    retCodLF = ReaderPE4Inf.GrabaPg8910Saldos(Pag8910, KeyAPE4)
+                                End If
+
+                                If (Mid(retCodLF, 1, 2) <> "OK") Then
+                                    Return retCodLF
+                                End If
 
                             End If
 
