@@ -172,7 +172,8 @@ Partial Public Class frmCarril
                 Case Is = mLectSalPE4(4)
                     If DateDiff("s", mFecLectSalPE4(4), Now) < TiempoEspera Then
                         If PuedeRepetir = False Then
-                            _datosAviso.Mensaje = "Tag repetido"
+                            Resp = "Tag repetido"
+                            _datosAviso.Mensaje = Resp
                             aviso()
                             Exit Sub
                         End If
