@@ -128,6 +128,7 @@ Partial Public Class frmCarril
                                         If _consultaTag Then
                                             Dim cnstg = New frmConsultaTag(dtsTag)
                                             cnstg.ShowDialog()
+                                            cnstg.Dispose()
                                             _consultaTag = False
                                             GoTo salir
                                         End If
@@ -234,7 +235,7 @@ Partial Public Class frmCarril
                                         ' Cuerpo, so the waiting check passes.
                                         Dim FechaMarcacionCR As Date = "2000-01-01 00:00:00"
                                         Dim cuerpo As Char = "N"
-                                        _consulta = "select Cuerpo,FechaMarcacionCR From afororesidente where NumeroTarjeta='" & numeroTag.Trim.TrimEnd.TrimStart & "' And FechaMarcacionCR = (Select IsNull(Max(FechaMarcacionCR),'2000-01-01') as Fecha  From afororesidente)"
+                                        _consulta = "select Cuerpo,FechaMarcacionCR From afororesidente where NumeroTarjeta='" & numeroTag.Trim.TrimEnd.TrimStart & "' And FechaMarcacionCR = (Select IsNull(Max(FechaMarcacionCR),'2000-01-01') as Fecha  From afororesidente where NumeroTarjeta='" & numeroTag.Trim.TrimEnd.TrimStart & "')"
                                         dtsTagSmane = _conexionResidente.ObtenerFuenteDeDatos(_consulta)
                                         If _conexionResidente.EsFuenteDatosValido(dtsTagSmane) Then
                                             FechaMarcacionCR = dtsTagSmane.Tables(0).Rows(0)("FechaMarcacionCR")
@@ -255,7 +256,12 @@ Partial Public Class frmCarril
                                         ' operation date, not on the calendar date.
                                         _consulta = "Select COUNT(NumeroTarjeta) as Total From afororesidente where NumeroTarjeta='" & numeroTag.Trim.TrimEnd.TrimStart & "' And FechaOperacion='" & _sesion.FechaOperacion.ToString("yyyy-MM-dd") & "'"
                                         _excepcion = _conexionResidente.Maximo(_consulta, totalTag)
-                                        If totalTag > _numeroCrucesDia Then
+                                        If _excepcion IsNot Nothing Then
+                                            txtEstatusNFC.Text = "Servidor no disponible. Causa: " & _excepcion.Message
+                                            sonido(5)
+                                            GoTo salir
+                                        End If
+                                        If totalTag >= _numeroCrucesDia Then
                                             txtEstatusNFC.Text = "¡Ha excedido, el numero de cruces autorizados por día."
                                             sonido(5)
                                             GoTo salir
