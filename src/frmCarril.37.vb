@@ -145,7 +145,7 @@ A.PagoID,A.CrucesPorDia,A.Reposiciones,A.TiempoCruce,A.FechaOperacion
                 ' the tag's FechaOperacion. Remaining balance comes from this count, not from the
                 ' stored column.
                 _utilizados = 0
-                _consulta = "select COUNT(*) as Total  From aforo Where FechaOperacion >='" & CStr(_fechaOperacionTag) & "' And NumeroTarjeta='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "';"
+                _consulta = "select COUNT(*) as Total  From aforo Where FechaOperacion >='" & CDate(_fechaOperacionTag).ToString("yyyy-MM-dd") & "' And NumeroTarjeta='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "';"
                 _excepcion = _transaciones.Maximo(_consulta, _utilizados)
                 If _excepcion IsNot Nothing Then
                     txtEstatusNFC.Text = "Servidor no disponible. Causa: " & _excepcion.Message
@@ -172,9 +172,9 @@ A.PagoID,A.CrucesPorDia,A.Reposiciones,A.TiempoCruce,A.FechaOperacion
                     Dim _fechaMarcacionCR As DateTime = ("2000-01-01 00:00:00")
                     Dim cuerpoReversible As Char = "N"
                     Dim minutos As Integer
-                    ' A row comes back only when this tag holds the latest FechaMarcacionCR in the
-                    ' whole aforo table. Otherwise the defaults above stay.
-                    _consulta = "select Cuerpo,FechaMarcacionCR From aforo where NumeroTarjeta='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "' And FechaMarcacionCR = (Select IFNull(Max(FechaMarcacionCR),'2000-01-01') as Fecha  From aforo)"
+                    ' A row comes back for this tag's latest FechaMarcacionCR in aforo. When the
+                    ' tag has no crossings, the defaults above stay.
+                    _consulta = "select Cuerpo,FechaMarcacionCR From aforo where NumeroTarjeta='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "' And FechaMarcacionCR = (Select IFNull(Max(FechaMarcacionCR),'2000-01-01') as Fecha  From aforo where NumeroTarjeta='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "')"
                     _FuenteDatos = _transaciones.ObtenerFuenteDeDatosMYSQL(_consulta)
                     If _conexionDatos.EsFuenteDatosValido(_FuenteDatos) Then
                         _fechaMarcacionCR = _FuenteDatos.Tables(0).Rows(0)("FechaMarcacionCR")
@@ -194,9 +194,13 @@ A.PagoID,A.CrucesPorDia,A.Reposiciones,A.TiempoCruce,A.FechaOperacion
                     Dim total As Integer = 0
                     _consulta = "Select COUNT(NumeroTarjeta) as Total From aforo where NumeroTarjeta='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "' And FechaOperacion='" & _sesion.FechaOperacion.ToString("yyyy-MM-dd") & "'"
                     _excepcion = _transaciones.Maximo(_consulta, total)
-                    ' The comparison is strictly greater. With CrucesPorDia 2, a tag that already
-                    ' has 2 crossings today still passes.
-                    If total > _numeroCrucesDia Then
+                    If _excepcion IsNot Nothing Then
+                        txtEstatusNFC.Text = "Servidor no disponible. Causa: " & _excepcion.Message
+                        Exit Sub
+                    End If
+                    ' The comparison is greater or equal. With CrucesPorDia 2, a tag that already
+                    ' has 2 crossings today is rejected.
+                    If total >= _numeroCrucesDia Then
                         txtEstatusNFC.Text = "¡Ha excedido, el numero de cruces autorizados por día."
                         Exit Sub
                     End If
@@ -232,7 +236,7 @@ A.PagoID,A.CrucesPorDia,A.Reposiciones,A.TiempoCruce,A.FechaOperacion
                             _restante = (_asignado - _utilizados)
                         End If
                         ' Only an active padron row is updated.
-                        Dim Actualizacion As String = "UPDATE asiganacionpadron SET Utilizados=" & _utilizados & ",Restante=" & _restante & " WHERE TagId='" & EscaparTexto(TagID) & "' And EstatusPadronID = 1;"
+                        Dim Actualizacion As String = "UPDATE asiganacionpadron SET Utilizados=" & _utilizados & ",Restante=" & _restante & " WHERE TagId='" & EscaparTexto(TagID.Trim.TrimEnd.TrimStart) & "' And EstatusPadronID = 1;"
 
                         ' By this point the crossing is already recorded. A failed balance update
                         ' is only logged as an alarm and is not retried.
