@@ -165,7 +165,6 @@ Partial Public Class frmCarril
         End Try
 
         _ultimaFechaLecturaValida = Now
-        Call _conexionDatos.GuardarHistorialLecturas("consulta", _sesion.descripcion, strTAG)
         Return "OK"
     End Function
 
