@@ -209,6 +209,7 @@ Partial Public Class frmCarril
 					_sesion.descripcion = "Tarifas no sinronizadas."
 					Dim exc = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, 1, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
 					If exc IsNot Nothing Then
+						MostrarExcepcion("Guardar Alarma:" & exc.ToString, 2)
 					End If
 				End If
 
