@@ -284,6 +284,7 @@ Partial Public Class frmCarril
                 reng("valida") = False
                 reng("Desencriptado") = reng("n_tarjeta")
                 lblEstatusTag.Text = "Lista vacia."
+                conexionTelepeaje.Close()
                 Return "OK"
             Else
                 If dataset2.Tables(0).Rows(0).Item("EstatusAct") = "Busy" Then
@@ -291,6 +292,7 @@ Partial Public Class frmCarril
                     reng("Desencriptado") = reng("n_tarjeta")
                     lblEstatusTag.Text = "cargando padron"
                     ShowAns(lblEstatusTag.Text)
+                    conexionTelepeaje.Close()
                     Return "OK"
                 End If
             End If
@@ -320,7 +322,7 @@ Partial Public Class frmCarril
                         Dim nuevoMonto As Integer = 0
                         Dim claseidVehiculo As Integer = 0
                         Try
-                            If ds.Tables(0).Rows(0).Item("clase") IsNot Nothing Then
+                            If Not IsDBNull(ds.Tables(0).Rows(0).Item("clase")) Then
                                 claseidVehiculo = ds.Tables(0).Rows(0).Item("clase")
                             End If
                             ' In PRE mode a class shown in lblVehiculoPRE takes priority over the
@@ -345,6 +347,7 @@ Partial Public Class frmCarril
                             nomreporte = (Now & Space(3) & numtarj & " Rechazada, Causa: " & ex1.Message)
                             GuardarLogPagadoPos(nomreporte, "LogTLP")
                             ShowAns("Tarifa no valida")
+                            conexionTelepeaje.Close()
                             Return "FallaTarifa"
                         End Try
                         ' With ImporteVehiculo 50 and ImporteEjesEE 20 the fare is 70, so a saldo
