@@ -74,8 +74,8 @@ Partial Public Class frmCarril
                         Case Else
 
                     End Select
-                    ' From this branch, only reads that start with "#P" are queued. Every other
-                    ' read returns here.
+                    ' From this branch, only reads that start with "#P" or that matched a company
+                    ' code above are queued. Every other read returns here.
                     Select Case Mid(Tarjeta, 1, 2)
                         Case "#P"
                             dr = _dataSetAntena.Tables(0).Select("Identificador = '#P' AND MarcaAntena = '" & peMarcaAntena & "' AND Compania = ''")
@@ -85,7 +85,7 @@ Partial Public Class frmCarril
                             ' "12345678901", the 11 characters after the prefix.
                             Tarjeta = Mid(Tarjeta, 3, 11)
                         Case Else
-                            Return
+                            If dr Is Nothing Then Return
                     End Select
 
             End Select
@@ -134,7 +134,7 @@ Partial Public Class frmCarril
                 If dr.Length = 0 Then Return
                 Tarjeta = Mid(Tarjeta, 2, 12)
                 Case "#VPAS"
-                dr = _dataSet.Tables(0).Select("Identificador = '#VPAS' AND Antena = '" & peMarcaAntena & "' AND Compania = '" & Mid(Tarjeta, 2, 4) & "'")
+                dr = _dataSetAntena.Tables(0).Select("Identificador = '#VPAS' AND Antena = '" & peMarcaAntena & "' AND Compania = '" & Mid(Tarjeta, 2, 4) & "'")
                 If dr.Length = 0 Then Return
                 Tarjeta = Mid(Tarjeta, 2, 12)
                 Case "#OHLM"
@@ -159,12 +159,12 @@ Partial Public Class frmCarril
                     Identificador = "#" & Mid(Tarjeta, 2, 1)
                     Tarjeta = Mid(Tarjeta, 3, 11)
                     Case Else
-                    Return
+                    If dr Is Nothing Then Return
                 End Select
 
         End Select
 
-            ColaLecturas(Identificador, Tarjeta, _dataSet.Tables(0).Rows(0))
+            ColaLecturas(Identificador, Tarjeta, dr(0))
         Catch ex As Exception
             MostrarExcepcion("Falla validaAIDE  causa: " & ex.ToString(), 2)
         End Try
