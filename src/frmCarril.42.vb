@@ -179,7 +179,7 @@ Partial Public Class frmCarril
                                         R("borrar") = True
                                         R("valida") = False
                                         lblEstatusTag.Text = "Repetido " & Now.ToShortTimeString
-                                    Else
+                                    ElseIf Not CBool(R("borrar")) Then
                                         Dim peEstatusTag As String = "NOTOK"
                                         peEstatusTag = ValidarEstatusTAG(R)
                                         txtEstatusNFC.Text = peEstatusTag
@@ -251,7 +251,7 @@ Partial Public Class frmCarril
                     End If
                 Next
 
-                If _sesion.SentidoID = 4 Then
+                If _sesion.SentidoID = 2 Then
                     'Telepeaje/DE
                     LecturaTLP.DefaultView.Sort = "Prioridad, FecHoraLect"
                 Else
@@ -365,6 +365,7 @@ Partial Public Class frmCarril
         Catch ex As Exception
             GuardarLogPagadoPos("Error Lecturas: " & ex.Message & " " & Now, "LogTKZ")
             lblEstatus.AppendText("TLP: " & CadenaATexto & " - " & ex.Source & " - " & ex.Message + vbCr + vbCr + vbLf)
+            tmrLectura.Start()
         End Try
     End Sub
 
@@ -426,20 +427,23 @@ Partial Public Class frmCarril
             Exit Sub
         End If
         Dim DatosTarjeta As String = Mid(Tarjeta, 1, 5)
+        Dim rowAntena As DataRow = Nothing
         Select Case DatosTarjeta
             Case "#5026"
                 Dim rowP0 As DataRow() = _dataSetAntena.Tables(0).Select("Identificador = '#5026' AND Antena = '" & peMarcaAntena & "'")
                 If rowP0.Length = 0 Then Exit Sub
+                rowAntena = rowP0(0)
                 Tarjeta = Mid(Tarjeta, 6)
             Case "#3002"
                 Dim rowP1 As DataRow() = _dataSetAntena.Tables(0).Select("Identificador = '#3002' AND Antena = '" & peMarcaAntena & "' AND Compania = '" & Mid(Tarjeta, 6, 4) & "'")
                 If rowP1.Length = 0 Then Exit Sub
+                rowAntena = rowP1(0)
                 Tarjeta = Mid(Tarjeta, 6, 12)
             Case Else
                 Exit Sub
 
         End Select
-        ColaLecturas(DatosTarjeta, Tarjeta, _dataSetAntena.Tables(0).Rows(0))
+        ColaLecturas(DatosTarjeta, Tarjeta, rowAntena)
     End Sub
 
 
