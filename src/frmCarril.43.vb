@@ -204,7 +204,7 @@ Partial Public Class frmCarril
             ' Integer.Parse throws on an empty or non-numeric serial field, and this is outside
             ' any Try. The 500 ms timeouts bound how long a read or write can block the screen
             ' thread.
-            If Integer.Parse(_pagoRFID.SerialInferior) > 0 Or Integer.Parse(_pagoRFID.SerialSuperior) > 0 Then
+            If (Integer.Parse(_pagoRFID.SerialInferior) > 0 Or Integer.Parse(_pagoRFID.SerialSuperior) > 0) AndAlso _serialTelePeaje IsNot Nothing AndAlso _serialTelePeaje.IsOpen Then
                 _serialTelePeaje.DiscardInBuffer()
                 _serialTelePeaje.DiscardOutBuffer()
                 _serialTelePeaje.WriteTimeout = 500
@@ -325,9 +325,9 @@ Partial Public Class frmCarril
                         Exit Sub
                     Else
                         For Each _dataRow As DataRow In _dataSet.Tables(0).Rows
-                            ' The update has no Marca filter, so every row with Enviado=0 is
-                            ' marked sent. Top 1 limits the loop to a single pass.
-                            _consulta = "Update TelepeajeDetalle Set Enviado=1,FechaHoraEnvio='" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "' where Enviado=0"
+                            ' The update marks a single pending row of this brand as sent. Top 1
+                            ' limits the loop to a single pass.
+                            _consulta = "Update Top (1) TelepeajeDetalle Set Enviado=1,FechaHoraEnvio='" & Now.ToString("yyyy-MM-dd HH:mm:ss") & "' where Marca='" & _antena.MarcaAntena & "' And Enviado=0"
                             _excepcion = _conexionDatos.Actualizar(_consulta)
                             If _excepcion IsNot Nothing Then
                                 _sesion.descripcion = "Falla actualiza envia seria TLP. Causa: " & _excepcion.Message

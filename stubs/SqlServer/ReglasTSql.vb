@@ -409,10 +409,11 @@ Namespace SqlServer
         End Sub
 
         ' R1: SELECT [DISTINCT] TOP n ...  ->  SELECT [DISTINCT] ... LIMIT n, at the end of that SELECT's
-        ' own scope; inside IN (...) the subquery is wrapped, as MariaDB takes no LIMIT there.
+        ' own scope; inside IN (...) the subquery is wrapped, as MariaDB takes no LIMIT there. UPDATE
+        ' TOP (n) ... takes its LIMIT n at the end of the statement.
         Private Sub TopALimit(s As List(Of Pieza))
             For i As Integer = 1 To s.Count - 2
-                If Not (s(i).Es("TOP") AndAlso s(i - 1).Es("SELECT", "DISTINCT")) Then Continue For
+                If Not (s(i).Es("TOP") AndAlso s(i - 1).Es("SELECT", "DISTINCT", "UPDATE")) Then Continue For
                 Dim seleccion As Integer = If(s(i - 1).Es("SELECT"), i - 1, i - 2)
                 Dim n As String
                 Dim ultimo As Integer
