@@ -327,7 +327,7 @@ Partial Public Class frmCarril
                     Else
                         fila("Prioridad") = 0
                     End If
-                    fila("TpoId") = rowMarcas(0)("TLP")
+                    fila("TpoId") = "TLP"
                 Case "Transcore"
                     fila("n_tarjeta") = tarjeta
                     fila("Desencriptado") = ""
@@ -510,11 +510,11 @@ Partial Public Class frmCarril
             ElseIf tipoLog = "LogTLP" Then
                 DirLogPago = "\LogTLP"
             End If
-            ' The name is the application folder, then the prefix, then year, month and day
-            ' without zero padding. The leading backslash puts the file in the application folder
+            ' The name is the application folder, then the prefix, then year, two-digit month and
+            ' two-digit day. The leading backslash puts the file in the application folder
             ' itself, not in a subfolder. Append mode creates the day's file if it is missing. An
             ' unknown tipoLog leaves the prefix empty, so the name is the date alone.
-            FileWriter = New System.IO.StreamWriter(My.Application.Info.DirectoryPath & DirLogPago & Now.Year.ToString() & Now.Month.ToString() & Now.Day.ToString() & ".txt", True)
+            FileWriter = New System.IO.StreamWriter(My.Application.Info.DirectoryPath & DirLogPago & Now.Year.ToString() & Now.Month.ToString("00") & Now.Day.ToString("00") & ".txt", True)
             FileWriter.Write(linea & vbNewLine)
             FileWriter.Close()
         Catch ex As Exception
