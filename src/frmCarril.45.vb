@@ -160,7 +160,7 @@ Partial Public Class frmCarril
                     ElseIf InStr(str, Chr(13) & Chr(10), CompareMethod.Text) > 0 Then
                         array = Split(str, vbNewLine, 1, CompareMethod.Text)
                     ElseIf InStr(str, Chr(10), CompareMethod.Text) > 0 Then
-                        array = Split(str, Chr(10), 1, CompareMethod.Text)
+                        array = Split(str, Chr(10), , CompareMethod.Text)
                     End If
 
                     If array Is Nothing Then
@@ -292,7 +292,7 @@ Partial Public Class frmCarril
                     ElseIf InStr(str, Chr(13) & Chr(10), CompareMethod.Text) > 0 Then
                         array = Split(str, vbNewLine, 1, CompareMethod.Text)
                     ElseIf InStr(str, Chr(10), CompareMethod.Text) > 0 Then
-                        array = Split(str, Chr(10), 1, CompareMethod.Text)
+                        array = Split(str, Chr(10), , CompareMethod.Text)
                     End If
                     If array Is Nothing Then
                         VerLogSerial("Matriz vacio Sin Enter.")
@@ -337,7 +337,7 @@ Partial Public Class frmCarril
                     ElseIf InStr(str, Chr(13) & Chr(10), CompareMethod.Text) > 0 Then
                         array = Split(str, vbNewLine, 1, CompareMethod.Text)
                     ElseIf InStr(str, Chr(10), CompareMethod.Text) > 0 Then
-                        array = Split(str, Chr(10), 1, CompareMethod.Text)
+                        array = Split(str, Chr(10), , CompareMethod.Text)
                     End If
 
                     ' Without a line break, the input is queued only if it starts with "*" and has
@@ -375,7 +375,7 @@ Partial Public Class frmCarril
                     ElseIf InStr(str, Chr(13) & Chr(10), CompareMethod.Text) > 0 Then
                         array = Split(str, vbNewLine, 1, CompareMethod.Text)
                     ElseIf InStr(str, Chr(10), CompareMethod.Text) > 0 Then
-                        array = Split(str, Chr(10), 1, CompareMethod.Text)
+                        array = Split(str, Chr(10), , CompareMethod.Text)
                     End If
                     ' Same rule as the floor queue, with "$" as the marker and _colaTarjeta as the
                     ' target.
@@ -429,7 +429,9 @@ Partial Public Class frmCarril
                         _estaDispositivos.Impresora = True
                     End If
                 Else
+                    Dim imagenAnterior As Image = PictureImpresora.Image
                     PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraInactiva.png")
+                    If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
                     ActualizarEstatusDispositivosDirectoDirecto(60, 12, "NOTOK", "Impresora fuera de Linea")
                     _estaDispositivos.Impresora = False
                 End If
@@ -467,7 +469,9 @@ Partial Public Class frmCarril
 
             If _iniLog.EnviarTelepeaje = 1 Then
                 If _serialTelePeaje.IsOpen AndAlso _serialTelePeaje.DsrHolding = True Then
+                    Dim imagenAnterior As Image = PictureTelepeaje.Image
                     PictureTelepeaje.Image = Image.FromFile("../../Resources/TELEPEAJEActivo.png")
+                    If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
                     If _estaDispositivos.Antena = False Then
                         ' Alarms 61 and 62 on device 17 are the same pairs GenerarAlarmasPre
                         ' writes for the "*061" and "*060" floor codes.
@@ -678,6 +682,9 @@ Partial Public Class frmCarril
                     ' returned by one does not stop the other.
                     Sentencia = "Update EstadoDispositivos SET Estatus='" & estatusAlerta & "', AlarmaID=" & alarmaID & ",Fecha='" & FechaStr & "' where ID=" & dispositivoID
                     Dim exce As Exception = _conexionDatos.Actualizar(Sentencia)
+                    If exce IsNot Nothing Then
+                        lblEstatus.AppendText("Falla actualizacion estado dispositivo " & dispositivoID & ". Causa: " & exce.Message & Space(1) & Now & Space(1) & vbNewLine)
+                    End If
                     _excepcion = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, alarmaID, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
                     If _excepcion IsNot Nothing Then
                     End If
@@ -687,7 +694,7 @@ Partial Public Class frmCarril
             End If
 
         Catch ex As Exception
-
+            lblEstatus.AppendText("Falla generacion alarma PRE. Causa: " & ex.Message & Space(1) & Now & Space(1) & vbNewLine)
         End Try
     End Sub
 #End Region
