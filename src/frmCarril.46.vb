@@ -118,10 +118,13 @@ Partial Public Class frmCarril
                         ' restore "OK".
                         sentencia = "Update EstadoDispositivos SET Estatus='" & valorEstatus & "', AlarmaID=" & valorAlarmaID & ",Fecha='" & _fecha & "' where ID=" & valorDispositivoID
                         Dim excepcionActualizacion As Exception = Me._conexionDatos.Actualizar(sentencia)
+                        If excepcionActualizacion IsNot Nothing Then
+                            MostrarExcepcion("Falla Actualizar EstadoDispositivos Causa: " & excepcionActualizacion.Message, 2)
+                        End If
 
                         Me._excepcion = Me._conexionDatos.GuardarDetalleAlarmas(Me._sesion.UsuarioID, Me._sesion.Cuerpo, Me._sesion.CarrilID, Me._sesion.CarrilNacional, valorAlarmaID, Me._sesion.CasetaID, Me._sesion.descripcion, Me._sesion.TurnoID)
                         If Me._excepcion IsNot Nothing Then
-
+                            MostrarExcepcion("Falla GuardarDetalleAlarmas Causa: " & Me._excepcion.Message, 2)
                         End If
                         ' The log line shows the raw frame with minutes and seconds only.
                         Me.TextBox4.AppendText("R " & valor.ToString & " " & Now.ToString("mm:ss") & vbCrLf)
@@ -152,7 +155,11 @@ Partial Public Class frmCarril
             Dim vehiculoImagenManual As String = ""
             Dim IdClase As String = ""
             'validacion 
+            Dim imagenAnterior As System.Drawing.Image = _listaImgPre(0).Image
             _listaImgPre(0).Image = Nothing
+            If imagenAnterior IsNot Nothing Then
+                imagenAnterior.Dispose()
+            End If
             lblTarifa.Text = String.Empty
             lblTipoAuto.Text = String.Empty
             lblVehiculoPRE.Text = String.Empty
