@@ -164,6 +164,11 @@ Partial Public Class frmCarril
             End If
             Exit Sub
           End If
+          If esReversa = True Then
+            GuardarReversa(vehiculoTLP.Trim().TrimEnd().TrimStart(), "RVS")
+            Me.Invoke(New iniciarDelegadoLecturasPiso(AddressOf EscucharLecturasPiso), "Inserta KZ Reversa: " & vehiculoTLP)
+            Exit Sub
+          End If
         End If
 
 
@@ -171,7 +176,8 @@ Partial Public Class frmCarril
 
           ' Drop milliseconds so the seconds difference matches the stored detection time. A
           ' second class within TiempoEAP seconds of the last saved detection is ignored.
-          Dim ahoraSegundos = New Date(Now.Year, Now.Month, Now.Day, Now.Hour, Now.Minute, Now.Second)
+          Dim ahoraActual = Now
+          Dim ahoraSegundos = New Date(ahoraActual.Year, ahoraActual.Month, ahoraActual.Day, ahoraActual.Hour, ahoraActual.Minute, ahoraActual.Second)
           If DateDiff(DateInterval.Second, _detectadosEAP.Fecha, ahoraSegundos) < _iniLog.TiempoEAP Then
             If _iniLog.ActivarLogECT = 1 Then
               GuardarLogPagadoPos("4: menor a 5 seg. " & Space(1) + CStr(Now), "LogECT")
