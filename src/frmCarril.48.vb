@@ -263,7 +263,7 @@ Partial Public Class frmCarril
             If _excepcion IsNot Nothing Then
             End If
 
-            lblEstatus.AppendText("Falla al obtener clasificacion. Causa: " & ex.Message & Space(1) & Now & Space(1) & vbCritical)
+            lblEstatus.AppendText("Falla al obtener clasificacion. Causa: " & ex.Message & Space(1) & Now & Space(1) & vbCrLf)
             MostrarExcepcion("Falla ObtenerClasificacion Causa: " & ex.Message, 2)
         End Try
     End Sub
@@ -381,7 +381,7 @@ Partial Public Class frmCarril
             _clase.TipoVehiculo_ECT = detectadoPRE.TipoVehiculo_ECT
             GuardarDatosAforoTemporal_DE(0, _pagoID, _clase.VehiculoID_ECT & _clase.TipoVehiculo_ECT, 0, _clase)
 
-            GenerarTitulacion(3, "POS: " & _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP, 0)
+            GenerarTitulacion(3, "POS: " & _clase.VehiculoID_ECT & _clase.TipoVehiculo_ECT, 0)
         Catch ex As Exception
             _datosAviso.Mensaje = "Falla guardar reversa causa:" & ex.ToString
             _sesion.descripcion = _datosAviso.Mensaje
