@@ -123,12 +123,14 @@ Partial Public Class frmCarril
 
                     ' "NOT" means no image is known for this ID. A generic picture is used, and
                     ' the label is built from the axle count instead of a description.
+                    Dim ImgAnterior As Image = _listaImgPre(i).Image
                     If Img = "NOT" Then
                         ' The path is relative to the working directory, two levels up.
                         _listaImgPre(i).Image = Image.FromFile("../../Resources/T09C+17.png")
                     Else
                         _listaImgPre(i).Image = Image.FromFile("../../Resources/" + Img + ".png")
                     End If
+                    If ImgAnterior IsNot Nothing Then ImgAnterior.Dispose()
                     Dim msjTag As String = ""
                     ' A tag counts only when EstatusTag is 1 and the trimmed TagID is longer than
                     ' 10 characters. And does not short-circuit, so both sides are always
@@ -165,7 +167,7 @@ Partial Public Class frmCarril
                                 Dim Linea2 As String = ""
                                 Dim Linea3 As String = ""
                                 Dim Separar As String() = Split(_validacion.ObtenerDescripcionClase(VehiculoID), "-")
-                                If Separar.Length > 0 Then
+                                If Separar.Length > 1 Then
                                     If Separar(1).Trim.Length <= 3 Then
                                         Linea1 = "1" & Separar(0)
                                         Linea2 = "2" & "$:" & lblTarifa.Text.ToString
@@ -250,7 +252,7 @@ Partial Public Class frmCarril
                                     Catch ex As Exception
 
                                     End Try
-                                    If Separar.Length > 0 Then
+                                    If Separar.Length > 1 Then
                                         TagInvalido = Separar(1).ToString
                                     End If
 
@@ -308,6 +310,7 @@ Partial Public Class frmCarril
                         Else
                             _listaImgNum(i).Text = CStr((i + 1))
                             _listaImgNum(i).BackColor = Color.White
+                            _listaImgNum(i).ForeColor = SystemColors.ControlText
                         End If
                     End If
                     i = i + 1
@@ -317,7 +320,7 @@ Partial Public Class frmCarril
                 _consulta = "Select Count(DetectadosPREID) as Total from DetectadosPRE"
                 Dim xCuenta As Integer = 0
                 Dim xExcep = _conexionDatos.Maximo(_consulta, xCuenta)
-                If Excep Is Nothing Then 'No hay error 
+                If xExcep Is Nothing Then 'No hay error 
                 Else
                     Exit Sub
                 End If
