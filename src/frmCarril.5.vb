@@ -48,7 +48,7 @@ Partial Public Class frmCarril
                     If col.ColumnName.ToString() = "Caseta" Then Continue For
 
                     For Each row As DataRow In dt.Rows
-                        valor = row.ToString()
+                        valor = row(col).ToString()
 
                         If valor.Trim.Length > 0 Then
                             ' The case number depends only on the column's position in the Plazas
