@@ -214,7 +214,7 @@ Partial Public Class frmCarril
             If Not porConsola Then
                 frm = New frmManual(lblVehiculoPRE.Text, lblTipoAuto.Text, _validacion.ObtenerImagenPRE(lblVehiculoPRE.Text), _iniLog.PosicionX, _iniLog.PosicionY)
                 frm.ShowDialog()
-                If frm._cancelado Then Exit Sub
+                If frm._cancelado Then frm.Dispose() : Exit Sub
                 _reclasificando = True
                 vehiculoMarcado = frm._vehiculoMarcado
                 descripcion = frm._descripcion
@@ -223,6 +223,7 @@ Partial Public Class frmCarril
                 ' the console path passes a full file path.
                 _listaImgPre(0).Image = Image.FromFile("../../Resources/" & vehiculoImagen & ".png")
                 idClase = frm._IdClase
+                frm.Dispose()
             Else
                 vehiculoMarcado = nuevoVehiculoMarcado
                 descripcion = nuevaDescripcion
@@ -544,6 +545,7 @@ Partial Public Class frmCarril
             Dim longitud As Integer
             Dim i As Integer
             Dim cadena1 As String
+            Dim ultimoLF As Integer = 0
             cadena1 = ""
             longitud = Len(_cadenaConsola) ' tamaño de la cadena
             ' CR is skipped and LF ends a line, so both CRLF and bare LF work as terminators. With
@@ -565,13 +567,14 @@ Partial Public Class frmCarril
                     End Select
 
                     cadena1 = ""
-                    _cadenaConsola = ""
+                    ultimoLF = i
                 Else
 
 
                     cadena1 = cadena1 & caracter
                 End If
             Next
+            If ultimoLF > 0 Then _cadenaConsola = Microsoft.VisualBasic.Mid(_cadenaConsola, ultimoLF + 1)
 
             tmrConsula.Start()
 
@@ -657,7 +660,7 @@ Partial Public Class frmCarril
         ' while this one runs.
         PictureNFC.Enabled = False
         AperturaIroundBound()
-        PictureNFC.Enabled = False
+        PictureNFC.Enabled = True
         Cursor = Cursors.Default
 
     End Sub
