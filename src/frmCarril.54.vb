@@ -333,6 +333,8 @@ Partial Public Class frmCarril
 
         Catch ex As Exception
 
+            MostrarExcepcion(ex.Message, 2)
+
             _strDataUDP = ""
 
             tmrSocket.Start()
@@ -527,6 +529,7 @@ Partial Public Class frmCarril
                     End Select
 
                     lblEstatus.AppendText("Puerto de Marquesina cerrado a las " & Now.ToString & vbCrLf)
+                    MarquesinaActiva = False
                     Exit Sub
 
                 Else
@@ -582,10 +585,13 @@ Partial Public Class frmCarril
             Case "Madise_UDP"
 
                 Dim UDP_Cliente As New System.Net.Sockets.UdpClient
-                UDP_Cliente.Connect(IPMarquesina, PtoMarquesina)
-                Dim BytesEnvio As Byte() = System.Text.Encoding.ASCII.GetBytes(peSalida)
-                UDP_Cliente.Send(BytesEnvio, BytesEnvio.Length)
-                UDP_Cliente.Close()
+                Try
+                    UDP_Cliente.Connect(IPMarquesina, PtoMarquesina)
+                    Dim BytesEnvio As Byte() = System.Text.Encoding.ASCII.GetBytes(peSalida)
+                    UDP_Cliente.Send(BytesEnvio, BytesEnvio.Length)
+                Finally
+                    UDP_Cliente.Close()
+                End Try
 
         End Select
 
