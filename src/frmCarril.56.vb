@@ -758,7 +758,7 @@ Partial Public Class frmCarril
             End If
 
             ' Each queued text is resent to AIX and to each insertor flagged active.
-            For Each fila In _tablaTitulados.Rows
+            For Each fila In _tablaTitulados.Select()
 
                 Dim textoTit As String = fila("Texto").ToString
 
@@ -769,7 +769,7 @@ Partial Public Class frmCarril
                 If Hilos.Insertador2Activo Then _
                     EnviarTitulacionAIX365(_dispositivo.IPExterna, _dispositivo.URLExterna, _dispositivo.URLJSON, textoTit)
                 If _tablaTitulados.Rows.Count > 0 Then
-                    _tablaTitulados.Rows(0).Delete()
+                    fila.Delete()
                 End If
 
 
