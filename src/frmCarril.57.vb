@@ -127,6 +127,9 @@ Partial Public Class frmCarril
             _tablaRecibidosTarjeta.DefaultView.Sort = "Fecha ASC"
             Dim NewID As Integer = 0
             For Each fila As DataRow In _tablaRecibidosTarjeta.Rows
+                ' NewID follows the loop position, so this marks the current row. Empty and
+                ' single-character commands are still marked and removed.
+                _tablaRecibidosTarjeta.Rows(NewID)("Procesado") = 1
                 If fila("Comando") IsNot Nothing Then
                     ' A DBNull command is not Nothing, but it converts to an empty string, so this
                     ' length check also filters it out.
@@ -134,9 +137,6 @@ Partial Public Class frmCarril
                         ProcesarEntradaTarjeta(fila("Comando").ToString.Trim.TrimEnd.TrimStart)
                     End If
                 End If
-                ' NewID follows the loop position, so this marks the current row. Empty and
-                ' single-character commands are still marked and removed.
-                _tablaRecibidosTarjeta.Rows(NewID)("Procesado") = 1
                 NewID = NewID + 1
             Next
             ' Rows are marked in the first loop and deleted in this second pass, because deleting
@@ -146,8 +146,11 @@ Partial Public Class frmCarril
             Next
             tmrEscuchaTarjeta.Start()
         Catch ex As Exception
-            ' An exception leaves every row in the table, so the next tick processes all of them
-            ' again, including rows already handled.
+            ' Rows already reached in this pass, including the one that failed, are removed so the
+            ' next tick does not process them again.
+            For Each fila As DataRow In _tablaRecibidosTarjeta.Select("Procesado = 1")
+                fila.Delete()
+            Next
             txtEstatusNFC.Text = "Serializa DT:" & ex.Message
             _sesion.descripcion = ex.Message
             ' Alarm type 1 records a failure while processing board messages.
@@ -245,9 +248,9 @@ Partial Public Class frmCarril
                 .Renglon = "Falla Causa: " & ex.Message & " " & mensaje & " " & Now.ToString
                 .GuardaEnArch()
             End With
-            ' Clears every queued caption, including ones from earlier failures, and does not
-            ' start tmrRetitular.
-            _tablaTitulados.Rows.Clear()
+            ' Queues the caption for another attempt and starts tmrRetitular.
+            LlenarTablaTitulados(Now, mensaje)
+            tmrRetitular.Start()
         End Try
     End Sub
 
@@ -314,7 +317,8 @@ Partial Public Class frmCarril
                 .Renglon = "Falla Causa: " & ex.Message & " " & nuevoTextoJson & " " & Now.ToString
                 .GuardaEnArch()
             End With
-            _tablaTitulados.Rows.Clear()
+            LlenarTablaTitulados(Now, nuevoTextoJson)
+            tmrRetitular.Start()
         End Try
     End Sub
 
