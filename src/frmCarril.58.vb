@@ -119,10 +119,12 @@ Partial Public Class frmCarril
             If rutaVieja Is Nothing Then Exit Sub
             If String.IsNullOrEmpty(rutaVieja) Then Exit Sub
             If IO.File.Exists(rutaVieja.ToString) Then
+                Dim imagenVieja As Image = PictureViejoFoto.Image
+                Dim imagenNueva As Image = PictureNuevo.Image
                 PictureViejoFoto.Image = Nothing
                 PictureNuevo.Image = Nothing
-                PictureViejoFoto.Dispose()
-                PictureNuevo.Dispose()
+                If imagenVieja IsNot Nothing Then imagenVieja.Dispose()
+                If imagenNueva IsNot Nothing Then imagenNueva.Dispose()
 
                 My.Computer.FileSystem.DeleteFile(rutaVieja, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
             End If
@@ -193,6 +195,8 @@ Partial Public Class frmCarril
                     If errorInsertar IsNot Nothing Then
                         x = errorInsertar.Message
                         actTarifa = False
+                        estatus = x
+                        Exit For
                     End If
                 End If
                 actTarifa = True
@@ -205,12 +209,16 @@ Partial Public Class frmCarril
                 _excepcion = _conexionDatos.Actualizar(sql)
                 If _excepcion IsNot Nothing Then
                     estatus = "No se eliminaron los datos correctamente"
+                Else
+                    sql = "Update Tarifa Set Activo=1 WHERE Activo=0"
+                    _excepcion = Nothing
+                    _excepcion = _conexionDatos.Actualizar(sql)
+                    If _excepcion IsNot Nothing Then
+                        estatus = _excepcion.Message
+                    Else
+                        estatus = "Se realizaron los cambios satisfactoriamente"
+                    End If
                 End If
-
-                sql = "Update Tarifa Set Activo=1 WHERE Activo=0"
-                _excepcion = Nothing
-                _excepcion = _conexionDatos.Actualizar(sql)
-                estatus = "Se realizaron los cambios satisfactoriamente"
 
 
             End If
@@ -229,8 +237,7 @@ Partial Public Class frmCarril
             Dim consulta As String = "select * from tarifa;"
             Ds = _conexionDatos.ObtenerFuenteDeDatos(consulta)
 
-            If Not _conexionDatos.EsFuenteDatosValido(Ds) Then estatus = "Filas no encontradas"
-            estatus = "OK"
+            If Not _conexionDatos.EsFuenteDatosValido(Ds) Then estatus = "Filas no encontradas" Else estatus = "OK"
 
             Return Ds
         Catch ex As Exception
@@ -295,6 +302,8 @@ Partial Public Class frmCarril
                     If errorInsertar IsNot Nothing Then
                         x = errorInsertar.Message
                         actTarifa = False
+                        estatus = x
+                        Exit For
                     End If
                 End If
                 actTarifa = True
@@ -306,17 +315,21 @@ Partial Public Class frmCarril
                 _excepcion = _conexionDatos.Actualizar(sql)
                 If _excepcion IsNot Nothing Then
                     estatus = "No se eliminaron los datos correctamente"
+                Else
+                    sql = "Update Tarifa Set Activo=1 WHERE Activo=0"
+                    _excepcion = Nothing
+                    _excepcion = _conexionDatos.Actualizar(sql)
+                    If _excepcion IsNot Nothing Then
+                        estatus = _excepcion.Message
+                    Else
+                        estatus = "Se realizaron los cambios satisfactoriamente"
+                    End If
                 End If
-
-                sql = "Update Tarifa Set Activo=1 WHERE Activo=0"
-                _excepcion = Nothing
-                _excepcion = _conexionDatos.Actualizar(sql)
-                estatus = "Se realizaron los cambios satisfactoriamente"
 
             End If
 
         Catch ex As Exception
-
+            estatus = ex.Message
         End Try
     End Function
 
@@ -361,13 +374,15 @@ Partial Public Class frmCarril
                                  & "'" & Replace(Password, "'", "''") & "'" & "," _
                                  & UsuarioTipoID & "," _
                                  & "'" & Replace(Activo, "'", "''") & "'" & "," _
-                                 & "'" & FechaNew & "'" & "," _
+                                 & "'" & Fecha & "'" & "," _
                                  & CasetaID & ");"
 
                     Dim errorInsertar As Exception = _conexionDatos.Actualizar(x)
                     If errorInsertar IsNot Nothing Then
                         x = errorInsertar.Message
                         actTarifa = False
+                        estatus = x
+                        Exit For
                     End If
                 End If
                 actTarifa = True
@@ -384,7 +399,7 @@ Partial Public Class frmCarril
             End If
 
         Catch ex As Exception
-
+            estatus = ex.Message
         End Try
     End Sub
 
