@@ -357,6 +357,7 @@ Partial Public Class frmCarril
                                       IO.Ports.Parity.None, 8, _
                                       IO.Ports.StopBits.One)
                                 lblEstatus.AppendText("apertura piso " & _fila(0)("Marca") & Now & Space(1) & vbCrLf)
+                                lblEstatus.AppendText(_fila(0)("Marca") & " abierto a las " & Now.ToString & vbCrLf)
                                 PicturePisoActivo.Visible = True
                             Catch ex As Exception
                                 PicturePisoApagado.Visible = True
@@ -368,9 +369,8 @@ Partial Public Class frmCarril
                                 If Not resultado Is Nothing Then
                                 End If
                             End Try
-                            ' This line and the _piso assignments below run whether or not the
-                            ' port opened, so _piso is filled even when the inner catch ran.
-                            lblEstatus.AppendText(_fila(0)("Marca") & " abierto a las " & Now.ToString & vbCrLf)
+                            ' The _piso assignments below run whether or not the port opened, so
+                            ' _piso is filled even when the inner catch ran.
                             _piso.Marca = _fila(0)("Marca").ToString.Trim.TrimEnd.TrimStart
                             _piso.Activo = _fila(0)("Activo").ToString.Trim.TrimEnd.TrimStart
                             _piso.SerialSuperior = _fila(0)("SerialSuperior").ToString.Trim.TrimEnd.TrimStart
