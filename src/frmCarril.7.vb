@@ -30,6 +30,7 @@ Partial Public Class frmCarril
                             Exit Sub
                         Else
                             _socketPiso_ConexionTerminada()
+                            Exit Sub
                         End If
                     End If
 
@@ -193,7 +194,7 @@ Partial Public Class frmCarril
                     datasetLocal = _transaciones.ObtenerFuenteDeDatos(_consulta)
 
                     If _conexionDatos.EsFuenteDatosValido(datasetLocal) = False Then
-                        _datosAviso.Mensaje = "Falla al consultar usuario. Causa:" & _excepcion.Message
+                        _datosAviso.Mensaje = "Falla al consultar usuario. Causa:" & If(_excepcion IsNot Nothing, _excepcion.Message, "")
                         _sesion.descripcion = _datosAviso.Mensaje
                         Dim excepcionDetallada As Exception
                         excepcionDetallada = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, 1,
