@@ -70,6 +70,7 @@ Partial Public Class frmCarril
                 _consulta = "select * from casetaTramo where CasetaID=" & _sesion.CasetaID & " And Activo=1"
                 _dstramos = _conexionDatos.ObtenerFuenteDeDatos(_consulta)
                 If Not _conexionDatos.EsFuenteDatosValido(_dstramos) Then
+                    Me.Cursor = Cursors.Default
                     _datosAviso.Mensaje = "No se actualizarán Tarifas. Falla al consultar CasetaTramos Causa: No existe tramo para CasetaID:" & _sesion.CasetaID
                     _sesion.descripcion = _datosAviso.Mensaje
                     Dim _er As Exception = _conexionDatos.GuardarDetalleAlarmas(_sesion.UsuarioID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, 1, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
@@ -453,7 +454,7 @@ Partial Public Class frmCarril
                     _consulta = "select * from tarifa where Activo=1 order by TipoPagoID asc;"
                     _dataSet = _transaciones.ObtenerFuenteDeDatos(_consulta)
                     If Not _conexionDatos.EsFuenteDatosValido(_dataSet) Then
-                        _datosAviso.Mensaje = "Falla al consultar tarifa. Causa:" & _excepcion.Message
+                        _datosAviso.Mensaje = "Falla al consultar tarifa. Causa:" & If(_excepcion Is Nothing, "", _excepcion.Message)
                         _frmAviso = New frmAviso()
                         _frmAviso.ShowDialog()
                         Exit Sub
