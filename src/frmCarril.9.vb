@@ -70,11 +70,13 @@ Partial Public Class frmCarril
                     End If
 
                     If Hilos.MarcaInsertador = "AIX365" Then
+                        UDPTitu.CerrarPto()
+                        lblEstatus.AppendText("Cámara cerrada " & Hilos.MarcaInsertador & Space(1) & Now & vbCrLf)
                     End If
                 End If
 
                 If Hilos.Insertador2Activo Then
-                    If Hilos.MarcaInsertador2 = "Eclipse_IP" Then
+                    If Hilos.MarcaInsertador2 = "ECLIPSE" Then
                         If EsIpValido() Then
                             AxWebWatch24.LiveStop()
                         End If
@@ -107,6 +109,8 @@ Partial Public Class frmCarril
                     End If
 
                     If Hilos.MarcaInsertador2 = "AIX365" Then
+                        UDPTitu2.CerrarPto()
+                        lblEstatus.AppendText("Cámara cerrada Externa:" & Hilos.MarcaInsertador2 & Space(1) & Now & vbCrLf)
                     End If
 
                 End If
@@ -244,6 +248,8 @@ Partial Public Class frmCarril
                             If _dataSet.Tables(0).Rows(0)("IpInterna").ToString.Trim.Length > 0 And My.Computer.Network.Ping(_dataSet.Tables(0).Rows(0)("IpInterna").ToString.Trim) Then
                                 Hilos.MarcaInsertador = Insertador
                                 Hilos.Insertador1Activo = True
+                            Else
+                                UDPTitu.CerrarPto()
                             End If
                             lblEstatus.AppendText("camara abierto:  " & Hilos.IpInsertador & Space(3) & " interna cargado." & Space(3) & Now.ToString & vbCrLf)
                         Case "AIX365"
@@ -363,7 +369,7 @@ Partial Public Class frmCarril
                             Dim ComandoConfig() As String = Split(_dispositivo.ComandoPrefijo, "|", , CompareMethod.Text)
                             Dim StrComandoConfig As String = ""
                             If ComandoConfig.Length > 0 Then
-                                StrComandoConfig = ComandoConfig(0).Replace("*IP", Hilos.IpInsertador.Trim)
+                                StrComandoConfig = ComandoConfig(0).Replace("*IP", Hilos.IpInsertador2.Trim)
                                 _dispositivo.URLExterna = StrComandoConfig
                                 _dispositivo.URLJSON = ComandoConfig(1)
                             End If
