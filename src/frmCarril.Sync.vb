@@ -27,7 +27,10 @@ Partial Public Class frmCarril
                 ' When the camera gives no suggestions, the default image is shown instead.
                 If PlacasSugeridas Is Nothing Then
                     Dim objFileStream = New IO.FileStream(_placas.ImagenDefaut, IO.FileMode.Open, IO.FileAccess.Read)
-                    PicturePlaca.Image = Image.FromStream(objFileStream)
+                    Using imgDefault = Image.FromStream(objFileStream)
+                        PicturePlaca.Image = New Bitmap(imgDefault)
+                    End Using
+                    objFileStream.Dispose()
                     objFileStream = Nothing
                 Else
                     ' When refreshing is not allowed, the label and picture keep their current
@@ -43,11 +46,14 @@ Partial Public Class frmCarril
                                 PlacaActual = adata(0)
                             End If
                             lblPlacas.Text = PlacaActual
-                            If PlacasSugeridas.Rows(0).Item("PlacaImg") IsNot Nothing Then PicturePlaca.Image = CType(PlacasSugeridas.Rows(0).Item("PlacaImg"), Image)
+                            If PlacasSugeridas.Rows(0).Item("PlacaImg") IsNot Nothing AndAlso Not IsDBNull(PlacasSugeridas.Rows(0).Item("PlacaImg")) Then PicturePlaca.Image = CType(PlacasSugeridas.Rows(0).Item("PlacaImg"), Image)
                             Placas = Nothing
                         Else
                             Dim objFileStream = New IO.FileStream(_placas.ImagenDefaut, IO.FileMode.Open, IO.FileAccess.Read)
-                            PicturePlaca.Image = Image.FromStream(objFileStream)
+                            Using imgDefault = Image.FromStream(objFileStream)
+                                PicturePlaca.Image = New Bitmap(imgDefault)
+                            End Using
+                            objFileStream.Dispose()
                             objFileStream = Nothing
                         End If
                     End If
