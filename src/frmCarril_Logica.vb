@@ -464,8 +464,8 @@ Partial Public Class frmCarril
 
             ' The image path is relative to the current working directory, not the executable
             ' folder.
-            PictureOperacion.Image = Image.FromFile("../../Resources/cerrado.png")
-            PictureOperacionPos.Image = Image.FromFile("../../Resources/cerrado.png")
+            CambiarImagen(PictureOperacion, "../../Resources/cerrado.png")
+            CambiarImagen(PictureOperacionPos, "../../Resources/cerrado.png")
         Else
             _abierto = False
 
@@ -487,10 +487,16 @@ Partial Public Class frmCarril
             TextBox1.AppendText(msj + vbCrLf)
             GuardarLogTarjeta(msj)
 
-            PictureOperacion.Image = Image.FromFile("../../Resources/abierto.png")
-            PictureOperacionPos.Image = Image.FromFile("../../Resources/abierto.png")
+            CambiarImagen(PictureOperacion, "../../Resources/abierto.png")
+            CambiarImagen(PictureOperacionPos, "../../Resources/abierto.png")
         End If
 
+    End Sub
+
+    Private Sub CambiarImagen(ByVal pic As PictureBox, ByVal ruta As String)
+        Dim anterior As Image = pic.Image
+        pic.Image = Image.FromFile(ruta)
+        If anterior IsNot Nothing Then anterior.Dispose()
     End Sub
 
     ''' <summary>
@@ -672,7 +678,7 @@ Partial Public Class frmCarril
             ' i tracks the same position as dr, so Rows(i) is the row being tested.
             For Each dr As DataRow In LecturaTLP.Rows
 
-                If dr("CruceIniciadoCRI") IsNot Nothing Then
+                If dr.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(dr("CruceIniciadoCRI")) Then
                     If cRojo = Long.Parse(CStr(dr("CruceIniciadoCRI"))) Then
                         LecturaTLP.Rows(i)("Eliminar") = 1
                         mensaje = "Sin clasificación: " & LecturaTLP.Rows(i)("n_tarjeta")
