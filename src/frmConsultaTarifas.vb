@@ -311,8 +311,8 @@ Public Class frmConsultaTarifas
         End If
 
         Dim columna As Int32 = e.ColumnIndex
-        ' Clicks with a negative column index are ignored before the column name is looked up.
-        If columna < 0 Then
+        ' Clicks with a negative column or row index are ignored before the column name is looked up.
+        If columna < 0 OrElse e.RowIndex < 0 Then
             Exit Sub
         End If
 
