@@ -579,7 +579,7 @@ Public Class frmCorte
 
             End If
         Catch ex As Exception
-
+            lblEstatus.Text = ex.Message
         End Try
     End Sub
     Private Sub frmCorte_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
@@ -675,7 +675,6 @@ Public Class frmCorte
         Dim Azul As Integer = RGB(0, 31, 95)
 
 
-        Dim frm As frmCarril = New frmCarril
 
         Dim Azul2 As Color = Color.FromArgb(0, 31, 95)
         Dim rojo2 As Color = Color.FromArgb(236, 0, 68)
