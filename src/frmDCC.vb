@@ -5,7 +5,7 @@ Public Class frmDCC
 
     End Sub
 
-    Private Sub frmDCC_Load(sender As Object, e As EventArgs)
+    Private Sub frmDCC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim text As String = ""
         text = Tools.getDataXMLZ("localCurrencyCode", Program.infoDCC)
 
