@@ -151,6 +151,9 @@ Public Class frmDatosCarril
     Public Sub LlenarDesdeGrid()
         ' Each column is read by moving CurrentCell to it. When this ends, the grid's current cell
         ' sits on TLPCorteAutomatico in the same row.
+        If dgvLista.CurrentCell Is Nothing Then
+            Return
+        End If
         Dim nRecord As Integer = dgvLista.CurrentCell.RowIndex
 
         If nRecord >= 0 Then
@@ -319,9 +322,9 @@ Public Class frmDatosCarril
                 estatusColor = Color.DarkGreen
 
 
-                Dim tlptoCobroAut = IIf(Me.cboTlpCobroAutomatico.Text = "SI", _sesion.TLPCobroAutomatico = 1, _sesion.TLPCobroAutomatico = 0)
+                If Me.cboTlpCobroAutomatico.Text = "SI" Then _sesion.TLPCobroAutomatico = 1 Else _sesion.TLPCobroAutomatico = 0
 
-                Dim tlptoCorteAut = IIf(Me.cboCorteTLPAutomatico.Text = "SI", _sesion.TLPCorteAutomatico = 1, _sesion.TLPCorteAutomatico = 0)
+                If Me.cboCorteTLPAutomatico.Text = "SI" Then _sesion.TLPCorteAutomatico = 1 Else _sesion.TLPCorteAutomatico = 0
 
 
                 ' On success the data is reloaded and the form closes, so the status text written
