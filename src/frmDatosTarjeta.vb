@@ -110,7 +110,7 @@ Public Class frmDatosTarjeta
     End Sub
 
     Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
-        IIf(txtImporte.Text = "", 0, txtImporte.Text)
+        txtImporte.Text = IIf(txtImporte.Text = "", 0, txtImporte.Text)
 
         ' Trim makes a blank-only number count as empty; the dialog stays open and shows the
         ' message.
