@@ -37,6 +37,7 @@ Public Class frmDetalleAlarmas
 
             If Not _validacion.EsFuenteDatosValido(ds) Then
                 MessageBox.Show("Datos no encontrados", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Cursor = Cursors.Default
                 Exit Sub
             End If
 
