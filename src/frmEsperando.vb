@@ -27,7 +27,7 @@ Public Class frmEsperando
 
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
-        _frmCarril = frmCarril
+        _frmCarril = frm
 
         _esperar = esperar
         _tiempo = tiempo
