@@ -20,6 +20,14 @@ Public Class frmEstatusTransacciones
         End If
     End Sub
 
+    Private Sub frmEstatusTransacciones_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Mono's DataGridView throws while it lays out the bound grid; the rows are bound all the same.
+        Try
+            TabControl1_SelectedIndexChanged(TabControl1, EventArgs.Empty)
+        Catch ex As ArgumentOutOfRangeException
+        End Try
+    End Sub
+
     Private Sub btnCerrar_Click(sender As Object, e As EventArgs) Handles btnCerrar.Click
         Close()
     End Sub
