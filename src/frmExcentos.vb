@@ -108,6 +108,7 @@ Public Class frmExcentos
                 Dim formPlacas As New frmPlacas
                 formPlacas.ShowDialog()
                 _placas = formPlacas.txtObservaciones.Text
+                formPlacas.Dispose()
             End If
             ' Blank plates keep the dialog open so the user must pick an agency again. _excentoID
             ' is left unchanged.
