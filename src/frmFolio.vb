@@ -250,13 +250,24 @@ where F.OperacionID In (3,2) order by Consecutivo"
             Exit Sub
         End If
 
-        ' Only emptiness is checked above, so Folio and Secuencial must hold whole numbers for
-        ' CInt. The mode is saved from SelectedValue, not from the displayed text.
-        Dim _excepcion As Exception = _datos.InicializarFolio(_consecutivo, CInt(Folio), CInt(Secuencial), CInt(cboOperacion.SelectedValue), CStr(Sentido))
+        ' Only emptiness is checked above, so Folio and Secuencial are converted here and a value
+        ' that CInt cannot take is reported. The mode is saved from SelectedValue, not from the displayed text.
+        Dim folioValor As Integer
+        Dim secuencialValor As Integer
+        Try
+            folioValor = CInt(Folio)
+            secuencialValor = CInt(Secuencial)
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            MessageBox.Show("Folio y Secuencial deben ser números enteros.", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End Try
+        Dim _excepcion As Exception = _datos.InicializarFolio(_consecutivo, folioValor, secuencialValor, CInt(cboOperacion.SelectedValue), CStr(Sentido))
         _mensaje = "Alta con Éxito."
 
         If Not _excepcion Is Nothing Then
             _mensaje = _excepcion.Message
+        Else
+            ObtenerCatalogoFolio()
         End If
 
         ' The key is reset after every save, so saving again without picking a row passes 0.
@@ -269,6 +280,7 @@ where F.OperacionID In (3,2) order by Consecutivo"
 
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs)
         If dgvLista.Rows.Count > 0 Then
+            dgvLista.CurrentCell = dgvLista.Rows(0).Cells("Consecutivo")
             dgvLista.Rows(0).Selected = True
             LlenarDesdeGrid()
         End If
