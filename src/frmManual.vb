@@ -592,6 +592,23 @@ Public Class frmManual
     End Sub
 
     ''' <summary>
+    ''' Releases the images loaded by CargarVehiculo so their files are not held open after the
+    ''' dialog closes.
+    ''' </summary>
+    Private Sub frmManual_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        For Each caja As PictureBox In New PictureBox() {T01M, T01A, T01L01A, T01L02A, T01L03A, T01L04A, T01L05A, T01L06A,
+                                                         T02B, T03B, T04B, T02C, T03C, T04C, T05C, T06C, T07C, T08C, T09C,
+                                                         T09P01C, T09P02C, T09P03C, T09P04C, T09P05C, T09P06C, T09P07C, T09P08C,
+                                                         T09P09C, T09P10C, T09P11C, T09P12C, T09P13C, T09P14C, T09P15C, T09P16C}
+            Dim img As Image = caja.Image
+            If img IsNot Nothing Then
+                caja.Image = Nothing
+                img.Dispose()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' This is the only path that sets _cancelado True. The caller should check it before reading
     ''' the other fields.
     ''' </summary>
