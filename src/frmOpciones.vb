@@ -93,6 +93,7 @@ Public Class frmOpciones
         If _sesion.ForzarRetiro Then
             lblArqueo.Enabled = False
             lblConfiguracion.Enabled = False
+            Label1.Enabled = False
             lblFondo.Enabled = False
             lblCerrar.Enabled = False
         End If
