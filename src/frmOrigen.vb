@@ -105,7 +105,7 @@ Public Class frmOrigen
                 link.BackColor = Color.SteelBlue
                 link.FlatStyle = FlatStyle.Flat
                 link.FlatAppearance.BorderSize = 0
-                link.Font = New Font("Sofia Pro Light, 16.8pt", 16, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                link.Font = New Font("Sofia Pro Light", 16, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
                 link.ForeColor = Color.White
                 pCaptura.Controls.Add(link)
                 AddHandler link.Click, AddressOf enlaceTipo_Click
