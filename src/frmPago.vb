@@ -176,7 +176,7 @@ Public Class frmPago
     Public Sub ObtenerTarifaEE(ByVal tipoPagoID As String, tramoID As Integer, Optional recalculaTarifa As Boolean = False)
         Try
             ' Amounts are zeroed before the lookup. When no tariff row matches, they stay at zero
-            ' while the labels keep their previous text.
+            ' and the fare label is emptied, while the other labels keep their previous text.
             _importe = 0
             _importeTotal = 0
             _importeEE = 0
@@ -188,6 +188,7 @@ Public Class frmPago
 
             If _fila.Length <= 0 Then
                 lblEstatus.Text = "Tarifas no cargadas para el tipo de vehículo. " & _vehiculoID & " y Tramo " & tramoID
+                lblTarifa.Text = String.Empty
                 Exit Sub
             End If
 
@@ -230,7 +231,9 @@ Public Class frmPago
             End If
 
 
+            Dim imagenAnterior As Drawing.Image = PictureVehiculo.Image
             PictureVehiculo.Image = Drawing.Image.FromFile(imagen)
+            If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
 
             Try
 
@@ -393,7 +396,6 @@ Public Class frmPago
             Dim comision As Decimal = 0
             Dim importe As Decimal = CDec(IIf(lblTarifa.Text = "", 0, lblTarifa.Text))
             Dim importeExcendente As Decimal = 0
-            Dim parteDecimal() As String = Nothing
             Dim parteDecimalNumero As Integer = 0
 
             'Obtener Comision Bancaria cuando hay pagos bancarios
@@ -412,8 +414,7 @@ Public Class frmPago
                             ' the fare as it is.
                             importeExcendente = importe * comision
                             If InStr(comision.ToString, ".", CompareMethod.Text) > 0 Then
-                                parteDecimal = Split(comision.ToString, ".")
-                                parteDecimalNumero = CInt(parteDecimal(1))
+                                parteDecimalNumero = CInt((comision - 1) * 100)
                             Else
                                 parteDecimalNumero = 0
                                 importeExcendente = importe
@@ -447,8 +448,7 @@ Public Class frmPago
                             comision = Convert.ToDecimal(filaComision(0)("Comision"))
                             importeExcendente = importe * comision
                             If InStr(comision.ToString, ".", CompareMethod.Text) > 0 Then
-                                parteDecimal = Split(comision.ToString, ".")
-                                parteDecimalNumero = CInt(parteDecimal(1))
+                                parteDecimalNumero = CInt((comision - 1) * 100)
                             Else
                                 parteDecimalNumero = 0
                                 importeExcendente = importe
@@ -849,12 +849,14 @@ Public Class frmPago
                 If _sesion.MostrarTramos Then
                     Dim fo As New frmOrigen
                     fo.ShowDialog()
-                    _sesion.TramoIDOrigen = fo._tramoID
-                    _sesion.TramoOrigen = fo._tramo
-                    ' Unlike the origin button, this writes the chosen section into
-                    ' _sesion.TramoID itself, so it stays in the session after this form closes.
-                    If Not _sesion.MismaTarifaTramos Then
-                        _sesion.TramoID = fo._tramoID
+                    If Not fo._cancelar Then
+                        _sesion.TramoIDOrigen = fo._tramoID
+                        _sesion.TramoOrigen = fo._tramo
+                        ' Unlike the origin button, this writes the chosen section into
+                        ' _sesion.TramoID itself, so it stays in the session after this form closes.
+                        If Not _sesion.MismaTarifaTramos Then
+                            _sesion.TramoID = fo._tramoID
+                        End If
                     End If
                 End If
             End If
@@ -1186,6 +1188,7 @@ Public Class frmPago
             For Each frmEnv As Form In Application.OpenForms
                 If frmEnv.Name = "frmTecladoPago" Then
                     frmEnv.Close()
+                    Exit For
                 End If
             Next
 
@@ -1771,6 +1774,7 @@ Public Class frmPago
         If _sesion.EsAuditor Then
             ' Auditors skip the tag lookup and charge IAV with this fixed tag text.
             txtTagID1.Text = "NOAPLICA0000"
+            lblTag.Text = txtTagID1.Text
             RealizarPagoTag_ManualIAV()
             Me.Close()
             Exit Sub
