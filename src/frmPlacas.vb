@@ -199,6 +199,7 @@ Public Class frmPlacas
     Public Sub New()
 
         InitializeComponent()
+        AddHandler reconocimiento_de_voz.SpeechRecognized, AddressOf te_escucho
 
     End Sub
     Private palabras As String = ""
@@ -322,9 +323,21 @@ Public Class frmPlacas
 
         ' The input device and grammar must be set before RecognizeAsync. Multiple keeps
         ' recognizing until stopped.
-        reconocimiento_de_voz.SetInputToDefaultAudioDevice()
-        reconocimiento_de_voz.LoadGrammar(New System.Speech.Recognition.DictationGrammar)
-        reconocimiento_de_voz.RecognizeAsync(System.Speech.Recognition.RecognizeMode.Multiple)
+        Try
+            reconocimiento_de_voz.SetInputToDefaultAudioDevice()
+            reconocimiento_de_voz.LoadGrammar(New System.Speech.Recognition.DictationGrammar)
+            reconocimiento_de_voz.RecognizeAsync(System.Speech.Recognition.RecognizeMode.Multiple)
+        Catch ex As InvalidOperationException
+
+        End Try
+    End Sub
+
+    Private Sub frmPlacas_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        reconocimiento_de_voz.RecognizeAsyncCancel()
+    End Sub
+
+    Private Sub frmPlacas_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        reconocimiento_de_voz.Dispose()
     End Sub
 
     ''' <summary>

@@ -4,6 +4,13 @@
 Namespace System.Speech.Recognition
 
     Public Class SpeechRecognitionEngine
+        Implements IDisposable
+
+        ''' <summary>
+        ''' Raised for each recognised phrase, which is never.
+        ''' </summary>
+        Public Event SpeechRecognized As EventHandler(Of SpeechRecognizedEventArgs)
+
         Public Sub SetInputToDefaultAudioDevice()
         End Sub
 
@@ -14,6 +21,12 @@ Namespace System.Speech.Recognition
         ''' Starts listening. Nothing is ever recognised, so no phrase is reported.
         ''' </summary>
         Public Sub RecognizeAsync(ByVal modo As RecognizeMode)
+        End Sub
+
+        Public Sub RecognizeAsyncCancel()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
