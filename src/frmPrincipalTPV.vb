@@ -70,6 +70,7 @@ Public Class frmPrincipalTPV
         Me.tabReenvio.TabIndex = 2
         Me.tabReenvio.Text = "Reenvío digital"
         Me.tabReenvio.UseVisualStyleBackColor = True
+        Me.tbGeneral.TabPages.Add(Me.tabReenvio)
 
         ' The visibility changes run in ucReOut's Load event, which fires when the control is
         ' first shown, not at construction.
