@@ -561,9 +561,9 @@ Public Class frmPruebas
             End If
 
         Catch ex As Exception
-            ' The exception is swallowed, because the upper-cased message is discarded. A failure
-            ' shows only as no new lines in txtCamara.
-            ex.Message.ToUpper()
+            ' The message is shown to the user, because a failure would otherwise show only as no
+            ' new lines in txtCamara.
+            MessageBox.Show(ex.Message, "Camaras", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
