@@ -42,10 +42,11 @@ Public Class frmReImpresionFondo
 
     Private Sub MostrarDetalleTurno()
         Try
-            _consulta = "select Top 1 Dt.DetalleTurnoID as ID,Dt.TurnoID,Dt.CarrilID,Dt.Cuerpo,Dt.UsuarioID,Us.Nombre + SPACE(1) + Us.ApellidoPaterno + SPACE(1) + Us.ApellidoMaterno as Cajero,Dt.FechaOperacion,Dt.HoraInicio,Dt.FechaFin,Dt.HoraFin,Dt.Operacion,Dt.EncargadoTurnoID,
+            _consulta = "select Top 1 Dt.DetalleTurnoID as ID,Dt.TurnoID,Dt.CarrilID,Dt.Cuerpo,Dt.UsuarioID,Uc.Nombre + SPACE(1) + Uc.ApellidoPaterno + SPACE(1) + Uc.ApellidoMaterno as Cajero,Dt.FechaOperacion,Dt.HoraInicio,Dt.FechaFin,Dt.HoraFin,Dt.Operacion,Dt.EncargadoTurnoID,
 Us.Nombre + SPACE(1) + Us.ApellidoPaterno + SPACE(1) + Us.ApellidoMaterno as JefeTurno
  From DetalleTurno Dt
 Inner join Usuario Us On Dt.EncargadoTurnoID=Us.UsuarioID 
+Inner join Usuario Uc On Dt.UsuarioID=Uc.UsuarioID 
  where Cerrado=0 order by DetalleTurnoID desc"
 
             _fuenteDatos = New DataSet
@@ -320,7 +321,7 @@ Inner join Usuario Us On Dt.EncargadoTurnoID=Us.UsuarioID
         If Not (dgvLista.RowCount > 0) Then
             Exit Sub
         End If
-        If (e.ColumnIndex < 2) Then
+        If (e.ColumnIndex < 2 OrElse e.RowIndex < 0) Then
             Exit Sub
         End If
         Dim proceso As String = dgvLista.Columns(e.ColumnIndex).Name
