@@ -145,7 +145,7 @@ Public Class frmReImpresionTicket
         If dgvLista IsNot Nothing Then
             If dgvLista.RowCount > 0 Then
                 ' Clicks in the first two columns never reach the name dispatch.
-                If e.ColumnIndex < 2 Then Exit Sub
+                If e.ColumnIndex < 2 OrElse e.RowIndex < 0 Then Exit Sub
 
                 Dim name As String = dgvLista.Columns(e.ColumnIndex).Name
                 ObtenerFilaGrid(name)
