@@ -176,8 +176,8 @@ Public Class frmRetiro
         ' passed. Before that, the cashier must press Aceptar.
         If _sesion.FecHrDebeCerrar > Now Then Exit Sub
         If _sesion.solicitud.Consecutivo > 0 And _sesion.solicitud.TipoAccionID = 3 And Not _sesion.solicitud.Atendido Then
-            txtID.Text = _sesion.solicitud.UsuarioID.ToString.IndexOf("-")
-            txtPws.Text = txtID.Text
+            txtID.Text = _sesion.UsuarioID
+            txtPws.Text = _sesion.UsuarioPWS
             lblCorte_Click(sender, e)
 
         End If
