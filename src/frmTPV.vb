@@ -236,6 +236,7 @@ Public Class frmTPV
         If txtRef.Text = "" Or txtOperType.Text = "" Or txtTx_Amount.Text = "" Or txtCurrency.Text = "" Then
             MessageBox.Show("Ingrese la información solicitada")
             res = False
+            Return res
         End If
         cbxType.Text = "V/MC"
         Select Case operativa
@@ -454,7 +455,7 @@ Public Class frmTPV
                                                "Monto:" & Program.cpIntegraEMV.getTx_Amount & "Numero de Operación: " & Program.cpIntegraEMV.getRspOperationNumber & vbCrLf &
                                                "Numero de Autorización: " & Program.cpIntegraEMV.getRspAuth & vbCrLf &
                                                "Tipo de Tarjeta:" & Program.cpIntegraEMV.getRspAppidlabel & vbCrLf &
-                                               "Número de Tarjeta:" & Program.cpIntegraEMV.getRspDsResponse & vbCrLf &
+                                               "Número de Tarjeta:" & MSK & vbCrLf &
                                                "Fecha de operación:" & Program.cpIntegraEMV.getRspDate
                     _listaEstatus.Add(transaccion)
                     _listaEstatus.Add(MSK)
