@@ -277,6 +277,7 @@ Public Class frmTarifa
         grpVigencia.Enabled = True
         grpPago.Enabled = True
         chekPersonalizarEE.Checked = False
+        ActivarEE(False)
         _dataSetEjes = New DataSet
         If cboTipoPagoID.Items.Count > 0 Then
             cboTipoPagoID.SelectedIndex = 0
@@ -292,6 +293,10 @@ Public Class frmTarifa
         ' The key is caseta, tramo, start-date text and payment type. existe is False both when no
         ' row matches and when the lookup itself fails.
         _excepcion = ExisteTarifa(CInt(cboCasetaID.SelectedValue), CInt(cboTramoID.SelectedValue), lblFechaInicio.Text, tipoPagoID, existe)
+        If _excepcion IsNot Nothing Then
+            MessageBox.Show(_excepcion.Message, "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
 
         ' Edit mode requires the rate to exist under the locked key fields. New mode, below,
         ' requires that it does not.
@@ -339,19 +344,20 @@ Public Class frmTarifa
             '-----Activamos la tarifa
             If _edicion = True And existe = True Then
                 ' Edit path. Removes the rows that were stored before this save and keeps only the
-                ' ones just written with Enproceso=1. The filter is TipoPagoID only, so rows of
-                ' this type for every caseta, tramo and start date are affected.
-                _consulta = "Delete from tarifa where TipoPagoID='" & EscaparTexto(tipoPagoID) & "' and Enproceso=0"
+                ' ones just written with Enproceso=1. The filter is the same key used by
+                ' ExisteTarifa, so other casetas, tramos and start dates are not affected.
+                Dim llave As String = " and CasetaID=" & CInt(cboCasetaID.SelectedValue) & " and TramoID=" & CInt(cboTramoID.SelectedValue) & " and FechaInicio='" & EscaparTexto(lblFechaInicio.Text) & "'"
+                _consulta = "Delete from tarifa where TipoPagoID='" & EscaparTexto(tipoPagoID) & "' and Enproceso=0" & llave
                 _excepcion = Nothing
                 _excepcion = Me._datos.ProcesarDatosTarifa(_consulta)
                 If _excepcion IsNot Nothing Then
                     MessageBox.Show(_excepcion.Message, "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
-                ' Puts back on every row of this type the status loaded when the type was
+                ' Puts back on the rows of this type and key the status loaded when the type was
                 ' selected. lblActivo.Text is placed straight into the statement, so it must hold
                 ' "0" or "1".
-                _consulta = "Update tarifa Set Activo=" & lblActivo.Text & " where TipoPagoID='" & EscaparTexto(tipoPagoID) & "'"
+                _consulta = "Update tarifa Set Activo=" & lblActivo.Text & " where TipoPagoID='" & EscaparTexto(tipoPagoID) & "'" & llave
                 _excepcion = Nothing
                 _excepcion = Me._datos.ProcesarDatosTarifa(_consulta)
                 If _excepcion IsNot Nothing Then
@@ -748,7 +754,7 @@ Public Class frmTarifa
         ' Select Case True stops at the first case that is True. At most one message comes out of
         ' this block, in the order listed, and later cases are not evaluated.
         Select Case True
-            Case chekPersonalizarEE.Checked
+            Case chekPersonalizarEE.Checked AndAlso _datos.EsFuenteDatosValido(_dataSetEjes) = False
                 If _datos.EsFuenteDatosValido(_dataSetEjes) = False Then
                     mensaje = "Tarifa Ejes excedentes no capturada."
                 End If
