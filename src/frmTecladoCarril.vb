@@ -46,6 +46,7 @@ Public Class frmTecladoCarril
                 _esBotonDelete = False
             Else
                 _frm._objetoTextBox.Text = _frm._objetoTextBox.Text & cadenaTexto
+                _frm._objetoTextBox.SelectionStart = _frm._objetoTextBox.Text.Length
             End If
         Catch ex As Exception
         End Try
