@@ -161,15 +161,16 @@ Public Class frmTecladoIncidencias
             ' Until txtObs has had focus, _objetoTextBox is Nothing. The resulting exception is
             ' caught below and the key press is dropped.
             If _esBotonDelete = True Then
+                _esBotonDelete = False
 
                 Dim longitudTexto As Integer
                 longitudTexto = _objetoTextBox.Text.Length
 
                 If longitudTexto > 0 Then
                     ' SendKeys goes to the focused control, so the text box must have focus first.
-                    ' The keystroke deletes the character before the caret, which is not
-                    ' necessarily the last one.
+                    ' The caret is placed at the end, so the keystroke deletes the last character.
                     _objetoTextBox.Focus()
+                    _objetoTextBox.Select(longitudTexto, 0)
                     SendKeys.Send("{BACKSPACE}")
                 End If
 
@@ -215,13 +216,13 @@ Public Class frmTecladoIncidencias
         If txtObs.Text.Trim.Length > 0 Then
 
 
-            ' The limit applies to the trimmed length, but the untrimmed text is stored. "  abc  "
-            ' passes as 3 characters and is saved as 7. Each Enter adds 2 characters.
+            ' The limit applies to the trimmed length, and the trimmed text is stored. "  abc  "
+            ' passes as 3 characters and is saved as 3. Each Enter adds 2 characters.
             If txtObs.Text.Trim.Length <= 1000 Then
 
 
 
-                _obs = txtObs.Text
+                _obs = txtObs.Text.Trim
 
                 ' Fixed incident code that the caller receives on a successful accept.
                 _obsID = 11
