@@ -416,20 +416,21 @@ Public Class frmTecladoRPA
             'mostrar ui para consulta de imagen
             Dim byteImage As Byte() = frmCarril.BuscarFotoResidente(txtNumeroTarjeta.Text) 'buscar vehiculo por imagen
             'cargando imagen
-            Dim ms As New System.IO.MemoryStream
-            ms = New System.IO.MemoryStream(byteImage)
+            Dim ms As New System.IO.MemoryStream(byteImage)
             'ui
-            Dim frmV As New frmVisorFotos(byteImage)
-            frmV.ShowDialog()
-            'obtener valores del usuario
-            If Not frmV._cancelar Then
-                _sesion.Sancion.SancionesID = 0
-                _sesion.Sancion.TagID = txtNumeroTarjeta.Text
-                _sesion.Sancion.Fecha = Now()
-                _sesion.Sancion.Observacion = frmV._tipoSansion
-                'persiste la incidencia por parte del titular
-                btnValidar.PerformClick()
-            End If
+            Using frmV As New frmVisorFotos(byteImage)
+                frmV.ShowDialog()
+                'obtener valores del usuario
+                If Not frmV._cancelar Then
+                    _sesion.Sancion.SancionesID = 0
+                    _sesion.Sancion.TagID = txtNumeroTarjeta.Text
+                    _sesion.Sancion.Fecha = Now()
+                    _sesion.Sancion.Observacion = frmV._tipoSansion
+                    'persiste la incidencia por parte del titular
+                    btnValidar.PerformClick()
+                End If
+            End Using
+            ms.Dispose()
         Catch ex As Exception
             ' Failures go to the status label, not a message box, and leave the dialog open.
             Me.lblEstatus.Text = "Falla consulta de imagen residente. Causa: " & ex.Message
