@@ -181,7 +181,7 @@ Public Class frmTira
             fuenteDatos = ObtenerDatosCarril()
             ' Log entry 13 marks the start; entry 19 below records the outcome stored in
             ' descripcion.
-            _datos.GuardarDatosLog(_sesion.UsuarioID, 13, "Genera tira carril", fuenteDatos.Tables(0).Rows(0)("CarrilID").ToString().Trim(), fuenteDatos.Tables(0).Rows(0)("Cuerpo").ToString().Trim())
+            If fuenteDatos IsNot Nothing Then _datos.GuardarDatosLog(_sesion.UsuarioID, 13, "Genera tira carril", fuenteDatos.Tables(0).Rows(0)("CarrilID").ToString().Trim(), fuenteDatos.Tables(0).Rows(0)("Cuerpo").ToString().Trim())
             Cursor = Cursors.WaitCursor
             Dim ArqueoCarril As New Negocio.OperacionCarril(_sesion)
             Dim strImprimir As String = ArqueoCarril.GenerarArqueo()
@@ -196,10 +196,10 @@ Public Class frmTira
             End If
             strImprimir = String.Empty
             Cursor = Cursors.Default
-            _datos.GuardarDatosLog(_sesion.JefeTurnoID, 19, _sesion.descripcion, fuenteDatos.Tables(0).Rows(0)("CarrilID").ToString().Trim(), fuenteDatos.Tables(0).Rows(0)("Cuerpo").ToString().Trim())
-            _sesion.descripcion = ""
+            If fuenteDatos IsNot Nothing Then _datos.GuardarDatosLog(_sesion.JefeTurnoID, 19, _sesion.descripcion, fuenteDatos.Tables(0).Rows(0)("CarrilID").ToString().Trim(), fuenteDatos.Tables(0).Rows(0)("Cuerpo").ToString().Trim())
         End If
         _excepcion = _datos.GuardarDetalleAlarmas(_sesion.JefeTurnoID, _sesion.Cuerpo, _sesion.CarrilID, _sesion.CarrilNacional, 2, _sesion.CasetaID, _sesion.descripcion, _sesion.TurnoID)
+        _sesion.descripcion = ""
         If _excepcion IsNot Nothing Then
             MessageBox.Show(_excepcion.Message)
         End If
@@ -255,8 +255,7 @@ Public Class frmTira
                     EnviaPuertoImpresora(CadenaBoleto)
                     EnviaPuertoImpresora(Chr(27) & "v")
 
-                Case "VKP80II"
-                Case "TSP800"
+                Case "VKP80II", "TSP800"
                     ' PrintPage receives no ticket text, so it is passed through this field and
                     ' cleared once Print returns.
                     _cadenaBoleto = CadenaBoleto
