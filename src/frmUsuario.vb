@@ -14,7 +14,9 @@ Public Class frmUsuario
     Public Sub New(sesion As Negocio.Entidades.Sesion)
         InitializeComponent()
         _sesion = sesion
-        _casetaID = _sesion.CasetaID
+        If _sesion IsNot Nothing Then
+            _casetaID = _sesion.CasetaID
+        End If
     End Sub
 
     Public Shared Function Instancia() As frmUsuario
@@ -76,7 +78,7 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
 
             dgvLista.Columns("Password").Visible = False
             dgvLista.Columns("Fecha").Visible = False
-            dgvLista.Columns("UsuarioTipoID").Width = 0
+            dgvLista.Columns("UsuarioTipoID").Visible = False
             dgvLista.Columns("Descripcion").Width = 200
 
         Catch ex As Exception
@@ -103,8 +105,7 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
                     txtPassword.Text = dr(0)("Password")
                 End If
             End If
-            dgvLista.CurrentCell = dgvLista.Rows(i).Cells("UsuarioTipoID")
-            cboTipoUsuario.SelectedValue = dgvLista.CurrentCell.Value
+            cboTipoUsuario.SelectedValue = dgvLista.Rows(i).Cells("UsuarioTipoID").Value
             dgvLista.CurrentCell = dgvLista.Rows(i).Cells("Activo")
             cboActivo.Text = dgvLista.CurrentCell.Value
         End If
@@ -202,7 +203,9 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
                 Dim Actividad As String = IIf(_edicion, "Edició", "Alta") & " " & txtUsuarioID.Text & " " & cboTipoUsuario.Text & " " & cboActivo.Text
                 Dim result As DataSet = New DataSet
                 result = ObtenerDatosFilaCarril()
-                _datos.GuardarDatosLog(_sesion.JefeTurnoID, 5, Actividad, result.Tables(0).Rows(0)("CarrilID").ToString.Trim, result.Tables(0).Rows(0)("Cuerpo").ToString.Trim)
+                If result IsNot Nothing Then
+                    _datos.GuardarDatosLog(_sesion.JefeTurnoID, 5, Actividad, result.Tables(0).Rows(0)("CarrilID").ToString.Trim, result.Tables(0).Rows(0)("Cuerpo").ToString.Trim)
+                End If
                 _mensaje = "Proceso con éxito."
                 colorEstatus = Color.DarkGreen
                 Inicializar()
@@ -259,10 +262,12 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
 
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
         If _sesion.TipoPerfil = 3 Or _sesion.TipoPerfil = 4 Then
-            _consulta = "select * From Usuario where CasetaID=" & _casetaID & " And UsuarioTipoId In ('5','3') order by 2 asc"
+            _consulta = "Select Us.UsuarioID,US.Nombre,US.ApellidoPaterno,US.ApellidoMaterno,Us.Password,Us.UsuarioTipoID,Ut.Descripcion,US.Activo,US.Fecha From Usuario US INNER JOIN UsuarioTipo UT
+ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " And US.UsuarioTipoID In ('3','4','5') order by 2 asc"
         End If
         If _sesion.TipoPerfil = 1 Then
-            _consulta = "select * From Usuario where CasetaID=" & _casetaID & " order by 2 asc"
+            _consulta = "Select Us.UsuarioID,US.Nombre,US.ApellidoPaterno,US.ApellidoMaterno,Us.Password,Us.UsuarioTipoID,Ut.Descripcion,US.Activo,US.Fecha From Usuario US INNER JOIN UsuarioTipo UT
+ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2 asc"
         End If
         _fuenteDatos = _datos.ObtenerFuenteDeDatos(_consulta)
         CargarGrid()
@@ -288,7 +293,7 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
                 .RowFilter = True
             End With
         Else
-            Dim dvFiltro As String = String.Format("{0} LIKE '*{1}*'", "ApellidoPaterno", _textoBuscado)
+            Dim dvFiltro As String = String.Format("{0} LIKE '*{1}*'", "ApellidoPaterno", _textoBuscado.Replace("'", "''"))
 
             With dvLista
                 .RowFilter = dvFiltro
@@ -298,7 +303,7 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
     End Sub
 
     Private Sub txtUsuarioID_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtUsuarioID.KeyPress
-        If Not IsNumeric(e.KeyChar) Then
+        If Not IsNumeric(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
 
@@ -350,7 +355,7 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
     End Sub
 
     Private Sub txtPassword_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPassword.KeyPress
-        If Not IsNumeric(e.KeyChar) Then
+        If Not IsNumeric(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
 
@@ -398,7 +403,8 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
     End Sub
 
     Private Sub btnImportar_Click(sender As Object, e As EventArgs) Handles btnImportar.Click
-        Dim obj As New frmActualizacionRemotoUsuarios
-        obj.ShowDialog()
+        Using obj As New frmActualizacionRemotoUsuarios
+            obj.ShowDialog()
+        End Using
     End Sub
 End Class
