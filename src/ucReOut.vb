@@ -134,6 +134,9 @@ Public Class ucReOut
             If cpIntegraEMV.getRspVoucherCliente() <> "" Then
                 VComercio = cpIntegraEMV.getRspVoucherComercio()
                 VCliente = cpIntegraEMV.getRspVoucherCliente() & cpIntegraEMV.getRspFeTxLeyenda()
+            Else
+                VComercio = ""
+                VCliente = ""
             End If
 
             CmdVoucher.Enabled = True
