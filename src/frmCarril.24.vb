@@ -438,6 +438,10 @@ Partial Public Class frmCarril
                     _clasivehicular.TramoOrigen = _detectadosEAP.TramoID
 
                     GuardarDatosAforoTemporal_DE(_clasivehicular.Importe_ECT, _tipoailers, _detectadosEAP.VehiculoID_EAP & _detectadosEAP.TipoVehiculo_EAP, 0, _clasivehicular)
+                    If Not _cobroDEGuardado Then
+                        txtEstatusNFC.AppendText("Falla Cobro ELU:  " & Now.ToString("HH:mm:ss") & vbNewLine)
+                        Exit Sub
+                    End If
 
                     'Actualiza Eludido
                     _consultaActualizaDetectadosPRELog = "Update DetectadosPRELog Set salida=1,Procesado=1 FROM DetectadosPRELog WHERE DetectadosPREID =(Select Min(DetectadosPREID) from DetectadosPRELog where Salida=0);"
