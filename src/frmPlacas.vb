@@ -272,7 +272,7 @@ Public Class frmPlacas
                 Me._objetoTextBox.Text = Me._objetoTextBox.Text & cadenaTexto
             End If
         Catch ex As Exception
-
+            _esBotonDelete = False
         End Try
 
     End Sub

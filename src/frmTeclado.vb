@@ -80,7 +80,7 @@ Public Class frmTeclado
                 _frm._objetoTextBox.Text = _frm._objetoTextBox.Text & cadenaTexto
             End If
         Catch ex As Exception
-
+            _esBotonDelete = False
         End Try
  
     End Sub

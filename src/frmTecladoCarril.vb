@@ -49,6 +49,7 @@ Public Class frmTecladoCarril
                 _frm._objetoTextBox.SelectionStart = _frm._objetoTextBox.Text.Length
             End If
         Catch ex As Exception
+            _esBotonDelete = False
         End Try
     End Sub
     Private Sub bt_7_Click(sender As Object, e As EventArgs) Handles bt_7.Click

@@ -314,7 +314,7 @@ Public Class frmTecladoDatosCarril
             End If
 
         Catch ex As Exception
-
+            _esBotonDelete = False
         End Try
 
     End Sub

@@ -72,8 +72,7 @@ Public Class frmTecladoPago
             End If
 
         Catch ex As Exception
-
-
+            _esBotonDelete = False
         End Try
 
     End Sub

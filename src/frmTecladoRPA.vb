@@ -60,7 +60,7 @@ Public Class frmTecladoRPA
         Try
             If _esBotonDelete = True Then
                 ' _objetoTextBox stays Nothing until a text box has had focus. Until then a key
-                ' press throws, the empty Catch swallows it, and nothing is typed.
+                ' press throws, nothing is typed, and the Catch clears the delete flag.
                 Dim charCount = _objetoTextBox.Text.Length
                 If charCount > 0 Then
                     ' SendKeys goes to the focused control, so the box must take focus first. The
@@ -74,7 +74,7 @@ Public Class frmTecladoRPA
                 _objetoTextBox.Text = _objetoTextBox.Text & cadenaTexto
             End If
         Catch ex As Exception
-
+            _esBotonDelete = False
         End Try
     End Sub
 
