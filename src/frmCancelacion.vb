@@ -69,6 +69,7 @@ Public Class frmCancelacion
             Else
                 ' Text is always appended at the end, whatever the caret position.
                 _objetoTextBox.Text = _objetoTextBox.Text & cadenaTexto
+                _objetoTextBox.SelectionStart = _objetoTextBox.Text.Length
             End If
 
         Catch ex As Exception

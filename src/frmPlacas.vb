@@ -270,6 +270,7 @@ Public Class frmPlacas
                 ' Setting Text in code is not limited by MaxLength, so keys can go past the 20
                 ' characters a user could type.
                 Me._objetoTextBox.Text = Me._objetoTextBox.Text & cadenaTexto
+                Me._objetoTextBox.SelectionStart = Me._objetoTextBox.Text.Length
             End If
         Catch ex As Exception
             _esBotonDelete = False

@@ -69,6 +69,7 @@ Public Class frmTecladoPago
                 ' Appending always adds at the end of the text, whatever the caret position,
                 ' unlike the delete path.
                 _frm._objetoTextBox.Text = _frm._objetoTextBox.Text + cadenaTexto ' agrega caracter al textbox
+                _frm._objetoTextBox.SelectionStart = _frm._objetoTextBox.Text.Length
             End If
 
         Catch ex As Exception

@@ -72,6 +72,7 @@ Public Class frmTecladoRPA
                 _esBotonDelete = False
             Else
                 _objetoTextBox.Text = _objetoTextBox.Text & cadenaTexto
+                _objetoTextBox.SelectionStart = _objetoTextBox.Text.Length
             End If
         Catch ex As Exception
             _esBotonDelete = False
