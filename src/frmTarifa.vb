@@ -1412,8 +1412,8 @@ Public Class frmTarifa
             Exit Sub
         End If
 
-        ' Clicks on the row header column have index -1.
-        If e.ColumnIndex < 0 Then
+        ' Clicks on the row header column, or on the column headers, have index -1.
+        If e.ColumnIndex < 0 OrElse e.RowIndex < 0 Then
             Exit Sub
         End If
 

@@ -290,9 +290,9 @@ Public Class frmTira
     Private Sub dgvLista_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvLista.CellClick
         If dgvLista Is Nothing Then Exit Sub
         If dgvLista.RowCount <= 0 Then Exit Sub
-        ' Columns 0 and 1 are ignored; the column name picks the action, and only "btn" currently
-        ' does anything.
-        If e.ColumnIndex < 2 Then Exit Sub
+        ' Columns 0 and 1 and the header row are ignored; the column name picks the action, and
+        ' only "btn" currently does anything.
+        If e.ColumnIndex < 2 OrElse e.RowIndex < 0 Then Exit Sub
         Dim proceso As String = dgvLista.Columns(e.ColumnIndex).Name
         ObtenerFilaGrid(proceso)
 

@@ -245,6 +245,7 @@ ON US.UsuarioTipoID=UT.UsuarioTipoID where CasetaID=" & _casetaID & " order by 2
     End Function
 
     Private Sub dgvLista_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvLista.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         LimpiarCaja("")
         HabilitarCaja(True)
         LlenarDesdeGrid()
