@@ -105,6 +105,9 @@ Public Class ConfiguracionTests
     <Fact>
     Public Sub TarifaEditadaReemplazaLaDelTipo()
         Dim original = CDec(Carril.Ejecutar("Select Importe From Tarifa Where TipoPagoID='RVS' And VehiculoID='T02C'").Rows(0)(0))
+        ' An RVS fare of another start date is not the one edited.
+        Carril.Ejecutar("Insert Into Tarifa (CasetaID, TramoID, TipoPagoID, VehiculoID, Importe, FechaInicio, FechaFin, ImporteEjeLigero, ImporteEjePesado, FechaCarga, Activo, Enproceso, MEE) " &
+                        "Select CasetaID, TramoID, TipoPagoID, VehiculoID, 77, '2031-01-01', FechaFin, 0, 0, FechaCarga, 0, 0, MEE From Tarifa Where TipoPagoID='RVS' And VehiculoID='T01A'")
         Using carril As New Carril()
             Dim estatus As String = ""
             carril.AlAbrir("frmTarifa", Sub(f)
@@ -118,7 +121,7 @@ Public Class ConfiguracionTests
             Try
                 AbrirMenu(carril, Sub(menu) menu.btnTarifa.PerformClick())
                 Assert.Equal("Edición con éxito.", estatus)
-                Dim filas = Carril.Ejecutar("Select VehiculoID, Importe, Activo, Enproceso, FechaInicio From Tarifa Where TipoPagoID='RVS'")
+                Dim filas = Carril.Ejecutar("Select VehiculoID, Importe, Activo, Enproceso, FechaInicio From Tarifa Where TipoPagoID='RVS' And FechaInicio<'2031-01-01'")
                 Assert.Equal(13, filas.Rows.Count)
                 Assert.All(filas.Rows.Cast(Of DataRow), Sub(fila)
                                                             Assert.True(CBool(fila("Activo")))
@@ -127,7 +130,9 @@ Public Class ConfiguracionTests
                                                         End Sub)
                 Assert.Equal(95.5D, CDec(filas.Select("VehiculoID='T02C'")(0)("Importe")))
                 Assert.Equal(50D, CDec(filas.Select("VehiculoID='T01A'")(0)("Importe")))
+                Assert.Equal("77.00 False", String.Join(" ", Carril.Ejecutar("Select Importe, Activo From Tarifa Where TipoPagoID='RVS' And FechaInicio='2031-01-01'").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CBool(r(1)))))
             Finally
+                Carril.Ejecutar("Delete From Tarifa Where TipoPagoID='RVS' And FechaInicio='2031-01-01'")
                 Carril.Ejecutar("Update Tarifa Set Importe=" & original & " Where TipoPagoID='RVS' And VehiculoID='T02C'")
             End Try
         End Using
