@@ -400,31 +400,40 @@ Public Class ConfiguracionTests
 
     <Fact>
     Public Sub TarifaDesdeExcelReemplazaLaVigente()
-        Dim libro = CrearLibro({
-            New Object() {"CasetaID", "TramoID", "TipoPagoID", "VehiculoID", "Importe", "FechaInicio", "FechaFin", "ImporteEjeLigero", "ImporteEjePesado", "FechaCarga", "Activo"},
-            New Object() {1, 1, "NOR", "T01A", 61.5, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 42.5, "2031-12-01 00:00:00", 0},
-            New Object() {1, 1, "NOR", "T09C", 181, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
+        Dim encabezado = New Object() {"CasetaID", "TramoID", "TipoPagoID", "VehiculoID", "Importe", "FechaInicio", "FechaFin", "ImporteEjeLigero", "ImporteEjePesado", "FechaCarga", "Activo"}
+        Dim auto = New Object() {1, 1, "NOR", "T01A", 61.5, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 42.5, "2031-12-01 00:00:00", 0}
+        Dim libro = CrearLibro({encabezado, auto, New Object() {1, 1, "NOR", "T09C", 181, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
+        ' A workbook with a row that can't be stored leaves the active fares as they are.
+        Dim fallido = CrearLibro({encabezado, auto, New Object() {1, 1, "NOR", "T09C-SIN-CLASE", 181, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
         Try
             ConTarifasRespaldadas(
                 Sub()
+                    Dim activas = Function() Carril.Ejecutar("Select VehiculoID, FechaInicio From Tarifa Where Activo=1 Order By VehiculoID, FechaInicio").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDate(r(1)).ToString("yyyy-MM-dd")).ToArray()
+                    Dim vigentes = activas()
                     Using carril As New Carril()
-                        Dim estatus As String = ""
                         Dim filasLeidas As Integer
-                        ElegirArchivo(carril, libro)
-                        AbrirActualizacionRemota(carril, Sub(actualizacion)
-                                                             actualizacion.btnArchivo.PerformClick()
-                                                             filasLeidas = actualizacion._dataSetTarifa.Tables(0).Rows.Count
-                                                             actualizacion.btnExportarLocal.PerformClick()
-                                                             estatus = actualizacion.txtEst.Text
-                                                         End Sub)
+                        Dim cargar = Function(archivo As String) As String
+                                         Dim estatus As String = ""
+                                         ElegirArchivo(carril, archivo)
+                                         AbrirActualizacionRemota(carril, Sub(actualizacion)
+                                                                              actualizacion.btnArchivo.PerformClick()
+                                                                              filasLeidas = actualizacion._dataSetTarifa.Tables(0).Rows.Count
+                                                                              actualizacion.btnExportarLocal.PerformClick()
+                                                                              estatus = actualizacion.txtEst.Text
+                                                                          End Sub)
+                                         Return estatus
+                                     End Function
+                        Assert.NotEqual("Se realizaron los cambios satisfactoriamente", cargar(fallido))
+                        Assert.Equal(vigentes, activas())
+                        Assert.Equal("Se realizaron los cambios satisfactoriamente", cargar(libro))
                         Assert.Equal(2, filasLeidas)
-                        Assert.Equal("Se realizaron los cambios satisfactoriamente", estatus)
                         Dim filas = Carril.Ejecutar("Select VehiculoID, Importe, ImporteEjeLigero, ImporteEjePesado, FechaInicio, Activo From Tarifa Order By VehiculoID")
                         Assert.Equal({"T01A 61.50 26.00 42.50 True", "T09C 181.00 26.00 36.00 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & String.Join(" ", {"Importe", "ImporteEjeLigero", "ImporteEjePesado"}.Select(Function(c) CDec(r(c)).ToString("0.00", Globalization.CultureInfo.InvariantCulture))) & " " & CBool(r("Activo"))))
                     End Using
                 End Sub)
         Finally
             IO.File.Delete(libro)
+            IO.File.Delete(fallido)
         End Try
     End Sub
 
