@@ -482,6 +482,15 @@ Public Class TelepeajeTests
                 Piso(carril, "T05")
                 carril.Llamar("ProcesarCodigoBarras", Residente & vbCr)
                 Assert.Equal("No coincide la clase seleccionada...", carril.Forma.txtEstatusNFC.Text)
+
+                ' One crossing a day, and today's is already on the plaza server.
+                Dim hoy = DirectCast(carril.Campo("_sesion"), Negocio.Entidades.Sesion).FechaOperacion.ToString("yyyy-MM-dd")
+                Carril.Ejecutar("Update peaje_remoto.asiganacionpadron Set CrucesPorDia=1 Where TagID='" & Residente & "'")
+                Carril.Ejecutar("Insert Into peaje_remoto.aforo (NumeroTarjeta, FechaOperacion, FechaMarcacionCR, Cuerpo) Values ('" & Residente & "', '" & hoy & "', '2020-01-01', 'A')")
+                Carril.Ejecutar("Delete From DetectadosPRE")
+                Piso(carril, "T01")
+                carril.Llamar("ProcesarCodigoBarras", Residente & vbCr)
+                Assert.Equal("¡Ha excedido, el numero de cruces autorizados por día.", carril.Forma.txtEstatusNFC.Text)
                 Assert.Equal(0, Cruces(Residente).Rows.Count)
             End Using
         End Using
