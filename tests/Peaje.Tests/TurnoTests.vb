@@ -284,17 +284,25 @@ Public Class TurnoTests
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()
                 Dim fecha = CDate(abierto("FechaOperacion"))
-                Carril.Ejecutar("Insert Into Aforo (CasetaID, FechaOperacion, FechaTurno, TurnoID, HoraEvento, TramoID, CarrilID, Cuerpo, Secuencial, Folio, " &
-                                "VehiculoID_CR, Importe_CR, ImporteEE_CR, PagoID, UsuarioID, OperacionID, Fecha, Pagado) Values (1, '" & fecha.ToString("yyyy-MM-dd") & "', '" &
-                                fecha.ToString("yyyy-MM-dd") & "', " & CInt(abierto("TurnoID")) & ", '" & Now.ToString("HH:mm:ss") & "', 1, 1, 'A', 1, 900001, 'T01A', 50, 0, 'NOR', 1001, 2, Now(), 1)")
+                For Each folio In {900001, 900002}
+                    Carril.Ejecutar("Insert Into Aforo (CasetaID, FechaOperacion, FechaTurno, TurnoID, HoraEvento, TramoID, CarrilID, Cuerpo, Secuencial, Folio, " &
+                                    "VehiculoID_CR, Importe_CR, ImporteEE_CR, PagoID, UsuarioID, OperacionID, Fecha, Pagado) Values (1, '" & fecha.ToString("yyyy-MM-dd") & "', '" &
+                                    fecha.ToString("yyyy-MM-dd") & "', " & CInt(abierto("TurnoID")) & ", '" & Now.ToString("HH:mm:ss") & "', 1, 1, 'A', 1, " & folio & ", 'T01A', 50, 0, 'NOR', 1001, 2, Now(), 1)")
+                Next
                 txt = Path.Combine("USB", fecha.ToString("yyyyMMdd") & "1AT" & CInt(abierto("TurnoID")) & ".txt")
                 If File.Exists(txt) Then File.Delete(txt)
                 Dim cancelaciones = 0
+                Dim conFolioDecimal As String = Nothing
                 carril.AlAbrir("frmCancelacion", Sub(f)
                                                      Dim cancelacion = DirectCast(f, frmCancelacion)
                                                      cancelaciones += 1
                                                      If cancelaciones = 1 Then
+                                                         ' A folio that is not a whole number cancels nothing, and the dialog stays.
                                                          cancelacion.txtFolio1.Text = "900001"
+                                                         cancelacion.txtFolio2.Text = "900002.5"
+                                                         cancelacion.btnAceptar.PerformClick()
+                                                         conFolioDecimal = cancelacion.Visible & " " & Carril.Ejecutar("Select Count(*) From Aforo Where Folio In (900001, 900002) And Cancelado=1").Rows(0)(0)
+                                                         cancelacion.txtFolio2.Text = ""
                                                          cancelacion.btnAceptar.PerformClick()
                                                      Else
                                                          cancelacion.btnClose.PerformClick()
@@ -307,7 +315,9 @@ Public Class TurnoTests
                 Dim cerrado = Turno(CInt(abierto("DetalleTurnoID")))
                 Assert.True(CBool(cerrado("Cerrado")))
                 Assert.False(String.IsNullOrEmpty(CStr(cerrado("FolioCierre"))))
+                Assert.Equal("True 0", conFolioDecimal)
                 Assert.True(CBool(Carril.Ejecutar("Select Cancelado From Aforo Where Folio=900001").Rows(0)(0)))
+                Assert.False(CBool(Carril.Ejecutar("Select Cancelado From Aforo Where Folio=900002").Rows(0)(0)))
                 Assert.Contains(carril.Avisos, Function(a) a.StartsWith("frmAviso: Carril cerrado el día"))
                 Assert.Contains("frmAviso: Favor de cortar la tira de carril", carril.Avisos)
                 Dim tira = carril.Forma.txtResultado.Text
@@ -320,7 +330,7 @@ Public Class TurnoTests
                 Assert.False(CBool(UltimoTurno()("Cerrado")))
             End Using
         Finally
-            Carril.Ejecutar("Delete From Aforo Where Folio=900001")
+            Carril.Ejecutar("Delete From Aforo Where Folio In (900001, 900002)")
             If txt IsNot Nothing AndAlso File.Exists(txt) Then File.Delete(txt)
             Restaurar()
         End Try
