@@ -334,19 +334,6 @@ Partial Public Class frmCarril
 
     End Function
     ''' <summary>
-    ''' Loads a copy of the image file into the control, so the file is not kept open, and
-    ''' disposes the image it replaces.
-    ''' </summary>
-    Private Sub AsignarImagen(ByVal destino As PictureBox, ByVal ruta As String)
-        Dim anterior As Image = destino.Image
-        Using archivo As Image = Image.FromFile(ruta)
-            destino.Image = New Bitmap(archivo)
-        End Using
-        If anterior IsNot Nothing Then
-            anterior.Dispose()
-        End If
-    End Sub
-    ''' <summary>
     ''' Writes to the control directly, so it must run on the UI thread.
     ''' </summary>
     Public Sub MostrarNuevoDisplayHilo(ByVal msj As String)
@@ -380,8 +367,8 @@ Partial Public Class frmCarril
                 ' non-reversible opening sets it False.
                 _abierto = True
                 ' This path is relative to the working directory, not to the executable.
-                AsignarImagen(PictureOperacion, "../../Resources/cerrado.png")
-                AsignarImagen(PictureOperacionPos, "../../Resources/cerrado.png")
+                CambiarImagen(PictureOperacion, "../../Resources/cerrado.png")
+                CambiarImagen(PictureOperacionPos, "../../Resources/cerrado.png")
                 ActivarRelevador(_tarjeta.MarquesinaIAV, 0, "MarquesinaIAV", _tarjeta.Retardo, _tarjeta.porIP)
                 ActivarRelevador(_tarjeta.MarquesinaCR, 0, "MarquesinaCR", _tarjeta.Retardo, _tarjeta.porIP)
                 ActivarRelevador(_tarjeta.SemaforoAlto, _tarjeta.comandoCierre, "SemaforoAlto", _tarjeta.Retardo, _tarjeta.porIP)
@@ -446,13 +433,13 @@ Partial Public Class frmCarril
                 If _sesion.EsReversible Then
                     ActivarRelevador(_tarjeta.MarquesinaOperacion, 0, "MarquesinaOperacion", _tarjeta.Retardo, _tarjeta.porIP)
                     _abierto = True
-                    AsignarImagen(PictureOperacion, "../../Resources/cerrado.png")
-                    AsignarImagen(PictureOperacionPos, "../../Resources/cerrado.png")
+                    CambiarImagen(PictureOperacion, "../../Resources/cerrado.png")
+                    CambiarImagen(PictureOperacionPos, "../../Resources/cerrado.png")
                 Else
                     ActivarRelevador(_tarjeta.MarquesinaOperacion, 1, "MarquesinaOperacion", _tarjeta.Retardo, _tarjeta.porIP)
                     _abierto = False
-                    AsignarImagen(PictureOperacion, "../../Resources/abierto.png")
-                    AsignarImagen(PictureOperacionPos, "../../Resources/abierto.png")
+                    CambiarImagen(PictureOperacion, "../../Resources/abierto.png")
+                    CambiarImagen(PictureOperacionPos, "../../Resources/abierto.png")
                 End If
                 If Not _sesion.EsReversible And _sesion.OperacionID = 1 Or _sesion.OperacionID = 4 Then
                     ActivarRelevador(_tarjeta.MarquesinaCR, 1, "MarquesinaCR", _tarjeta.Retardo, _tarjeta.porIP)

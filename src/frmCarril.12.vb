@@ -74,10 +74,8 @@ Partial Public Class frmCarril
         EstatusSemaforo("", "Alto")
         ActivarRelevador(_tarjeta.MarquesinaOperacion, 0, "MarquesinaOperacion", _tarjeta.Retardo, _tarjeta.porIP)
         _abierto = True
-        If PictureOperacion.Image IsNot Nothing Then PictureOperacion.Image.Dispose()
-        PictureOperacion.Image = Image.FromFile("../../Resources/cerrado.png")
-        If PictureOperacionPos.Image IsNot Nothing Then PictureOperacionPos.Image.Dispose()
-        PictureOperacionPos.Image = Image.FromFile("../../Resources/cerrado.png")
+        CambiarImagen(PictureOperacion, "../../Resources/cerrado.png")
+        CambiarImagen(PictureOperacionPos, "../../Resources/cerrado.png")
         ActivarRelevador(_tarjeta.MarquesinaCR, 0, "MarquesinaCR", _tarjeta.Retardo, _tarjeta.porIP)
         ActivarRelevador(_tarjeta.MarquesinaIAV, 0, "MarquesinaIAV", _tarjeta.Retardo, _tarjeta.porIP)
         ActivarRelevador(_tarjeta.BarreraPre, _tarjeta.comandoCierre, "BarreraPre", _tarjeta.Retardo, _tarjeta.porIP)
@@ -142,10 +140,8 @@ Partial Public Class frmCarril
         ' lanes get the canopy signs and barrier switched back.
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.MarquesinaOperacion, 1, "MarquesinaOperacion", _tarjeta.Retardo, _tarjeta.porIP)
         _abierto = False
-        If PictureOperacion.Image IsNot Nothing Then PictureOperacion.Image.Dispose()
-        PictureOperacion.Image = Image.FromFile("../../Resources/abierto.png")
-        If PictureOperacionPos.Image IsNot Nothing Then PictureOperacionPos.Image.Dispose()
-        PictureOperacionPos.Image = Image.FromFile("../../Resources/abierto.png")
+        CambiarImagen(PictureOperacion, "../../Resources/abierto.png")
+        CambiarImagen(PictureOperacionPos, "../../Resources/abierto.png")
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.MarquesinaCR, 1, "MarquesinaCR", _tarjeta.Retardo, _tarjeta.porIP)
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.MarquesinaIAV, 1, "MarquesinaIAV", _tarjeta.Retardo, _tarjeta.porIP)
         If Not _sesion.EsReversible Then ActivarRelevador(_tarjeta.BarreraPre, _tarjeta.comandoAbre, "BarreraPre", _tarjeta.Retardo, _tarjeta.porIP)

@@ -294,8 +294,7 @@ Partial Public Class frmCarril
         ' The printer is marked inactive at the start of every call and set active only once a
         ' connection succeeds.
         ImpresoraActiva = False
-        If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
-        PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraInactiva.png")
+        CambiarImagen(PictureImpresora, "../../Resources/ImpresoraInactiva.png")
         If Abrir = False Then
             ' Both flags are set together from the IP column when opening, so closing follows the
             ' type of the last open.
@@ -329,8 +328,7 @@ Partial Public Class frmCarril
                 Application.DoEvents()
                 Try
                     '********************************* abre el puerto
-                    If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
-                    PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraInactiva.png")
+                    CambiarImagen(PictureImpresora, "../../Resources/ImpresoraInactiva.png")
                     ImpresoraActiva = False
                     If _esIP = True Then
 
@@ -347,8 +345,7 @@ Partial Public Class frmCarril
                         End If
                         _marcaImpresora = _dataSet.Tables(0).Rows(0).Item("Marca")
                         _sesion.MarcaImpresora = _marcaImpresora
-                        If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
-                        PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraActiva.png")
+                        CambiarImagen(PictureImpresora, "../../Resources/ImpresoraActiva.png")
                         ImpresoraActiva = True
                     Else
 
@@ -370,8 +367,7 @@ Partial Public Class frmCarril
 
                         _sesion.MarcaImpresora = _marcaImpresora
                         ImpresoraActiva = True
-                        If PictureImpresora.Image IsNot Nothing Then PictureImpresora.Image.Dispose()
-                        PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraActiva.png")
+                        CambiarImagen(PictureImpresora, "../../Resources/ImpresoraActiva.png")
                         If _marcaImpresora <> "STAR" Then
                             ImpresoraActiva = True
                         End If

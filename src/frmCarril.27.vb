@@ -296,16 +296,11 @@ Partial Public Class frmCarril
         ' The image name must match a png file under ../../Resources, relative to the working
         ' directory, or Image.FromFile throws. The barrier image changes only for "Alto" and
         ' "Siga".
-        Dim semaforoAnterior As Image = PictureSemaforo.Image
-        PictureSemaforo.Image = Image.FromFile("../../Resources/" + imagen + ".png")
-        If semaforoAnterior IsNot Nothing Then semaforoAnterior.Dispose()
-        Dim barreraAnterior As Image = PictureMostrarBarrera.Image
+        CambiarImagen(PictureSemaforo, "../../Resources/" + imagen + ".png")
         If imagen = "Alto" Then
-            PictureMostrarBarrera.Image = Image.FromFile("../../Resources/barrier.png")
-            If barreraAnterior IsNot Nothing Then barreraAnterior.Dispose()
+            CambiarImagen(PictureMostrarBarrera, "../../Resources/barrier.png")
         ElseIf imagen = "Siga" Then
-            PictureMostrarBarrera.Image = Image.FromFile("../../Resources/toll-road.png")
-            If barreraAnterior IsNot Nothing Then barreraAnterior.Dispose()
+            CambiarImagen(PictureMostrarBarrera, "../../Resources/toll-road.png")
         End If
     End Sub
     Private Sub GuardarDatosAforoTemporal_EAP(ByVal vehiculoID_EAP As String, ByVal tabla As String)

@@ -112,12 +112,6 @@ Partial Public Class frmCarril
         _dtAforo = Nothing
     End Sub
 
-    Private Sub CambiarImagenReplicador(ruta As String)
-        Dim _anterior As Image = PictureReplicador.Image
-        PictureReplicador.Image = Image.FromFile(ruta)
-        If _anterior IsNot Nothing Then _anterior.Dispose()
-    End Sub
-
     Private Sub tmrTransacciones_Tick(sender As Object, e As EventArgs) Handles tmrTransacciones.Tick
         If Not _cargado Then Return
         ' The timer stays stopped while the work runs, so the next interval counts from the end of
@@ -174,7 +168,7 @@ Partial Public Class frmCarril
                     ' Enviado is converted to text before parsing, so only "True" or "False" are
                     ' accepted. Any other value raises an exception that goes to the catch.
                     If Boolean.Parse(_dt.Tables(0).Rows(0)!Enviado) Then
-                        CambiarImagenReplicador(Environment.CurrentDirectory & "\sincroniza.gif")
+                        CambiarImagen(PictureReplicador, Environment.CurrentDirectory & "\sincroniza.gif")
                         ReplicadorActivo = True
 
                         If _iniLog.ProcesarAlarma = 1 Then
@@ -197,7 +191,7 @@ Partial Public Class frmCarril
                         End If
 
                     Else
-                        CambiarImagenReplicador(Environment.CurrentDirectory & "\stopGif.gif")
+                        CambiarImagen(PictureReplicador, Environment.CurrentDirectory & "\stopGif.gif")
                         ReplicadorActivo = False
 
                         ' Unlike the online branch, the offline status row is written even when
@@ -238,7 +232,7 @@ Partial Public Class frmCarril
             End If
         Catch ex As Exception
             Try
-                CambiarImagenReplicador("../../Resources/gears0.png")
+                CambiarImagen(PictureReplicador, "../../Resources/gears0.png")
             Catch
             End Try
             ReiniciarReplicador = 0

@@ -429,9 +429,7 @@ Partial Public Class frmCarril
                         _estaDispositivos.Impresora = True
                     End If
                 Else
-                    Dim imagenAnterior As Image = PictureImpresora.Image
-                    PictureImpresora.Image = Image.FromFile("../../Resources/ImpresoraInactiva.png")
-                    If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
+                    CambiarImagen(PictureImpresora, "../../Resources/ImpresoraInactiva.png")
                     ActualizarEstatusDispositivosDirectoDirecto(60, 12, "NOTOK", "Impresora fuera de Linea")
                     _estaDispositivos.Impresora = False
                 End If
@@ -469,9 +467,7 @@ Partial Public Class frmCarril
 
             If _iniLog.EnviarTelepeaje = 1 Then
                 If _serialTelePeaje.IsOpen AndAlso _serialTelePeaje.DsrHolding = True Then
-                    Dim imagenAnterior As Image = PictureTelepeaje.Image
-                    PictureTelepeaje.Image = Image.FromFile("../../Resources/TELEPEAJEActivo.png")
-                    If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
+                    CambiarImagen(PictureTelepeaje, "../../Resources/TELEPEAJEActivo.png")
                     If _estaDispositivos.Antena = False Then
                         ' Alarms 61 and 62 on device 17 are the same pairs GenerarAlarmasPre
                         ' writes for the "*061" and "*060" floor codes.

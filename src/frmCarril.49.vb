@@ -123,14 +123,12 @@ Partial Public Class frmCarril
 
                     ' "NOT" means no image is known for this ID. A generic picture is used, and
                     ' the label is built from the axle count instead of a description.
-                    Dim ImgAnterior As Image = _listaImgPre(i).Image
                     If Img = "NOT" Then
                         ' The path is relative to the working directory, two levels up.
-                        _listaImgPre(i).Image = Image.FromFile("../../Resources/T09C+17.png")
+                        CambiarImagen(_listaImgPre(i), "../../Resources/T09C+17.png")
                     Else
-                        _listaImgPre(i).Image = Image.FromFile("../../Resources/" + Img + ".png")
+                        CambiarImagen(_listaImgPre(i), "../../Resources/" + Img + ".png")
                     End If
-                    If ImgAnterior IsNot Nothing Then ImgAnterior.Dispose()
                     Dim msjTag As String = ""
                     ' A tag counts only when EstatusTag is 1 and the trimmed TagID is longer than
                     ' 10 characters. And does not short-circuit, so both sides are always

@@ -493,6 +493,9 @@ Partial Public Class frmCarril
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the image file in the picture box and disposes the image it replaces.
+    ''' </summary>
     Private Sub CambiarImagen(ByVal pic As PictureBox, ByVal ruta As String)
         Dim anterior As Image = pic.Image
         pic.Image = Image.FromFile(ruta)
