@@ -267,9 +267,6 @@ Public Class frmBitacoraEventos
     Private Sub cboPagoID_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPagoID.SelectedIndexChanged
         If _cargado = False Then Exit Sub
         Try
-            If cboPagoID.SelectedIndex = 0 Then
-                Exit Sub
-            End If
             ListEventosAforo()
         Catch
         End Try
