@@ -1,8 +1,7 @@
 ' Part of the SQL Server stand-in (see SqlServerFactory.vb): the rewrite of a T-SQL command text
-' into MariaDB's dialect, rules R1-R12 of the project's DB notes (R3, [brackets], is left to the
-' session's sql_mode MSSQL). The text is cut into pieces first, so string literals are never
-' touched, but for R13 (a whole literal that SQL Server reads as a date); a rule only renames,
-' blanks or adds text around pieces.
+' into MariaDB's dialect ([brackets] are left to the session's sql_mode MSSQL). The text is cut
+' into pieces first, so string literals are never touched, but for a whole literal that SQL Server
+' reads as a date; a rule only renames, blanks or adds text around pieces.
 Namespace SqlServer
 
     Friend Module ReglasTSql
@@ -41,7 +40,7 @@ Namespace SqlServer
 
         ''' <summary>
         ''' Returns the MariaDB text of a T-SQL command. columnasTexto names the columns that hold text,
-        ''' which decides whether a "+" joins strings (R4).
+        ''' which decides whether a "+" joins strings.
         ''' </summary>
         Public Function Reescribir(sql As String, columnasTexto As ISet(Of String)) As String
             If String.IsNullOrEmpty(sql) Then Return sql
@@ -172,28 +171,28 @@ Namespace SqlServer
             Return lista
         End Function
 
-        ' R12: SELECT *,*  ->  SELECT *
+        ' SELECT *,*  ->  SELECT *
         Private Sub SelectDosAsteriscos(s As List(Of Pieza))
             For i As Integer = 0 To s.Count - 4
                 If s(i).Es("SELECT") AndAlso s(i + 1).Texto = "*" AndAlso s(i + 2).Texto = "," AndAlso s(i + 3).Texto = "*" Then Borrar(s, i + 2, i + 3)
             Next
         End Sub
 
-        ' R10: Base..Tabla  ->  Base.Tabla
+        ' Base..Tabla  ->  Base.Tabla
         Private Sub BaseDosPuntos(s As List(Of Pieza))
             For i As Integer = 0 To s.Count - 4
                 If s(i).Clase = Clase.Nombre AndAlso s(i + 1).Texto = "." AndAlso s(i + 2).Texto = "." AndAlso s(i + 3).Clase = Clase.Nombre Then Borrar(s, i + 1, i + 1)
             Next
         End Sub
 
-        ' R9: table hints WITH(INDEX(...)), WITH(NOLOCK) are dropped.
+        ' table hints WITH(INDEX(...)), WITH(NOLOCK) are dropped.
         Private Sub QuitarIndices(s As List(Of Pieza))
             For i As Integer = 1 To s.Count - 3
                 If s(i).Es("WITH") AndAlso s(i + 1).Texto = "(" AndAlso s(i + 2).Es("INDEX", "NOLOCK") Then Borrar(s, i, Cierre(s, i + 1))
             Next
         End Sub
 
-        ' R11: EXEC[UTE] p 'a', 1  ->  CALL p('a', 1)
+        ' EXEC[UTE] p 'a', 1  ->  CALL p('a', 1)
         Private Sub ExecACall(s As List(Of Pieza))
             For Each sentencia In Sentencias(s)
                 Dim inicio As Integer = sentencia.Item1
@@ -209,7 +208,7 @@ Namespace SqlServer
             Next
         End Sub
 
-        ' R8: UPDATE T SET ... FROM T WHERE ...  ->  UPDATE T SET ... WHERE ... (top-level FROM only)
+        ' UPDATE T SET ... FROM T WHERE ...  ->  UPDATE T SET ... WHERE ... (top-level FROM only)
         Private Sub UpdateFrom(s As List(Of Pieza))
             For Each sentencia In Sentencias(s)
                 Dim inicio As Integer = sentencia.Item1
@@ -227,7 +226,7 @@ Namespace SqlServer
             Next
         End Sub
 
-        ' R4: a + b where an operand is text  ->  a || b (the session's sql_mode joins strings with ||).
+        ' a + b where an operand is text  ->  a || b (the session's sql_mode joins strings with ||).
         ' A chain a + b + c is text as a whole when any of its operands is.
         Private Sub ConcatenarTexto(s As List(Of Pieza), columnasTexto As ISet(Of String))
             Dim k As Integer = 0
@@ -344,7 +343,7 @@ Namespace SqlServer
             Return False
         End Function
 
-        ' R13: '12/15/2026 14:01:36' (a Date the program writes into its SQL as text, which SQL Server
+        ' '12/15/2026 14:01:36' (a Date the program writes into its SQL as text, which SQL Server
         ' reads as month/day/year)  ->  '2026-12-15 14:01:36', the form MariaDB reads.
         Private ReadOnly FechaMesDiaAnio As New Text.RegularExpressions.Regex("^'(\d{1,2})/(\d{1,2})/(\d{4})( \d{1,2}:\d{2}:\d{2})?'$")
 
@@ -355,14 +354,14 @@ Namespace SqlServer
             Next
         End Sub
 
-        ' R2: ISNULL(a,b)  ->  COALESCE(a,b)
+        ' ISNULL(a,b)  ->  COALESCE(a,b)
         Private Sub IsNullACoalesce(s As List(Of Pieza))
             For i As Integer = 0 To s.Count - 2
                 If s(i).Es("ISNULL") AndAlso s(i + 1).Texto = "(" Then s(i).Texto = "COALESCE"
             Next
         End Sub
 
-        ' R5: CONVERT(varchar(n), x)  ->  CAST(x AS CHAR(n));  CONVERT(varchar, x, 120)  ->  DATE_FORMAT(x, '%Y-%m-%d %H:%i:%s')
+        ' CONVERT(varchar(n), x)  ->  CAST(x AS CHAR(n));  CONVERT(varchar, x, 120)  ->  DATE_FORMAT(x, '%Y-%m-%d %H:%i:%s')
         Private Sub ConvertACast(s As List(Of Pieza))
             For i As Integer = 0 To s.Count - 2
                 If Not (s(i).Es("CONVERT") AndAlso s(i + 1).Texto = "(") Then Continue For
@@ -389,14 +388,14 @@ Namespace SqlServer
             Next
         End Sub
 
-        ' R6: CAST(x AS varchar)  ->  CAST(x AS CHAR); a length, as in VARCHAR(n), MariaDB takes as it is.
+        ' CAST(x AS varchar)  ->  CAST(x AS CHAR); a length, as in VARCHAR(n), MariaDB takes as it is.
         Private Sub CastVarchar(s As List(Of Pieza))
             For i As Integer = 0 To s.Count - 2
                 If s(i).Es("AS") AndAlso s(i + 1).Es("VARCHAR", "NVARCHAR") AndAlso (i + 2 = s.Count OrElse s(i + 2).Texto <> "(") Then s(i + 1).Texto = "CHAR"
             Next
         End Sub
 
-        ' R7: LEN(x)  ->  CHAR_LENGTH(RTRIM(x)) (LEN ignores trailing blanks)
+        ' LEN(x)  ->  CHAR_LENGTH(RTRIM(x)) (LEN ignores trailing blanks)
         Private Sub LenACharLength(s As List(Of Pieza))
             For i As Integer = 0 To s.Count - 2
                 If s(i).Es("LEN") AndAlso s(i + 1).Texto = "(" Then
@@ -408,7 +407,7 @@ Namespace SqlServer
             Next
         End Sub
 
-        ' R1: SELECT [DISTINCT] TOP n ...  ->  SELECT [DISTINCT] ... LIMIT n, at the end of that SELECT's
+        ' SELECT [DISTINCT] TOP n ...  ->  SELECT [DISTINCT] ... LIMIT n, at the end of that SELECT's
         ' own scope; inside IN (...) the subquery is wrapped, as MariaDB takes no LIMIT there. UPDATE
         ' TOP (n) ... takes its LIMIT n at the end of the statement.
         Private Sub TopALimit(s As List(Of Pieza))

@@ -1,8 +1,8 @@
 ' Stand-in for SQL Server and its ADO.NET provider (System.Data.SqlClient), which the lane reaches
 ' through DbProviderFactories (Negocio.ConexionDatos). SQL Server can't be had here: this provider
-' rewrites each command text from T-SQL into MariaDB's dialect (ReglasTSql, rules R1-R12 of the
-' project's DB notes) and hands it on to MariaDB through MySqlConnector. It is registered in the
-' program's config under the invariant name "Peaje.SqlServer".
+' rewrites each command text from T-SQL into MariaDB's dialect (ReglasTSql) and hands it on to
+' MariaDB through MySqlConnector. It is registered in the program's config under the invariant
+' name "Peaje.SqlServer".
 Imports System.Data.Common
 Imports MySqlConnector
 
@@ -109,7 +109,7 @@ Namespace SqlServer
 
         ''' <summary>
         ''' Names of the columns that hold text in every table of the current database, which the
-        ''' rewrite of string "+" needs (rule R4). Read once per database.
+        ''' rewrite of string "+" needs. Read once per database.
         ''' </summary>
         Friend Function ColumnasTexto() As HashSet(Of String)
             Dim base As String = Interna.Database

@@ -1,6 +1,6 @@
 Imports Peaje
 
-''' <summary>J1 (start the lane) and J2 (licence check), from the lane screen itself.</summary>
+''' <summary>Starting the lane and its licence check, from the lane screen itself.</summary>
 Public Class ArranqueTests
 
     <Fact>

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Peaje
 
 ''' <summary>
-''' Charging a vehicle (J9-J20): by class through frmPago, the detected vehicle on PRE lanes in
+''' Charging a vehicle: by class through frmPago, the detected vehicle on PRE lanes in
 ''' cash or another payment type, exempt, resident, bank card, evader, erroneous detection,
 ''' manual classification, reclassification, the console keypad and the ticket reprint.
 ''' </summary>
@@ -46,7 +46,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J9 cobro por clase"
+#Region "Cobro por clase"
 
     <Fact>
     Public Sub CobroPorClaseImprimeAbreLaBarreraYGuardaElCruce()
@@ -122,7 +122,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J10 cobro PRE en efectivo"
+#Region "Cobro PRE en efectivo"
 
     ''' <summary>A lane that pre-classifies (Aforo PRE) with an empty queue; put back as a POS lane.</summary>
     Private Const CarrilPre As String = "Update Carril Set Aforo='PRE'; Delete From DetectadosPRE"
@@ -194,7 +194,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J11 otros tipos de pago PRE"
+#Region "Otros tipos de pago PRE"
 
     ''' <summary>
     ''' A payment type the seed lacks (RPI, EXE, CRE, TDD, VSO ...), made chargeable on every class
@@ -247,7 +247,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J12 exentos"
+#Region "Exentos"
 
     Private Const AgregarExento As String = "Insert Into Excentos (ExcentoID, CasetaID, Dependencia, Imagen, EsActivo) Values (7, 1, 'CRUZ ROJA', 'cruzroja', 1)"
     Private Const QuitarExento As String = "Delete From Excentos Where ExcentoID=7"
@@ -320,7 +320,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J13 residentes"
+#Region "Residentes"
 
     <Fact>
     Public Sub ResidenteEnCobroPorClaseGuardaTarjetaYNombre()
@@ -389,7 +389,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J14 tarjeta bancaria"
+#Region "Tarjeta bancaria"
 
     ''' <summary>
     ''' A PRE lane whose pinpad logs in at start-up (the terminal's user and password of the plaza;
@@ -461,7 +461,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J15 eludido"
+#Region "Eludido"
 
     <Fact>
     Public Sub EludidoEnCobroPorClaseGuardaElCruceEvadido()
@@ -479,7 +479,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J16 borrar detectado"
+#Region "Borrar detectado"
 
     <Fact>
     Public Sub BorrarDetectadoSacaLaCabezaDeLaColaComoDE()
@@ -504,7 +504,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J17 marcacion manual"
+#Region "Marcacion manual"
 
     <Fact>
     Public Sub MarcacionManualMuestraClaseYTarifaYSeCobra()
@@ -541,7 +541,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J18 reclasificacion"
+#Region "Reclasificacion"
 
     <Fact>
     Public Sub ReclasificarCobraLaNuevaClaseDelVehiculoDetectado()
@@ -577,7 +577,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J19 consola"
+#Region "Consola"
 
     ''' <summary>Feeds the console's key tokens as its port handler leaves them, one tick of the console timer each.</summary>
     Private Shared Sub Teclear(carril As Carril, ParamArray teclas() As String)
@@ -625,7 +625,7 @@ Public Class CobroTests
 
 #End Region
 
-#Region "J20 reimpresion"
+#Region "Reimpresion"
 
     <Fact>
     Public Sub ReimpresionImprimeLaCopiaDelUltimoBoletoUnaVez()

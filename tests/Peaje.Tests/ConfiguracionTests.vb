@@ -4,7 +4,7 @@ Imports Negocio.Entidades
 Imports Peaje
 
 ''' <summary>
-''' The configuration menu (frmPrincipal) and its screens, J45-J53.
+''' The configuration menu (frmPrincipal) and its screens.
 ''' </summary>
 Public Class ConfiguracionTests
 
@@ -45,7 +45,7 @@ Public Class ConfiguracionTests
         End Using
     End Sub
 
-#Region "J45 Tarifas"
+#Region "Tarifas"
 
     ''' <summary>Fills the 13 class amounts and the extra-axle pair of the fare screen.</summary>
     Private Shared Sub CapturarImportes(tarifa As frmTarifa, importe As Decimal)
@@ -269,7 +269,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J46 Carga de tarifas"
+#Region "Carga de tarifas"
 
     ''' <summary>The lane's fares are copied aside and put back afterwards (the loads replace them).</summary>
     Private Shared Sub ConTarifasRespaldadas(pasos As Action)
@@ -472,7 +472,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J47 Usuarios"
+#Region "Usuarios"
 
     <Fact>
     Public Sub UsuarioNuevoYEditadoQuedanEnLaBitacora()
@@ -572,7 +572,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J48 Datos del carril"
+#Region "Datos del carril"
 
     <Fact>
     Public Sub DatosCarrilSeGuardanYElCarrilRecargaElCobroTLP()
@@ -625,7 +625,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J49 Folios"
+#Region "Folios"
 
     <Fact>
     Public Sub FolioSeInicializaParaElModoElegido()
@@ -663,7 +663,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J50 Tira de carril"
+#Region "Tira de carril"
 
     <Fact>
     Public Sub TiraDeTurnoPasadoSeGeneraYVaALaImpresora()
@@ -706,7 +706,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J51 Bitácora de eventos"
+#Region "Bitácora de eventos"
 
     ''' <summary>A crossing of the lane's log, marked by its folio.</summary>
     Private Shared Sub RegistrarCruce(folio As Integer, secuencial As Integer)
@@ -813,7 +813,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J52 Tablas de estatus"
+#Region "Tablas de estatus"
 
     <Fact>
     Public Sub EstatusLocalesSeMuestranEnSusTablas()
@@ -864,7 +864,7 @@ Public Class ConfiguracionTests
 
 #End Region
 
-#Region "J53 Consultas al servidor"
+#Region "Consultas al servidor"
 
     ''' <summary>Runs a search of a server query screen with the row limit given.</summary>
     Private Shared Function Buscar(carril As Carril, pantalla As String, boton As Func(Of frmPrincipal, Button), tope As String) As String

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Peaje
 
 ''' <summary>
-''' J29-J39: vehicle detection (floor and post-booth classifiers), relay-board signals, OCR plates,
+''' Vehicle detection (floor and post-booth classifiers), relay-board signals, OCR plates,
 ''' barrier, signs and lane state, each fed where the device or the screen feeds it.
 ''' </summary>
 Public Class DispositivosTests

@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 Imports Peaje
 
 ''' <summary>
-''' The lane's background jobs (J54-J60): remote commands from the plaza, transaction replication,
+''' The lane's background jobs: remote commands from the plaza, transaction replication,
 ''' device status and alarms, video captions, screen indicators, the administration program and
 ''' the device simulator.
 ''' </summary>
@@ -51,7 +51,7 @@ Public Class FondoTests
         Next
     End Sub
 
-#Region "J54 acciones remotas"
+#Region "Acciones remotas"
 
     <Fact>
     Public Sub DatagramaDeLaPlazaMuestraSuMensajeEnElCarril()
@@ -106,7 +106,7 @@ Public Class FondoTests
 
 #End Region
 
-#Region "J55 replicación"
+#Region "Replicación"
 
     Private Const CamposAforo As String = "DetectadosPREID, CasetaID, FechaOperacion, FechaTurno, TurnoID, HoraEvento, TramoID, CarrilID, Cuerpo, Secuencial, Folio, " &
         "VehiculoID_ECT, TipoVehiculo_ECT, Importe_ECT, TarifaEE_ECT, TipoEje_ECT, CantidadEje_ECT, ImporteEE_ECT, VehiculoID_CR, Importe_CR, TipoVehiculo_CR, " &
@@ -196,7 +196,7 @@ Public Class FondoTests
 
 #End Region
 
-#Region "J56 estado de dispositivos"
+#Region "Estado de dispositivos"
 
     <Fact>
     Public Sub PuertosSinSenalLevantanAlarmaDeDesconexion()
@@ -254,7 +254,7 @@ Public Class FondoTests
 
 #End Region
 
-#Region "J57 titulación"
+#Region "Titulación"
 
     Private Shared Function Recibidos(insertador As UdpClient) As List(Of String)
         Dim textos As New List(Of String)
@@ -347,7 +347,7 @@ Public Class FondoTests
 
 #End Region
 
-#Region "J58 indicadores"
+#Region "Indicadores"
 
     <Fact>
     Public Sub RelojPanelDeReimpresionYCuentaRegresivaDelTurno()
@@ -383,7 +383,7 @@ Public Class FondoTests
 
 #End Region
 
-#Region "J59 administración"
+#Region "Administración"
 
     <Fact>
     Public Sub AdministracionAusenteNoSeLanzaYSiYaCorreSeAvisa()
@@ -404,7 +404,7 @@ Public Class FondoTests
 
 #End Region
 
-#Region "J60 pruebas"
+#Region "Pruebas"
 
     <Fact>
     Public Sub SimuladorAbiertoDesdeElCarrilLeEnviaUnaClasificacionDePiso()

@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports Peaje
 
 ''' <summary>
-''' Cash operations of the shift (J40 withdrawal, J41 initial float, J42 arqueo) through the lane's
-''' operation gateway, incidents (J43) and the bank terminal support (J44).
+''' Cash operations of the shift (withdrawal, initial float, arqueo) through the lane's
+''' operation gateway, incidents and the bank terminal support.
 ''' </summary>
 Public Class OperacionesTests
 
@@ -181,7 +181,7 @@ Public Class OperacionesTests
                                             retiro.txtPws.Text = "1234"
                                             Clic(retiro.lblAceptar)
                                         End Sub)
-            ' As the shift-end timer asks for it when the float is still in the drawer (J6).
+            ' As the shift-end timer asks for it when the float is still in the drawer.
             Dim sesion = DirectCast(carril.Campo("_sesion"), Negocio.Entidades.Sesion)
             sesion.ForzarRetiro = True
             carril.Llamar("EjecutarOperacionCarril", "Imposible realizar corte. Carril: 1A Falta Retirar el Fondo Inicial.")
@@ -252,7 +252,7 @@ Public Class OperacionesTests
         End Using
     End Sub
 
-#Region "J43 incidencias, J44 terminal bancaria"
+#Region "Incidencias, terminal bancaria"
 
     Private Shared Function AlarmasDesde(consecutivo As Integer, alarmaID As Integer) As List(Of DataRow)
         Return Carril.Ejecutar("Select * From DetalleAlarma Where Consecutivo>" & consecutivo & " And AlarmaID=" & alarmaID & " Order By Consecutivo").Rows.Cast(Of DataRow)().ToList()

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Peaje
 
 ''' <summary>
-''' J21-J28: telepeaje tags read by the antenna, their validation per crossing and their charge
+''' Telepeaje tags read by the antenna, their validation per crossing and their charge
 ''' (automatic, by the IAV button, in the payment dialog, rejected RHZ), QR codes, resident tags of
 ''' the padrón, NFC cards in the payment dialog, tag consultation and the manual tag.
 ''' Serial ports can't open here, so each device's text is handed to the handler its port feeds.
@@ -145,7 +145,7 @@ Public Class TelepeajeTests
         Carril.Ejecutar("Insert Into peaje_remoto.placa (PlacaID, Descripcion) Values (7, 'ABC1234')")
     End Sub
 
-#Region "J21 lectura de antena"
+#Region "Lectura de antena"
 
     <Fact>
     Public Sub LecturaDeAntenaGenericaApareceComoTagValido()
@@ -205,7 +205,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J22 validación por cruce"
+#Region "Validación por cruce"
 
     <Fact>
     Public Sub CruceConTagValidoMarcaAlVehiculoDetectado()
@@ -256,7 +256,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J23 cobro por tag"
+#Region "Cobro por tag"
 
     <Fact>
     Public Sub CobroAutomaticoDelTagValidoGuardaIAVYDescuentaElSaldo()
@@ -389,7 +389,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J24 cobro por QR"
+#Region "Cobro por QR"
 
     <Fact>
     Public Sub CodigoQRCobraAlVehiculoDetectado()
@@ -440,7 +440,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J25 residentes del padrón"
+#Region "Residentes del padrón"
 
     <Fact>
     Public Sub TagResidenteQRCobraYDescuentaDelPadron()
@@ -510,7 +510,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J26 tarjeta NFC en el diálogo de pago"
+#Region "Tarjeta NFC en el diálogo de pago"
 
     <Fact>
     Public Sub TarjetaNFCEnElDialogoDePagoConLectorAusenteNoCobra()
@@ -549,7 +549,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J27 consulta de tag"
+#Region "Consulta de tag"
 
     <Fact>
     Public Sub ConsultaDeTagMuestraLosDatosDelPadronSinCobrar()
@@ -583,7 +583,7 @@ Public Class TelepeajeTests
 
 #End Region
 
-#Region "J28 tag manual"
+#Region "Tag manual"
 
     <Fact>
     Public Sub TagTecleadoSeCobraComoQR()

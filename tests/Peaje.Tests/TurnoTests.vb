@@ -5,7 +5,7 @@ Imports Negocio.Entidades
 Imports Peaje
 
 ''' <summary>
-''' The shift jobs (J3-J8): the auditor's start screen and the lane's restart, opening a shift,
+''' The shift jobs: the auditor's start screen and the lane's restart, opening a shift,
 ''' closing it with its lane tape, TXT report and cancellations, the automatic and forced cut, the
 ''' remote cut (UDP text and the plaza's solicitud rows) and closing the program with the
 ''' technician's hidden codes (tested up to the program's End, never into it).
@@ -103,7 +103,7 @@ Public Class TurnoTests
 
 #End Region
 
-#Region "J3 auditor pre-login and lane restart"
+#Region "Auditor pre-login and lane restart"
 
     <Fact>
     Public Sub AuditorAbreElCarrilEnModoAuditoriaYSuCorteReiniciaElCarril()
@@ -199,7 +199,7 @@ Public Class TurnoTests
 
 #End Region
 
-#Region "J4 log in a cashier and open the shift"
+#Region "Log in a cashier and open the shift"
 
     <Fact>
     Public Sub CajeroYJefeDeTurnoAbrenElTurno()
@@ -273,7 +273,7 @@ Public Class TurnoTests
 
 #End Region
 
-#Region "J5 close the shift: cancellations, lane tape, TXT"
+#Region "Close the shift: cancellations, lane tape, TXT"
 
     <Fact>
     Public Sub CorteCancelaFoliosYDaLaTiraYElTxtDelTurno()
@@ -357,7 +357,7 @@ Public Class TurnoTests
 
 #End Region
 
-#Region "J6 automatic and forced cut"
+#Region "Automatic and forced cut"
 
     <Fact>
     Public Sub FinDeTurnoCuentaLosMinutosYFuerzaElCorte()
@@ -485,7 +485,7 @@ Public Class TurnoTests
 
 #End Region
 
-#Region "J7 remote cut and open"
+#Region "Remote cut and open"
 
     <Fact>
     Public Sub PlazaCierraYAbreElTurnoPorUdp()
@@ -578,7 +578,7 @@ Public Class TurnoTests
 
 #End Region
 
-#Region "J8 close the program and the technician's codes"
+#Region "Close the program and the technician's codes"
 
     <Fact>
     Public Sub CierreDelProgramaDejaElCarrilCerradoYLoRegistra()
