@@ -211,12 +211,14 @@ Partial Public Class frmCarril
 
                     ActualizarMarcacionManualMinimo()
                     _esMarcacionManual = False
+                    manual.Dispose()
                     Exit Sub
                 End If
                 nuevoVehiculoManual = manual._vehiculoMarcado
                 nuevaDescripcionManual = manual._descripcion
                 vehiculoImagenManual = manual._vehiculoImagen
                 IdClase = manual._IdClase
+                manual.Dispose()
                 _listaImgPre(0).Image = System.Drawing.Image.FromFile("../../Resources/" & vehiculoImagenManual & ".png")
                 _esTecladoManual = True
 
@@ -397,11 +399,13 @@ Partial Public Class frmCarril
                     'cambiar color al panel a original o amarillo
                     CambiarColorPanel("Automatico")
 
+                    manual.Dispose()
                     Exit Sub
                 End If
                 nuevoVehiculoManual = manual._vehiculoMarcado
                 nuevaDescripcionManual = manual._descripcion
                 vehiculoImagenManual = manual._vehiculoImagen
+                manual.Dispose()
                 _listaImgPre(0).Image = System.Drawing.Image.FromFile("../../Resources/" & vehiculoImagenManual & ".png")
 
             End If
