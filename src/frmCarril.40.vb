@@ -254,7 +254,7 @@ Partial Public Class frmCarril
 
         If _sesion.IPTelepeaje <> "" Then
             ' The two-second timeout keeps the lane from stalling on an unreachable server.
-            conexionTelepeaje.ConnectionString = "Server=" & _sesion.IPTelepeaje & ";uid=USUARIO_TELEPEAJE;pwd=CONTRASENA_TELEPEAJE;database=Telepeaje;Connection Timeout=2"
+            conexionTelepeaje.ConnectionString = "Server=" & _sesion.IPTelepeaje & ";" & System.Configuration.ConfigurationManager.ConnectionStrings("Telepeaje").ConnectionString & ";Connection Timeout=2"
             Try
                 ' The network and ping checks run before Open, so an unreachable server fails
                 ' without waiting on the connection timeout.

@@ -231,7 +231,7 @@ Partial Public Class frmCarril
         Try
 
             ' Se define una cadena de conexión con el origen de datos
-            sqlconex.ConnectionString = "Server=" & _sesion.IPTelepeaje & ";uid=<usuario>;pwd=<contraseña>;database=Telepeaje;Connection Timeout=2"
+            sqlconex.ConnectionString = "Server=" & _sesion.IPTelepeaje & ";" & System.Configuration.ConfigurationManager.ConnectionStrings("Telepeaje").ConnectionString & ";Connection Timeout=2"
 
             ' Abre la conexión
             sqlconex.Open()

@@ -219,7 +219,7 @@ Partial Public Class frmCarril
                                 Exit Sub
                             End If
 
-                            AxWebWatch23.Author("admin", "admin")
+                            AxWebWatch23.Author(System.Configuration.ConfigurationManager.AppSettings("UsuarioCamara"), System.Configuration.ConfigurationManager.AppSettings("ContrasenaCamara"))
                             AxWebWatch23.LivePlay(_dataSet.Tables(0).Rows(0)("IpInterna").ToString.Trim.TrimEnd().TrimStart(), 80, 80, Me.ImeMode)
                             AxWebWatch23.GetStrBMP2("", &H14, &H1E, &H18, &H3, &HFF, &HFF, &H33)
 
@@ -330,7 +330,7 @@ Partial Public Class frmCarril
                             End If
 
                             Hilos.IpInsertador2 = _dataSet.Tables(0).Rows(0)("IpExterna").ToString.Trim.TrimEnd().TrimStart()
-                            AxWebWatch24.Author("admin", "admin")
+                            AxWebWatch24.Author(System.Configuration.ConfigurationManager.AppSettings("UsuarioCamara"), System.Configuration.ConfigurationManager.AppSettings("ContrasenaCamara"))
                             AxWebWatch24.LivePlay(_dataSet.Tables(0).Rows(0)("IpExterna").ToString.Trim.TrimEnd().TrimStart(), 80, 80, Me.ImeMode)
                             AxWebWatch24.GetStrBMP2("", &H14, &H1E, &H18, &H3, &HFF, &HFF, &H33)
                             lblEstatus.AppendText("Iniciando camara:  " & Hilos.IpInsertador2 & Space(3) & "apertura." & Space(3) & Now.ToString & vbCrLf)
