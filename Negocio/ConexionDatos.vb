@@ -105,6 +105,29 @@ Partial Public Class ConexionDatos
     End Function
 
     ''' <summary>
+    ''' Runs the statements in one transaction: all of them, or none when one fails. Nothing on
+    ''' success, otherwise the exception.
+    ''' </summary>
+    Public Function ActualizarEnTransaccion(ParamArray consultas() As String) As Exception
+        Try
+            Using conexion As DbConnection = Conectar(), transaccion As DbTransaction = conexion.BeginTransaction()
+                For Each consulta As String In consultas
+                    Using comando As DbCommand = CrearComando(conexion, consulta)
+                        comando.Transaction = transaccion
+                        comando.ExecuteNonQuery()
+                    End Using
+                Next
+                transaccion.Commit()
+            End Using
+            _respuestaTexto = ""
+            Return Nothing
+        Catch ex As Exception
+            _respuestaTexto = ex.Message
+            Return ex
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Deletes moved rows from AforoTemporal; Nothing on success, otherwise the exception.
     ''' </summary>
     Public Function EliminarDatosAforoTemporal(consulta As String) As Exception

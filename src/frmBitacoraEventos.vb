@@ -559,14 +559,9 @@ Public Class frmBitacoraEventos
 #Region "Importar tarifas"
     Private Sub btnImportarTarifa_Click(sender As Object, e As EventArgs) Handles btnImportarTarifa.Click
         Dim operacion As Exception = Nothing
-        operacion = conexion.Actualizar("Truncate Table Tarifa;")
-        If operacion Is Nothing = False Then
-            MessageBox.Show("Falla al Limpiar la Tabla tarifas. Causa:" + operacion.Message, "Aviso", MessageBoxButtons.OK,
-                                MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-        operacion = Nothing
-        operacion = conexion.Actualizar(Me.RichTextTarifa.Text)
+        ' The table is emptied and filled in one transaction: a script that fails leaves the fares
+        ' as they were.
+        operacion = conexion.ActualizarEnTransaccion("Truncate Table Tarifa;", Me.RichTextTarifa.Text)
 
         If operacion Is Nothing = False Then
             MessageBox.Show("Falla al insertar tabla tarifas. Causa:" + operacion.Message, "Aviso", MessageBoxButtons.OK,

@@ -58,6 +58,7 @@ Namespace SqlServer
             LenACharLength(Significativas(piezas))
             TopALimit(Significativas(piezas))
             FechasMesDiaAnio(Significativas(piezas))
+            TruncateADelete(Significativas(piezas))
             Dim texto As New Text.StringBuilder(sql.Length + 16)
             For Each p In piezas
                 texto.Append(p.Antes).Append(p.Texto).Append(p.Despues)
@@ -403,6 +404,17 @@ Namespace SqlServer
                     s(i + 1).Despues &= "RTRIM("
                     Dim c As Integer = Cierre(s, i + 1)
                     s(c).Antes = ")" & s(c).Antes
+                End If
+            Next
+        End Sub
+
+        ' TRUNCATE TABLE t  ->  DELETE FROM t: SQL Server undoes a TRUNCATE with its transaction,
+        ' while MariaDB commits on it.
+        Private Sub TruncateADelete(s As List(Of Pieza))
+            For i As Integer = 0 To s.Count - 2
+                If s(i).Es("TRUNCATE") AndAlso s(i + 1).Es("TABLE") Then
+                    s(i).Texto = "DELETE"
+                    s(i + 1).Texto = "FROM"
                 End If
             Next
         End Sub
