@@ -157,6 +157,8 @@ Partial Public Class frmCarril
             Dim Activo As Integer = 0
             Dim actTarifa = False
 
+            ' Rows left inactive by an earlier load that stopped midway are dropped first.
+            _conexionDatos.Actualizar("Delete From Tarifa where Activo=0;")
             For Each dr As DataRow In Ds.Tables(0).Rows
                 caseta = CType(dr("CasetaID"), Integer)
                 tramo = CType(dr("TramoID"), Integer)
@@ -265,6 +267,8 @@ Partial Public Class frmCarril
             Dim actTarifa = False
             Dim dsActuarl As New DataSet
 
+            ' Rows left inactive by an earlier load that stopped midway are dropped first.
+            _conexionDatos.Actualizar("Delete From Tarifa where Activo=0;")
             For Each dr As DataRow In ds.Tables(0).Rows
                 caseta = CType(dr("CasetaID"), Integer)
                 tramo = CType(dr("TramoID"), Integer)

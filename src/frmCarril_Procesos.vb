@@ -467,6 +467,9 @@ Partial Public Class frmCarril
             ' value.
             Dim itItem As New Negocio.Tarifa
 
+            ' Rows left inactive by an earlier sync that stopped midway are dropped first, so the
+            ' swap below activates only the rows saved here.
+            _conexionDatos.Actualizar("Delete From Tarifa where Activo=0;")
             For Each DatosDataRowView In vistaDatos
                 itItem.CasetaID = CInt(DatosDataRowView.Item("CasetaID").ToString)
                 itItem.TramoID = CInt(DatosDataRowView.Item("TramoID").ToString)
@@ -521,8 +524,7 @@ Partial Public Class frmCarril
                 Return 5
             End If
 
-            ' This activates every inactive row, not only the ones saved above. Any inactive rows
-            ' already in the table are promoted too.
+            ' This activates every inactive row, which are the ones saved above.
             SQL = "Update Tarifa Set Activo=1 where Activo=0;"
             _excepcion = Nothing
             _excepcion = _conexionDatos.Actualizar(SQL)
