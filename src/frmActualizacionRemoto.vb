@@ -99,7 +99,7 @@ Public Class frmActualizacionRemoto
                     Dim row As DataRow = _dataSetTarifa.Tables(0).NewRow
 
                     ' Text goes into typed columns; a value that cannot convert throws into the
-                    ' catch below, and the rows already added stay in the table.
+                    ' catch below, which empties the table so no partial set is exported.
                     row("CasetaID") = r.Cells("CasetaID").Value
                     row("TramoID") = r.Cells("TramoID").Value
                     row("TipoPagoID") = r.Cells("TipoPagoID").Value
@@ -119,6 +119,7 @@ Public Class frmActualizacionRemoto
             End If
 
         Catch ex As Exception
+            _dataSetTarifa.Tables(0).Rows.Clear()
             MessageBox.Show(ex.Message)
         End Try
         btnExportarLocal.Visible = True
