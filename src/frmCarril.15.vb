@@ -165,7 +165,7 @@ Partial Public Class frmCarril
         Return CadenaImpresion
     End Function
 
-    Private Sub ImprimeBoleto(ByRef CadenaBoleto As String, Optional ByVal leyenda As String = "", Optional ByVal cancelarImpresion As Boolean = False)
+    Private Sub ImprimeBoleto(ByRef CadenaBoleto As String, Optional ByVal leyenda As String = "", Optional ByVal cancelarImpresion As Boolean = False, Optional ByVal reintentar As Boolean = True)
         Try
             CadenaBoleto = ReemplazaTexto(CadenaBoleto)
 
@@ -257,9 +257,10 @@ Partial Public Class frmCarril
             MostrarExcepcion("Falla imprimor boleto. Causa: " & ex.Message, 2)
             lblEstatus.AppendText(ex.ToString & Space(3) & Now & Space(1) & vbNewLine)
             Me.Cursor = Cursors.WaitCursor
-            If (InStr(ex.Message, "host remoto", vbTextCompare) <> 0) Then
+            ' A lost network printer is reopened and the ticket is sent again, once.
+            If reintentar AndAlso (InStr(ex.Message, "host remoto", vbTextCompare) <> 0) Then
                 AbreCierraPuertoImpresora(True)
-                ImprimeBoleto(CadenaBoleto, "", False)
+                ImprimeBoleto(CadenaBoleto, "", False, False)
             End If
             Me.Cursor = Cursors.Default
 
@@ -281,7 +282,7 @@ Partial Public Class frmCarril
         _consulta = "select * From Tickets where CasetaID=" & _sesion.CasetaID & " And TipoPagoID='NOR' and Titulacion Is Not Null"
         _dataSet = New DataSet
         _dataSet = _conexionDatos.ObtenerFuenteDeDatos(_consulta)
-        If EsFuenteDatosValido(_dataSet) Then
+        If Not EsFuenteDatosValido(_dataSet) Then
             lblEstatus.AppendText("Texto de la titulación no es válido. " & Space(1) & Now & vbNewLine)
             Exit Sub
         End If
