@@ -476,12 +476,12 @@ Partial Public Class frmCarril
                 'ACTUALIZAR DETALLE
                 _consulta = "select D.TurnoID,D.CasetaID,D.TramoID,D.CarrilID,D.Cuerpo,D.UsuarioID,D.FechaOperacion,D.FechaTurno,D.HoraInicio,
                              D.FechaFin,D.HoraFin,D.Cerrado,D.OperacionID,D.Operacion,Cast(YEAR(D.FechaOperacion) as varchar(4)) 
-                            + CAST(MONTH(D.FechaOperacion) AS VARCHAR(2))
-                            + CAST(DAY(D.FechaOperacion) AS VARCHAR(2)) + Cast(D.CarrilID As Varchar(2)) + Cast(Ltrim(Rtrim(D.Cuerpo)) as varchar(2)) + CAST(D.TurnoID As varchar(2))  as Folio
+                            + Right('0' + CAST(MONTH(D.FechaOperacion) AS VARCHAR(2)), 2)
+                            + Right('0' + CAST(DAY(D.FechaOperacion) AS VARCHAR(2)), 2) + Cast(D.CarrilID As Varchar(2)) + Cast(Ltrim(Rtrim(D.Cuerpo)) as varchar(2)) + CAST(D.TurnoID As varchar(2))  as Folio
                             From detalleTurno D INNER JOIN Usuario U ON D.UsuarioID=U.UsuarioID where DetalleTurnoID In (Select Max(DetalleTurnoID) From DetalleTurno)  and Cerrado=0"
-                ' The query builds Folio from year, month and day without zero padding, then lane,
-                ' body and shift. So month 3 and day 5 contribute "35", not "0305". It returns a
-                ' row only when the latest detail row is still open (Cerrado=0).
+                ' The query builds Folio from year, two-digit month and day, then lane, body and
+                ' shift. So month 3 and day 5 contribute "0305". It returns a row only when the
+                ' latest detail row is still open (Cerrado=0).
                 _dataSetTurno = Me._conexionDatos.ObtenerFuenteDeDatos(_consulta)
 
                 If Not Me._conexionDatos.EsFuenteDatosValido(_dataSetTurno) Then

@@ -21,12 +21,12 @@ Partial Public Class frmCarril
             If (_sesion.OperacionID = 2 OrElse _sesion.OperacionID = 3) Then
                 Dim datos1 As New DataSet
                 _sesion.FolioApertura = ""
-                ' The folio joins year, month, day, lane, body and shift with no zero padding, so
-                ' its parts do not have fixed widths.
+                ' The folio joins year, two-digit month and day, lane, body and shift; only the
+                ' date has fixed widths.
                 _consulta = "select D.TurnoID,D.CasetaID,D.TramoID,D.CarrilID,D.Cuerpo,D.UsuarioID,D.FechaOperacion,D.FechaTurno,D.HoraInicio,
                              D.FechaFin,D.HoraFin,D.Cerrado,D.OperacionID,D.Operacion,Cast(YEAR(D.FechaOperacion) as varchar(4)) 
-                            + CAST(MONTH(D.FechaOperacion) AS VARCHAR(2))
-                            + CAST(DAY(D.FechaOperacion) AS VARCHAR(2)) + Cast(D.CarrilID As Varchar(2)) + Cast(Ltrim(Rtrim(D.Cuerpo)) as varchar(2)) + CAST(D.TurnoID As varchar(2))  as Folio
+                            + Right('0' + CAST(MONTH(D.FechaOperacion) AS VARCHAR(2)), 2)
+                            + Right('0' + CAST(DAY(D.FechaOperacion) AS VARCHAR(2)), 2) + Cast(D.CarrilID As Varchar(2)) + Cast(Ltrim(Rtrim(D.Cuerpo)) as varchar(2)) + CAST(D.TurnoID As varchar(2))  as Folio
                             From detalleTurno D INNER JOIN Usuario U ON D.UsuarioID=U.UsuarioID where DetalleTurnoID In (Select Max(DetalleTurnoID) From DetalleTurno)  and Cerrado=1"
                 datos1 = _conexionDatos.ObtenerFuenteDeDatos(_consulta)
 

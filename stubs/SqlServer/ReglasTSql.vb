@@ -249,6 +249,8 @@ Namespace SqlServer
                         s(signo).Texto = "||"
                     Next
                 End If
+                ' On from the chain's first sign, so a "+" inside one of its operands is seen too.
+                k = signos(0) + 1
             End While
         End Sub
 
