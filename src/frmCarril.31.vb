@@ -233,15 +233,15 @@ Partial Public Class frmCarril
             ' process was started.
             PictureReplicador.Image = Image.FromFile("../../Resources/gears1.png")
             PictureRed.Image = Image.FromFile("../../Resources/RedActiva.PNG")
-            Hilos.RedActivo = False
+            Hilos.RedActivo = True
             If My.Computer.Network.IsAvailable Then
                 If Not My.Computer.Network.Ping(_sesion.IPServidor) Then
                     PictureRed.Image = Image.FromFile("../../Resources/RedInactiva.PNG")
-                    Hilos.RedActivo = True
+                    Hilos.RedActivo = False
                 End If
             Else
                 PictureRed.Image = Image.FromFile("../../Resources/RedInactiva.PNG")
-                Hilos.RedActivo = True
+                Hilos.RedActivo = False
             End If
             _consulta = "select Top 1 * from EstatusTransacciones"
             Dim _dataSet As New DataSet
@@ -572,12 +572,12 @@ Partial Public Class frmCarril
                     PagoElec4Activo = False
 
                     If _pagoNCF.SerialInferior.Trim.Length > 0 Then
-                        errorEnApertura = ReaderPE4Sup.AbrePto((_pagoNCF.SerialInferior.Trim.TrimEnd.TrimStart), _pagoNCF.Velocidad)
+                        errorEnApertura = ReaderPE4Inf.AbrePto((_pagoNCF.SerialInferior.Trim.TrimEnd.TrimStart), _pagoNCF.Velocidad)
                         ' Success is detected by an "OK" prefix on the returned text. Under Option
                         ' Compare Text this match is case-insensitive.
                         If (Mid(errorEnApertura, 1, 2) = "OK") Then
-                            ReaderPE4Sup.Beep(5)
-                            ReaderPE4Sup.LED(1)
+                            ReaderPE4Inf.Beep(5)
+                            ReaderPE4Inf.LED(1)
                             ' status counts the readers opened (0 to 2).
                             status += 1
                             lblEstatus.AppendText("NFC inferior abierto." & Space(1) & Now & Space(1) & ControlChars.NewLine)
@@ -592,12 +592,12 @@ Partial Public Class frmCarril
                         End If
                     End If
                     If _pagoNCF.SerialSuperior > 0 Then
-                        errorEnApertura = ReaderPE4Inf.AbrePto((_pagoNCF.SerialSuperior.Trim.TrimStart.TrimEnd), _pagoNCF.Velocidad)
+                        errorEnApertura = ReaderPE4Sup.AbrePto((_pagoNCF.SerialSuperior.Trim.TrimStart.TrimEnd), _pagoNCF.Velocidad)
                         If (Mid(errorEnApertura, 1, 2) = "OK") Then
                             lblEstatus.AppendText("NFC superior abierto." & Space(1) & Now & Space(1) & ControlChars.NewLine)
                             _pagoNCF.SuperiorActivo = True
-                            ReaderPE4Inf.Beep(5)
-                            ReaderPE4Inf.LED(1)
+                            ReaderPE4Sup.Beep(5)
+                            ReaderPE4Sup.LED(1)
                             status += 1
                             _ruta = Environment.CurrentDirectory & "\nfcA.png"
                             PictureNFC.Load(_ruta)

@@ -20,7 +20,7 @@ Partial Public Class frmCarril
 
     ''' <summary>
     ''' Stops the timer while a tick runs so later ticks cannot start this handler again during
-    ''' DoEvents or Sleep. Every path that reaches salida starts it again.
+    ''' DoEvents or Sleep. Every path that reaches salida, and every failure, starts it again.
     ''' </summary>
     Private Sub TmrNFC_Tick(sender As Object, e As System.EventArgs) Handles TmrNFC.Tick
         Try
@@ -50,11 +50,11 @@ Partial Public Class frmCarril
                     Select Case _pagoNCF.Marca
                         Case "IRONBOUNDN", "IRONBOUNDM"
 
-                            If _pagoNCF.Marca = "IRONBOUNDM" Then
+                            If _pagoNCF.Marca = "IRONBOUNDN" Then
 
                                 _resp = ReaderPE4Sup.SolicitaUIDNFC()
 
-                            ElseIf _pagoNCF.Marca = "IRONBOUNDN" Then
+                            ElseIf _pagoNCF.Marca = "IRONBOUNDM" Then
 
                                 ' 1 paso         '
                                 _resp = ReaderPE4Sup.SolicitaUID()
@@ -170,8 +170,8 @@ Partial Public Class frmCarril
                         If _resp = "OK" Then
 
                             ' BEEP OK 
-                            ReaderPE4Sup.Beep(5)
-                            ReaderPE4Sup.Led(1)
+                            ReaderPE4Inf.Beep(5)
+                            ReaderPE4Inf.Led(1)
                             _frmPago.lblEstatusTag.Text = "Tag Valida"
                             _frmPago.lblTag.Text = _tagNFC
                             _frmPago.lblTipoTarjeta.Text = _identificador
@@ -225,6 +225,7 @@ salida:
 
         Catch ex As Exception
             MessageBox.Show("NFC: " + ex.Message)
+            TmrNFC.Start()
         End Try
     End Sub
 
