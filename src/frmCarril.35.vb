@@ -236,6 +236,7 @@ Partial Public Class frmCarril
                         tmrConsula.Stop()
                         _puertoConsola.Close()
                     End If
+                    _consola.Activo = False
                     lblEstatus.AppendText("Consola cerrado con exito. " & Space(1) & Now() & Space(1) & vbCrLf)
                     Return
                 End If

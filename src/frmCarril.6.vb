@@ -343,7 +343,7 @@ Partial Public Class frmCarril
                                     End If
                                     Exit Sub
 
-                                ElseIf Banda > 0 And Detectores <= 0 Then
+                                ElseIf Banda > 0 Then
                                     numMetrodoro = Banda
                                 ElseIf Banda <= 0 And Detectores > 0 Then
                                     numMetrodoro = Detectores
