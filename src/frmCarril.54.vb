@@ -419,7 +419,7 @@ Partial Public Class frmCarril
 
         Dim nivelbat As Object = propiedadBateria.GetValue(SystemInformation.PowerStatus, Nothing)
         lblPorcentajeBateria.Text = nivelbat * 100 & " %"
-        progressBarBateria.Value = CInt(nivelbat * 100)
+        progressBarBateria.Value = Math.Min(CInt(nivelbat * 100), progressBarBateria.Maximum)
 
         Dim PowerLineStatus As System.Reflection.PropertyInfo = _PropiedadesDevuelta(0)
 
@@ -449,7 +449,7 @@ Partial Public Class frmCarril
 
         Dim nivelbat As Object = propiedadBateria.GetValue(SystemInformation.PowerStatus, Nothing)
         lblPorcentajeBateria.Text = nivelbat * 100 & " %"
-        progressBarBateria.Value = CInt(nivelbat * 100)
+        progressBarBateria.Value = Math.Min(CInt(nivelbat * 100), progressBarBateria.Maximum)
 
         Dim PowerLineStatus As System.Reflection.PropertyInfo = _PropiedadesDevuelta(0)
 

@@ -470,7 +470,7 @@ where DT.Cerrado=0 And DT.CasetaID=" & CasetaTurnoAbierto
     End Function
 
     Private Sub cboCaseta_SelectedValueChanged(sender As Object, e As EventArgs) Handles cboCaseta.SelectedValueChanged
-        If cboCaseta.SelectedIndex <= 0 Then
+        If cboCaseta.SelectedIndex < 0 Then
             Exit Sub
         End If
         CargarCarriles()
@@ -499,7 +499,7 @@ where DT.Cerrado=0 And DT.CasetaID=" & CasetaTurnoAbierto
         PorBat = PoBat.GetValue(SystemInformation.PowerStatus, Nothing)
 
         lblPorcentajeBateria.Text = PorBat * 100 & " %" 'PORCENTAJE DE LA BATERIA QUE AUN NOS QUEDA
-        progressBarBateria.Value = PorBat * 100 'PORCENTAJE PARA LA BARRA DE PROGRESO
+        progressBarBateria.Value = Math.Min(PorBat * 100, progressBarBateria.Maximum) 'PORCENTAJE PARA LA BARRA DE PROGRESO
 
         '************************** ESTATUS DE LA CARGA ***************************************
 
@@ -550,7 +550,7 @@ where DT.Cerrado=0 And DT.CasetaID=" & CasetaTurnoAbierto
         PorBat = PoBat.GetValue(SystemInformation.PowerStatus, Nothing)
 
         lblPorcentajeBateria.Text = PorBat * 100 & " %" 'PORCENTAJE DE LA BATERIA QUE AUN NOS QUEDA
-        progressBarBateria.Value = PorBat * 100 'PORCENTAJE PARA LA BARRA DE PROGRESO
+        progressBarBateria.Value = Math.Min(PorBat * 100, progressBarBateria.Maximum) 'PORCENTAJE PARA LA BARRA DE PROGRESO
 
         '************************** ESTATUS DE LA CARGA ***************************************
 
