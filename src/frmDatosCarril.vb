@@ -23,12 +23,12 @@ Public Class frmDatosCarril
     Private Shared _instancia As frmDatosCarril
 
     ''' <summary>
-    ''' Creates one shared form on first use, built without a session, and returns that same form on
-    ''' later calls.
+    ''' Creates one shared form on first use, built with that call's session, and returns that same
+    ''' form on later calls.
     ''' </summary>
-    Public Shared Function Instancia() As frmDatosCarril
+    Public Shared Function Instancia(sesion As Sesion) As frmDatosCarril
         If (_instancia Is Nothing) Then
-            _instancia = New frmDatosCarril(Nothing)
+            _instancia = New frmDatosCarril(sesion)
         End If
         Return _instancia
     End Function

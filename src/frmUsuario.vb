@@ -19,9 +19,9 @@ Public Class frmUsuario
         End If
     End Sub
 
-    Public Shared Function Instancia() As frmUsuario
+    Public Shared Function Instancia(sesion As Negocio.Entidades.Sesion) As frmUsuario
         If _instancia Is Nothing Then
-            _instancia = New frmUsuario(Nothing)
+            _instancia = New frmUsuario(sesion)
         End If
 
         Return _instancia
