@@ -600,6 +600,18 @@ Public Class CobroTests
                      Dim cruce = CrucesDesde("Aforo", aforo).Single()
                      Assert.Equal("NOR", cruce("PagoID"))
                      Assert.Equal("T05", cruce("VehiculoID_CR"))
+                     ' Opening the console again closes an open one; the call after that opens it (its port fails here).
+                     Carril.Ejecutar("Update Dispositivo Set Activo=1 Where Dispositivo='CONSOLA'")
+                     Try
+                         carril.Campo("_consola").Activo = True
+                         carril.Llamar("AperturaConsola")
+                         Assert.Contains("Consola cerrado con exito.", carril.Forma.lblEstatus.Text)
+                         carril.Avisos.Clear()
+                         carril.Llamar("AperturaConsola")
+                         Assert.Contains(carril.Avisos, Function(a) a.Contains("Apertura consola Causa:"))
+                     Finally
+                         Carril.Ejecutar("Update Dispositivo Set Activo=0 Where Dispositivo='CONSOLA'")
+                     End Try
                  End Sub)
     End Sub
 

@@ -356,6 +356,9 @@ Public Class ConfiguracionTests
                                 "(1, 1, 'NOR', 'T01A', 40, '2019-01-01', '2099-12-31', 20, 30, '2019-01-01', 1), " &
                                 "(1, 1, 'NOR', 'T01A', 55, '2031-01-01', '2099-12-31', 21, 37.50, '2030-12-01', 0), " &
                                 "(1, 1, 'NOR', 'T02C', 95, '2031-01-01', '2099-12-31', 21, 31, '2030-12-01', 0)")
+                ' A row left inactive by a load that stopped midway is not activated with the new ones.
+                Dim restoInactivo = Sub() Carril.Ejecutar("Insert Into Tarifa (CasetaID, TramoID, TipoPagoID, VehiculoID, Importe, FechaInicio, FechaFin, Activo) Values (1, 1, 'NOR', 'T07X', 99, '2031-01-01', '2099-12-31', 0)")
+                restoInactivo()
                 Try
                     Using carril As New Carril()
                         EnlazarServidorPlaza(carril)
@@ -369,6 +372,11 @@ Public Class ConfiguracionTests
                         Dim filas = Carril.Ejecutar("Select TipoPagoID, VehiculoID, Importe, ImporteEjePesado, FechaInicio, Activo From Tarifa Order By VehiculoID")
                         Assert.Equal({"T01A 55 37.50 True", "T02C 95 31.00 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & CDec(r("Importe")).ToString("0") & " " & CDec(r("ImporteEjePesado")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CBool(r("Activo"))))
                         Assert.All(filas.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(#1/1/2031#, CDate(r("FechaInicio"))))
+                        ' The auditor's sync takes the server's newest active fares.
+                        restoInactivo()
+                        Assert.Equal(1S, carril.Llamar("ActualizarTarifaRemotoAuditor"))
+                        Assert.Equal({"T01A 40"}, Carril.Ejecutar("Select VehiculoID, Importe From Tarifa Where Activo=1").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)).ToString("0")))
+                        Assert.Equal(1, CInt(Carril.Ejecutar("Select Count(*) From Tarifa").Rows(0)(0)))
                     End Using
                 Finally
                     Carril.Ejecutar("Delete From peaje_remoto.tarifa")
@@ -405,6 +413,8 @@ Public Class ConfiguracionTests
         Dim libro = CrearLibro({encabezado, auto, New Object() {1, 1, "NOR", "T09C", 181, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
         ' A workbook with a row that can't be stored leaves the active fares as they are.
         Dim fallido = CrearLibro({encabezado, auto, New Object() {1, 1, "NOR", "T09C-SIN-CLASE", 181, "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
+        ' So does one with an amount that is not a number: nothing is left to export.
+        Dim sinImporte = CrearLibro({encabezado, auto, New Object() {1, 1, "NOR", "T09C", "N/A", "2032-01-01 00:00:00", "2099-12-31 23:59:59", 26, 36, "2031-12-01 00:00:00", 0}})
         Try
             ConTarifasRespaldadas(
                 Sub()
@@ -425,6 +435,9 @@ Public Class ConfiguracionTests
                                      End Function
                         Assert.NotEqual("Se realizaron los cambios satisfactoriamente", cargar(fallido))
                         Assert.Equal(vigentes, activas())
+                        Assert.NotEqual("Se realizaron los cambios satisfactoriamente", cargar(sinImporte))
+                        Assert.Equal(0, filasLeidas)
+                        Assert.Equal(vigentes, activas())
                         Assert.Equal("Se realizaron los cambios satisfactoriamente", cargar(libro))
                         Assert.Equal(2, filasLeidas)
                         Dim filas = Carril.Ejecutar("Select VehiculoID, Importe, ImporteEjeLigero, ImporteEjePesado, FechaInicio, Activo From Tarifa Order By VehiculoID")
@@ -434,6 +447,7 @@ Public Class ConfiguracionTests
         Finally
             IO.File.Delete(libro)
             IO.File.Delete(fallido)
+            IO.File.Delete(sinImporte)
         End Try
     End Sub
 
@@ -449,10 +463,17 @@ Public Class ConfiguracionTests
                 Sub()
                     Using carril As New Carril()
                         Dim texto As String = ""
+                        Dim vigentes = Function() Carril.Ejecutar("Select Count(*) From Tarifa").Rows(0)(0)
+                        Dim antes = vigentes()
+                        Dim tras As Object = Nothing
                         ElegirArchivo(carril, script)
                         carril.AlAbrir("frmBitacoraEventos", Sub(f)
                                                                  Dim bitacora = DirectCast(f, frmBitacoraEventos)
                                                                  bitacora.TabControl1.SelectedTab = bitacora.TabImportarTarifas
+                                                                 ' A script that fails midway leaves the fares as they were.
+                                                                 bitacora.RichTextTarifa.Text = IO.File.ReadAllText(script) & "Insert Into Tarifa (Clase) Values ('X');"
+                                                                 bitacora.btnImportarTarifa.PerformClick()
+                                                                 tras = vigentes()
                                                                  bitacora.btnBuscarTarifa.PerformClick()
                                                                  texto = bitacora.RichTextTarifa.Text
                                                                  bitacora.btnImportarTarifa.PerformClick()
@@ -460,6 +481,8 @@ Public Class ConfiguracionTests
                                                              End Sub)
                         AbrirMenu(carril, Sub(menu) menu.btnBitacora.PerformClick())
                         Assert.Equal(IO.File.ReadAllText(script), texto)
+                        Avisado(carril, "MessageBoxForm: Falla al insertar tabla tarifas.")
+                        Assert.Equal(antes, tras)
                         Avisado(carril, "MessageBoxForm: Tarifas Actualizados con éxito.")
                         Dim filas = Carril.Ejecutar("Select VehiculoID, Importe From Tarifa Order By VehiculoID")
                         Assert.Equal({"T01A 70", "T02B 120"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & CDec(r("Importe")).ToString("0")))
@@ -620,6 +643,11 @@ Public Class ConfiguracionTests
             AbrirMenu(carril, Sub(menu) menu.btnCarril.PerformClick())
             Assert.Equal("Campo tipo TipoTXT está vació.", estatus)
             Assert.Equal("Plaza Uno", Carril.Ejecutar("Select Plaza From Carril Where CarrilID=1").Rows(0)(0))
+            ' The shared screen, built with the lane's session, lists the same lane.
+            Using compartida = frmDatosCarril.Instancia(DirectCast(carril.Campo("_sesion"), Negocio.Entidades.Sesion))
+                compartida.Show()
+                Assert.Equal("1", CStr(compartida.dgvLista.Rows(0).Cells("CarrilID").Value))
+            End Using
         End Using
     End Sub
 

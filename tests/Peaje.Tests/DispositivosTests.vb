@@ -79,6 +79,18 @@ Public Class DispositivosTests
                          Assert.Equal("T05C", carril.Forma.lblVehiculoPRE.Text)
                          Assert.Equal("1", carril.Forma.lblFila.Text)
                      End Using
+                     ' With a detector port set too, the band's port is the one opened: here a plain
+                     ' file of that name, which is found but is no serial device.
+                     Carril.Ejecutar("Update Dispositivo Set SerialSuperior='42' Where Dispositivo='PISO'")
+                     IO.File.WriteAllText("COM41", "")
+                     Try
+                         Using carril As New Carril()
+                             Assert.Contains("Falla en la apertura piso. Causa: System.IO.IOException: Inappropriate ioctl for device", carril.Forma.lblEstatus.Text)
+                         End Using
+                     Finally
+                         IO.File.Delete("COM41")
+                         Carril.Ejecutar("Update Dispositivo Set SerialSuperior='0' Where Dispositivo='PISO'")
+                     End Try
                  End Sub)
     End Sub
 

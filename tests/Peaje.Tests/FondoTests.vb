@@ -149,6 +149,9 @@ Public Class FondoTests
         Dim replicadores = {"Transacciones", "TransaccionesLog", "TransaccionesResidente"}.Select(AddressOf ProcesoLlamado).ToList()
         Using carril As New Carril()
             Try
+                ' At the start the network flag says what the network icon shows: whether the plaza server answers.
+                Dim red As New Microsoft.VisualBasic.Devices.Network()
+                Assert.Equal(red.IsAvailable AndAlso red.Ping("127.0.0.1"), Hilos.RedActivo)
                 Dim ini = carril.Campo("_iniLog")
                 ini.rangoReplicacion = 1
                 ini.ProcesarAlarma = 1
@@ -281,6 +284,11 @@ Public Class FondoTests
                     boleto.VehiculoID_CR = "T01A"
                     boleto.PagoID = "NOR"
                     carril.Llamar("ObtenerCadenaTitulacion", "NOR")
+                    carril.Llamar("GenerarTitulacion", 1S, "", 1S)
+                    Assert.Equal({Space(16) & "Carril 1 A Clase T01A Pago NOR"}, Recibidos(insertador))
+                    ' The cash template read back through its file (video.dat) gives the same caption.
+                    Hilos.MatrizTitulacion(0) = "--FIN--"
+                    carril.Llamar("ObtenerTextoTitulacion")
                     carril.Llamar("GenerarTitulacion", 1S, "", 1S)
                     Assert.Equal({Space(16) & "Carril 1 A Clase T01A Pago NOR"}, Recibidos(insertador))
                 End Using

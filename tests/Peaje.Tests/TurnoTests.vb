@@ -166,13 +166,21 @@ Public Class TurnoTests
         Carril.Ejecutar("Insert Into DetalleTurno (TurnoID, CasetaID, TramoID, CarrilID, Cuerpo, UsuarioID, EncargadoTurnoID, Cerrado, Operacion, OperacionID) " &
                         "Values (1, 1, 1, 1, 'A', 1001, 2999, 0, 'NORMAL', 1)")
         Dim abierto = UltimoTurno()("DetalleTurnoID")
+        ' A second booth, with no lanes.
+        Carril.Ejecutar("Insert Into Caseta (CasetaID, Descripcion, AutopistaID, EsActivo) Values (2, 'Plaza Zeta', 1, 1)")
         Try
             Using carril As New Carril(New frmCarril())
                 Dim respuestas As New List(Of String)
                 Dim validacion As String = ""
+                Dim carriles As New List(Of Integer)
                 carril.AlAbrir("frmInicio", Sub(f)
                                                 Dim inicio = DirectCast(f, frmInicio)
                                                 validacion = inicio.txtValidación.Text
+                                                ' Back on the first booth after the other one, its lanes are listed again.
+                                                For Each caseta In {1, 0}
+                                                    inicio.cboCaseta.SelectedIndex = caseta
+                                                    carriles.Add(inicio.cboCarril.Items.Count)
+                                                Next
                                                 For Each intento In {({"20a1", "4321"}), ({"2001", "4321"})}
                                                     inicio.txtUsr.Text = intento(0)
                                                     inicio.txtPws.Text = intento(1)
@@ -189,10 +197,12 @@ Public Class TurnoTests
                                             End Sub)
                 Dim pantalla = MostrarInicio()
                 Assert.StartsWith("Ya existe un Turno abierto para:", validacion)
+                Assert.Equal({0, 1}, carriles.ToArray())
                 Assert.Equal({"Debe capturar sólo números.", "Los datos capturados del auditor no coinciden.", "Usuario no Autorizado."}, respuestas.ToArray())
                 Assert.False(pantalla._procesar)
             End Using
         Finally
+            Carril.Ejecutar("Delete From Caseta Where CasetaID=2")
             Carril.Ejecutar("Delete From DetalleTurno Where DetalleTurnoID=" & abierto)
         End Try
     End Sub
@@ -284,6 +294,14 @@ Public Class TurnoTests
             Using carril As New Carril()
                 Dim abierto = UltimoTurno()
                 Dim fecha = CDate(abierto("FechaOperacion"))
+                ' The shift's file is named by a folio whose month and day have two digits each.
+                Dim ajustarFecha = Sub(dia As String) Carril.Ejecutar("Update DetalleTurno Set FechaOperacion='" & dia & "' Where DetalleTurnoID=" & CInt(abierto("DetalleTurnoID")))
+                ajustarFecha("2027-01-05")
+                carril.Llamar("CrearLogTurno")
+                Dim folioApertura = DirectCast(carril.Campo("_sesion"), Negocio.Entidades.Sesion).FolioApertura
+                File.Delete(Path.Combine("USB", folioApertura & "_DT.dat"))
+                ajustarFecha(fecha.ToString("yyyy-MM-dd"))
+                Assert.StartsWith("20270105", folioApertura)
                 For Each folio In {900001, 900002}
                     Carril.Ejecutar("Insert Into Aforo (CasetaID, FechaOperacion, FechaTurno, TurnoID, HoraEvento, TramoID, CarrilID, Cuerpo, Secuencial, Folio, " &
                                     "VehiculoID_CR, Importe_CR, ImporteEE_CR, PagoID, UsuarioID, OperacionID, Fecha, Pagado) Values (1, '" & fecha.ToString("yyyy-MM-dd") & "', '" &
