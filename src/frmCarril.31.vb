@@ -571,7 +571,7 @@ Partial Public Class frmCarril
                     Dim errorEnApertura As String = ""
                     PagoElec4Activo = False
 
-                    If _pagoNCF.SerialInferior.Trim.Length > 0 Then
+                    If _pagoNCF.SerialInferior > 0 Then
                         errorEnApertura = ReaderPE4Inf.AbrePto((_pagoNCF.SerialInferior.Trim.TrimEnd.TrimStart), _pagoNCF.Velocidad)
                         ' Success is detected by an "OK" prefix on the returned text. Under Option
                         ' Compare Text this match is case-insensitive.

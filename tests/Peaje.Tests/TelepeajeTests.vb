@@ -518,8 +518,10 @@ Public Class TelepeajeTests
             Carril.Ejecutar("Update Dispositivo Set Activo=1, Marca='IRONBOUNDN', SerialSuperior='3' Where Dispositivo='NFC'")
             Dim antes = CInt(Carril.Ejecutar("Select Count(*) From AforoTemporal").Rows(0)(0))
             Using carril As New Carril()
-                ' The reader's serial port can't open here: the lane says so and does not poll.
+                ' The reader's serial port can't open here: the lane says so and does not poll. The
+                ' lower port, stored as 0, is not configured and is not opened.
                 Assert.Contains(carril.Avisos, Function(a) a.Contains("Falla al abrir el NFC superior."))
+                Assert.DoesNotContain(carril.Avisos, Function(a) a.Contains("NFC inferior"))
                 Assert.False(carril.Forma.TmrNFC.Enabled)
 
                 ' Counted as open, as AperturaNFC leaves it after its port opened: the payment
