@@ -208,7 +208,7 @@ Partial Public Class frmCarril
             If actTarifa Then
                 Dim sql As String = "Delete From Tarifa Where Activo = 1;"
                 _excepcion = Nothing
-                _excepcion = _conexionDatos.Actualizar(sql)
+                _excepcion = _conexionDatos.ActualizarEnTransaccion(sql, "Update Tarifa Set Activo=1 WHERE Activo=0")
                 If _excepcion IsNot Nothing Then
                     estatus = "No se eliminaron los datos correctamente"
                 Else
@@ -316,7 +316,7 @@ Partial Public Class frmCarril
             If actTarifa Then
                 Dim sql As String = "Delete From Tarifa Where Activo = 1;"
                 _excepcion = Nothing
-                _excepcion = _conexionDatos.Actualizar(sql)
+                _excepcion = _conexionDatos.ActualizarEnTransaccion(sql, "Update Tarifa Set Activo=1 WHERE Activo=0")
                 If _excepcion IsNot Nothing Then
                     estatus = "No se eliminaron los datos correctamente"
                 Else

@@ -506,12 +506,12 @@ Partial Public Class frmCarril
                 End If
             End If
 
-            ' The swap runs in this order: delete the old active rows, then activate the staged
-            ' ones. If the delete fails, the staged rows stay inactive and the old rates stay in
+            ' The swap deletes the old active rows and activates the staged ones in one
+            ' transaction. If either fails, the staged rows stay inactive and the old rates stay in
             ' use.
             SQL = "Delete From Tarifa where Activo=1;"
             _excepcion = Nothing
-            _excepcion = _conexionDatos.Actualizar(SQL)
+            _excepcion = _conexionDatos.ActualizarEnTransaccion(SQL, "Update Tarifa Set Activo=1 where Activo=0;")
 
             If _excepcion IsNot Nothing Then
                 _datosAviso.Mensaje = "Falla al limpiar catálogo de tarifas local"
@@ -524,7 +524,7 @@ Partial Public Class frmCarril
                 Return 5
             End If
 
-            ' This activates every inactive row, which are the ones saved above.
+            ' This activates any row still inactive. The swap above leaves none of those saved here.
             SQL = "Update Tarifa Set Activo=1 where Activo=0;"
             _excepcion = Nothing
             _excepcion = _conexionDatos.Actualizar(SQL)

@@ -284,6 +284,16 @@ Public Class ConfiguracionTests
         End Try
     End Sub
 
+    ''' <summary>Runs the steps while the lane's database refuses every update of Tarifa.</summary>
+    Private Shared Sub ConActivacionFallida(pasos As Action)
+        Carril.Ejecutar("Create Trigger TarifaSinActivar Before Update On Tarifa For Each Row Signal SqlState '45000' Set Message_Text = 'Sin activar'")
+        Try
+            pasos()
+        Finally
+            Carril.Ejecutar("Drop Trigger TarifaSinActivar")
+        End Try
+    End Sub
+
     ''' <summary>Answers the program's open-file dialog (Mono's file dialog) with the given file.</summary>
     Private Shared Sub ElegirArchivo(carril As Carril, ruta As String)
         carril.AlAbrir("DialogForm", Sub(f)
@@ -363,11 +373,22 @@ Public Class ConfiguracionTests
                     Using carril As New Carril()
                         EnlazarServidorPlaza(carril)
                         Dim estatus As String = ""
-                        AbrirActualizacionRemota(carril, Sub(actualizacion)
-                                                             actualizacion.TabControl1.SelectedTab = actualizacion.TabPage2
-                                                             actualizacion.bntActualizarRemoto.PerformClick()
-                                                             estatus = actualizacion.txtEstatus2.Text
-                                                         End Sub)
+                        Dim cargar = Sub() AbrirActualizacionRemota(carril, Sub(actualizacion)
+                                                                                actualizacion.TabControl1.SelectedTab = actualizacion.TabPage2
+                                                                                actualizacion.bntActualizarRemoto.PerformClick()
+                                                                                estatus = actualizacion.txtEstatus2.Text
+                                                                            End Sub)
+                        ' When the new fares can't be activated, the old ones stay active.
+                        Dim activas = Function() Carril.Ejecutar("Select VehiculoID, Importe From Tarifa Where Activo=1 Order By VehiculoID").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)).ToString("0")).ToArray()
+                        Dim vigentes = activas()
+                        ConActivacionFallida(Sub()
+                                                 cargar()
+                                                 Assert.NotEqual("Se realizaron los cambios satisfactoriamente", estatus)
+                                                 Assert.Equal(vigentes, activas())
+                                                 Assert.Equal(5S, carril.Llamar("ActualizarTarifaRemotoAuditor"))
+                                                 Assert.Equal(vigentes, activas())
+                                             End Sub)
+                        cargar()
                         Assert.Equal("Se realizaron los cambios satisfactoriamente", estatus)
                         Dim filas = Carril.Ejecutar("Select TipoPagoID, VehiculoID, Importe, ImporteEjePesado, FechaInicio, Activo From Tarifa Order By VehiculoID")
                         Assert.Equal({"T01A 55 37.50 True", "T02C 95 31.00 True"}, filas.Rows.Cast(Of DataRow).Select(Function(r) r("VehiculoID") & " " & CDec(r("Importe")).ToString("0") & " " & CDec(r("ImporteEjePesado")).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & " " & CBool(r("Activo"))))
@@ -437,6 +458,8 @@ Public Class ConfiguracionTests
                         Assert.Equal(vigentes, activas())
                         Assert.NotEqual("Se realizaron los cambios satisfactoriamente", cargar(sinImporte))
                         Assert.Equal(0, filasLeidas)
+                        Assert.Equal(vigentes, activas())
+                        ConActivacionFallida(Sub() Assert.NotEqual("Se realizaron los cambios satisfactoriamente", cargar(libro)))
                         Assert.Equal(vigentes, activas())
                         Assert.Equal("Se realizaron los cambios satisfactoriamente", cargar(libro))
                         Assert.Equal(2, filasLeidas)
